@@ -1,0 +1,105 @@
+Imports System.Reflection
+Imports System.Threading
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Runs the program's forms on one UI thread (the forms' default instances belong to it) and
+''' answers their dialogs from the test side: each message box's text is kept in Messages and it is
+''' closed with the next queued answer (OK or Yes by default); an input box takes the next queued text;
+''' a modal form of the program is handed to the next queued action.
+''' </summary>
+Public Module Ui
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of Object)
+    Public ReadOnly ModalActions As New Queue(Of Action(Of Form))
+    Private host As Control
+    Private ReadOnly handled As New HashSet(Of Form)
+
+    Private Sub Start()
+        If host IsNot Nothing Then Return
+        Dim ready As New ManualResetEvent(False)
+        Dim t As New Thread(Sub()
+                                host = New Control()
+                                host.CreateControl()
+                                Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                                AddHandler timer.Tick, AddressOf AnswerDialogs
+                                timer.Start()
+                                ready.Set()
+                                Application.Run()
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        ready.WaitOne()
+    End Sub
+
+    ''' <summary>Runs the action on the UI thread; a failure there fails the test.</summary>
+    Public Sub Run(action As Action)
+        Start()
+        Dim failure As Exception = Nothing
+        host.Invoke(Sub()
+                        Try
+                            action()
+                        Catch ex As Exception
+                            failure = ex
+                        End Try
+                    End Sub)
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString())
+    End Sub
+
+    Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible OrElse Not f.Modal OrElse handled.Contains(f) Then Continue For
+            handled.Add(f)
+            If f.GetType().Assembly Is GetType(ObviRel.frmSelectDatabase).Assembly Then
+                ModalActions.Dequeue()(f)
+            ElseIf f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = If(Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is DialogResult, CType(Answers.Dequeue(), DialogResult), DialogResult.Yes)
+            Else
+                Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                If box IsNot Nothing AndAlso Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is String Then box.Text = CStr(Answers.Dequeue())
+                f.DialogResult = If(Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is DialogResult, CType(Answers.Dequeue(), DialogResult), DialogResult.OK)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Clicks a button of the form through its own Click handler.</summary>
+    Public Sub Click(form As Form, name As String)
+        DirectCast(form.Controls.Find(name, True).Single(), Button).PerformClick()
+    End Sub
+
+    Public Function Find(Of T As Control)(form As Form, name As String) As T
+        Return DirectCast(form.Controls.Find(name, True).Single(), T)
+    End Function
+
+    ''' <summary>Makes a survey database file from the program's schema and points the program at it.</summary>
+    Public Function NewDatabase() As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "survey-" & Guid.NewGuid().ToString("N") & ".mdb")
+        SqliteConnection.CreateFile(path)
+        Using con As New SqliteConnection("Data Source=" & path), cmd = con.CreateCommand()
+            con.Open()
+            cmd.CommandText = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location), "schema.sql"))
+            cmd.ExecuteNonQuery()
+        End Using
+        ObviRel.vDBpath = path
+        Return path
+    End Function
+
+    ''' <summary>Runs a query on the database file, for checking what a job wrote.</summary>
+    Public Function Query(path As String, sql As String) As List(Of Object())
+        Dim rows As New List(Of Object())
+        Using con As New SqliteConnection("Data Source=" & path), cmd = con.CreateCommand()
+            con.Open()
+            cmd.CommandText = sql
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    Dim row(r.FieldCount - 1) As Object
+                    r.GetValues(row)
+                    rows.Add(row)
+                End While
+            End Using
+        End Using
+        Return rows
+    End Function
+End Module
