@@ -244,8 +244,15 @@ Namespace ADODB
             Dim m = Regex.Match(sql, "\b(?:FROM|INTO|UPDATE)\s+\[?(\w+)", RegexOptions.IgnoreCase)
             If m.Success Then table = m.Groups(1).Value
             Using cmd = con.NewCommand(sql, values), reader = cmd.ExecuteReader()
+                Dim expr = 1000
                 For i = 0 To reader.FieldCount - 1
-                    Fields.Add(New Field(Me, i, reader.GetName(i)))
+                    ' Jet names a column that is an unnamed expression Expr1000, Expr1001, ...
+                    Dim name = reader.GetName(i)
+                    If Not Regex.IsMatch(name, "^\w+$") Then
+                        name = "Expr" & expr
+                        expr += 1
+                    End If
+                    Fields.Add(New Field(Me, i, name))
                 Next
                 While reader.Read()
                     Dim row(reader.FieldCount - 1) As Object
