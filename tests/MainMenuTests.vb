@@ -1,0 +1,88 @@
+Imports ObviRel
+Imports App = ObviRel.My.MyProject
+
+''' <summary>The main menu's centre list, a new centre, general information and staff.</summary>
+Public Class MainMenuTests
+    Private ReadOnly path As String = NewDatabase()
+
+    Public Sub New()
+        gProvCD = 7 : gprovince = "Gauteng" : gYear = 2015 : gcaptureCD = 1 : g_user = "Administrator" : g_usercode = 1
+        OpenCon()
+        cn.Execute("INSERT INTO tbl_General_Information(NatEMIS,ProvinceCD,Centres_Name) VALUES (700100001,7,'Alpha Centre')")
+        cn.Execute("INSERT INTO tbl_General_Information(NatEMIS,ProvinceCD,Centres_Name) VALUES (700200002,7,'Beta Centre')")
+        cn.Execute("INSERT INTO tbl_General_Information(NatEMIS,ProvinceCD,Centres_Name) VALUES (100300003,1,'Cape Centre')")
+    End Sub
+
+    Private Shared Function ListedEmis(menu As frmSelectSchool) As List(Of String)
+        Dim result As New List(Of String)
+        For row = 1 To menu.gridSchools.MaxRows
+            Dim v As Object = Nothing
+            If menu.gridSchools.GetText(2, row, v) Then result.Add(CStr(v))
+        Next
+        Return result
+    End Function
+
+    <Fact>
+    Public Sub TheCentreListIsSearchedByEmisAndNameAndShowsAll()
+        Run(Sub()
+                Dim menu = App.Forms.frmSelectSchool
+                menu.Show()
+                Assert.Equal({"700100001", "700200002"}, ListedEmis(menu))
+                menu.txtSearch.Text = "7002"
+                Click(menu, "cmdSearch")
+                Assert.Equal({"700200002"}, ListedEmis(menu))
+                menu.optName.Checked = True
+                menu.txtSearch.Text = "Cape"
+                Click(menu, "cmdSearch")
+                Assert.Equal({"100300003"}, ListedEmis(menu))
+                menu.optAll.Checked = True
+                Assert.Equal({"700100001", "700200002"}, ListedEmis(menu))
+                Messages.Clear()
+                menu.optName.Checked = True
+                Click(menu, "cmdSearch")
+                menu.txtSearch.Text = "123"
+                Click(menu, "cmdSearch")
+                menu.optEMIS.Checked = True
+                menu.txtSearch.Text = "abc"
+                Click(menu, "cmdSearch")
+                Assert.Equal({"Please enter the search text", "Please enter a centre name", "Please enter a valid EMIS number"}, Messages)
+                menu.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ANewCentreIsCapturedSavedAndListed()
+        Run(Sub()
+                Dim menu = App.Forms.frmSelectSchool
+                menu.Show()
+                Messages.Clear()
+                Answers.Enqueue("12345")
+                Click(menu, "cmdNew")
+                Assert.StartsWith("The EMIS number that you you entered is incorrect.", Messages.Single())
+                Answers.Enqueue("700300003")
+                Click(menu, "cmdNew")
+                Dim general = App.Forms.frmGeneralInfo1
+                Assert.True(general.Visible)
+                Dim g = general.gridCentre
+                g.SetText(3, 4, "Gamma Centre") : g.SetText(5, 7, "X") : g.SetText(3, 13, "North")
+                g.SetText(3, 28, "Pretoria") : g.SetText(8, 28, "0001") : g.SetText(3, 37, "gamma@example.org")
+                Click(general, "cmdSave")
+                Dim row = Query(path, "SELECT Centres_Name, AccommodationType, Region, Physical_Town, Email FROM tbl_General_Information WHERE NatEMIS = 700300003").Single()
+                Assert.Equal({"Gamma Centre", "2", "North", "Pretoria", "gamma@example.org"}, row.Select(Function(v) CStr(v)))
+                Click(general, "cmdMenu")
+                menu.optAll.Checked = False
+                menu.optAll.Checked = True
+                Assert.Contains("700300003", ListedEmis(menu))
+                App.Forms.frmGeneralInfo1.Show()
+                Assert.Equal("North", CellText(App.Forms.frmGeneralInfo1.gridCentre, 3, 13))
+                App.Forms.frmGeneralInfo1.Dispose()
+                menu.Dispose()
+            End Sub)
+    End Sub
+
+    Private Shared Function CellText(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As String
+        Dim v As Object = Nothing
+        grid.GetText(col, row, v)
+        Return CStr(v)
+    End Function
+End Class
