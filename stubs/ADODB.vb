@@ -180,6 +180,11 @@ Namespace ADODB
                 Owner.SetValue(Index, v)
             End Set
         End Property
+
+        ''' <summary>A field handed on as a value stands for its Value, as COM's default property does.</summary>
+        Public Overrides Function ToString() As String
+            Return Value.ToString()
+        End Function
     End Class
 
     Public Class Fields

@@ -80,6 +80,65 @@ Public Class MainMenuTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub GeneralInformationPageTwoIsSavedAndReadBack()
+        gEmisnumber = 700100001
+        Run(Sub()
+                Dim f = App.Forms.frmGeneralInfo2
+                f.Show()
+                Dim g = f.gridTimes
+                g.SetText(6, 3, "1") : g.SetText(3, 5, "1") : g.SetText(6, 5, "2") : g.SetText(9, 5, "1")
+                g.SetText(9, 7, "5") : g.SetText(9, 8, "6") : g.SetText(9, 9, "2") : g.SetText(4, 14, "150")
+                g.SetText(6, 29, "28.1") : g.SetText(6, 30, "-40")
+                Messages.Clear()
+                Click(f, "cmdSave")
+                Assert.Equal("Latitude value must be between -35 and -22", Messages.Single())
+                Assert.Empty(Query(path, "SELECT * FROM tbl_Duration_Operational"))
+                g.SetText(6, 30, "-25.7")
+                Click(f, "cmdSave")
+                Assert.Equal({5.0, 6.0}, Query(path, "SELECT DaysOperational, HoursOperational FROM tbl_Duration_Operational WHERE NatEMIS = 700100001").Single())
+                Assert.Equal(-25.7, Query(path, "SELECT Latitude FROM tbl_General_Information WHERE NatEMIS = 700100001").Single()(0))
+                f.Dispose()
+                Dim again = App.Forms.frmGeneralInfo2
+                again.Show()
+                Assert.Equal("6", CellText(again.gridTimes, 9, 8))
+                Assert.Equal("150", CellText(again.gridTimes, 4, 14))
+                Assert.Equal("-25.7", CellText(again.gridTimes, 6, 30))
+                again.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StaffIsSavedAndReadBack()
+        gEmisnumber = 700100001
+        Run(Sub()
+                Dim f = App.Forms.frmStaff
+                f.Show()
+                f.gridStaff.SetText(5, 9, "3")
+                f.gridStaff.SetText(4, 16, "12")
+                Click(f, "cmdSave")
+                Assert.Equal(2, Query(path, "SELECT count(*) FROM tbl_StaffCount WHERE NatEMIS = 700100001")(0)(0))
+                Click(f, "cmdMenu")
+                Dim again = App.Forms.frmStaff
+                again.Show()
+                Assert.Equal("3", CellText(again.gridStaff, 5, 9))
+                Assert.Equal("12", CellText(again.gridStaff, 4, 16))
+                again.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PrintListSendsTheCentreListToThePrinter()
+        IO.File.Delete(AxFPSpread.PrinterStandIn.OutputFile)
+        Run(Sub()
+                Dim menu = App.Forms.frmSelectSchool
+                menu.Show()
+                Click(menu, "cmdPrint")
+                menu.Dispose()
+            End Sub)
+        Assert.Contains("700200002" & vbTab & "Beta Centre", IO.File.ReadAllText(AxFPSpread.PrinterStandIn.OutputFile))
+    End Sub
+
     Private Shared Function CellText(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As String
         Dim v As Object = Nothing
         grid.GetText(col, row, v)
