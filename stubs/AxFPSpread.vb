@@ -185,6 +185,9 @@ Namespace AxFPSpread
             End Get
             Set(value As Integer)
                 _maxRows = value
+                For Each key In cells.Keys.Where(Function(p) p.Y > value).ToList()
+                    cells.Remove(key)
+                Next
                 view.RowCount = Math.Max(value, 0)
                 Grow(1, value)
             End Set
@@ -292,7 +295,13 @@ Namespace AxFPSpread
             Return True
         End Function
 
+        ''' <summary>Sets the cell's text; row 0 is the column heading.</summary>
         Public Function SetText(col As Integer, row As Integer, var As Object) As Boolean
+            If row = 0 Then
+                Grow(col, 1)
+                view.Columns(col - 1).HeaderText = If(var Is Nothing, "", var.ToString())
+                Return True
+            End If
             CellAt(col, row, True).Text = If(var Is Nothing OrElse IsDBNull(var), "", var.ToString())
             Changed()
             Return True

@@ -52,17 +52,28 @@ Public Module Ui
             If Not f.Visible OrElse Not f.Modal OrElse handled.Contains(f) Then Continue For
             handled.Add(f)
             If f.GetType().Assembly Is GetType(ObviRel.frmSelectDatabase).Assembly Then
-                ModalActions.Dequeue()(f)
+                Dim action = ModalActions.Dequeue()
+                host.BeginInvoke(Sub() action(f))
             ElseIf f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = If(Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is DialogResult, CType(Answers.Dequeue(), DialogResult), DialogResult.Yes)
             Else
-                Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
-                If box IsNot Nothing AndAlso Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is String Then box.Text = CStr(Answers.Dequeue())
+                Dim box = AllControls(f).FirstOrDefault(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso DirectCast(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
+                If box IsNot Nothing AndAlso Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is String Then
+                    box.Text = CStr(Answers.Dequeue())
+                    If f.AcceptButton IsNot Nothing Then
+                        f.AcceptButton.PerformClick()
+                        Continue For
+                    End If
+                End If
                 f.DialogResult = If(Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is DialogResult, CType(Answers.Dequeue(), DialogResult), DialogResult.OK)
             End If
         Next
     End Sub
+
+    Private Function AllControls(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
 
     ''' <summary>Clicks a button of the form through its own Click handler.</summary>
     Public Sub Click(form As Form, name As String)

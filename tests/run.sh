@@ -5,7 +5,7 @@ cd "$(dirname "$0")/.."
 dotnet build tests/ObviRel.Tests.vbproj -nologo -v q -clp:ErrorsOnly || exit 1
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 log=$(mktemp)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/ObviRel.Tests.dll -parallel none -noappdomain 2>&1 | tee "$log"
+timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/ObviRel.Tests.dll -parallel none -noappdomain 2>&1 | tee "$log"
 code=${PIPESTATUS[0]}
 summary=$(grep -o "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*" "$log" | tail -1)
 if [ -n "$summary" ]; then
