@@ -80,6 +80,22 @@ Public Module Ui
         DirectCast(form.Controls.Find(name, True).Single(), Button).PerformClick()
     End Sub
 
+    ''' <summary>Types the text into a grid cell as a user would: each key goes through the grid's key handling.</summary>
+    Public Sub TypeInto(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer, text As String)
+        Dim view = grid.Controls.OfType(Of DataGridView).Single()
+        grid.SetActiveCell(col, row)
+        view.BeginEdit(True)
+        Dim editor = view.EditingControl
+        editor.Text = ""
+        Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each ch In text
+            Dim args As New KeyPressEventArgs(ch)
+            onKeyPress.Invoke(editor, {args})
+            If Not args.Handled Then editor.Text &= args.KeyChar
+        Next
+        view.EndEdit()
+    End Sub
+
     Public Function Find(Of T As Control)(form As Form, name As String) As T
         Return DirectCast(form.Controls.Find(name, True).Single(), T)
     End Function
