@@ -11,6 +11,9 @@ summary=$(grep -o "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]
 if [ -n "$summary" ]; then
   read -r total errors failed skipped <<<"$(echo "$summary" | tr -dc '0-9 ' | tr -s ' ')"
   echo "$((total - errors - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
+  # Mono's finalizers can crash while the runner shuts down after every test has run, so the
+  # summary decides.
+  [ "$total" -gt 0 ] && [ "$((failed + errors))" -eq 0 ] && code=0 || code=1
 fi
 rm -f "$log"
 exit "$code"
