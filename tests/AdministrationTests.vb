@@ -122,6 +122,30 @@ Public Class AdministrationTests
     End Sub
 
     <Fact>
+    Public Sub EditAfterTheUsersPasswordChangesThePassword()
+        Run(Sub()
+                Dim f = App.Forms.frmUsers
+                f.Show()
+                f.tvUsers.SelectedNode = f.tvUsers.Nodes(0)
+                Messages.Clear()
+                Answers.Enqueue("wrong1")
+                Click(f, "cmdEdit")
+                Assert.Equal("This is not the correct password.", Messages.Single())
+                Answers.Enqueue("admin1")
+                ModalActions.Enqueue(Sub(maintain)
+                                         Find(Of TextBox)(maintain, "txtPassword").Text = "new22"
+                                         Find(Of TextBox)(maintain, "txtConfirm").Text = "new22"
+                                         Click(maintain, "cmdSave")
+                                     End Sub)
+                Click(f, "cmdEdit")
+                Dim stored = CStr(Query(path, "SELECT UserPassword FROM GlobalSec WHERE UserCode = 1").Single()(0))
+                Encode_Decode_Password(stored, 1)
+                Assert.Equal("new22", stored)
+                f.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheAdministratorAndTheLoggedInUserCannotBeDeleted()
         Run(Sub()
                 Dim f = App.Forms.frmUsers

@@ -48,6 +48,7 @@ Public Module Ui
     End Sub
 
     Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        handled.RemoveWhere(Function(x) Not x.Visible)
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible OrElse Not f.Modal OrElse handled.Contains(f) Then Continue For
             handled.Add(f)
