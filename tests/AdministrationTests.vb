@@ -14,11 +14,6 @@ Public Class AdministrationTests
         cn.Execute("INSERT INTO tbl_StaffCount(NatEMIS,CaptureCD,DataYear,Quantity) VALUES (700100001,1,2015,4)")
     End Sub
 
-    Private Shared Function Cell(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As String
-        Dim v As Object = Nothing
-        grid.GetText(col, row, v)
-        Return CStr(v)
-    End Function
 
     <Fact>
     Public Sub CapturedDataIsListedAndACentreIsDeletedAfterTwoWarnings()

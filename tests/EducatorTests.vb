@@ -12,11 +12,6 @@ Public Class EducatorTests
         cn.Execute("INSERT INTO tbl_General_Information(NatEMIS,ProvinceCD,Centres_Name) VALUES (700100001,7,'Alpha Centre')")
     End Sub
 
-    Private Shared Function Cell(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As String
-        Dim v As Object = Nothing
-        grid.GetText(col, row, v)
-        Return CStr(v)
-    End Function
 
     <Fact>
     Public Sub AnEducatorIsAddedByIDSavedAndListed()

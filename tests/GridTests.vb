@@ -4,11 +4,6 @@ Imports AxFPSpread
 ''' <summary>The program's grid routines (modCentralRoutines) on the grid stand-in.</summary>
 Public Class GridTests
 
-    Private Shared Function Cell(grid As AxvaSpread, col As Integer, row As Integer) As Object
-        Dim v As Object = Nothing
-        grid.GetText(col, row, v)
-        Return v
-    End Function
 
     <Fact>
     Public Sub SuppressZeroAndCleanGridClearOnlyTheirCells()

@@ -74,7 +74,7 @@ Public Class MainMenuTests
                 menu.optAll.Checked = True
                 Assert.Contains("700300003", ListedEmis(menu))
                 App.Forms.frmGeneralInfo1.Show()
-                Assert.Equal("North", CellText(App.Forms.frmGeneralInfo1.gridCentre, 3, 13))
+                Assert.Equal("North", Cell(App.Forms.frmGeneralInfo1.gridCentre, 3, 13))
                 App.Forms.frmGeneralInfo1.Dispose()
                 menu.Dispose()
             End Sub)
@@ -101,9 +101,9 @@ Public Class MainMenuTests
                 f.Dispose()
                 Dim again = App.Forms.frmGeneralInfo2
                 again.Show()
-                Assert.Equal("6", CellText(again.gridTimes, 9, 8))
-                Assert.Equal("150", CellText(again.gridTimes, 4, 14))
-                Assert.Equal("-25.7", CellText(again.gridTimes, 6, 30))
+                Assert.Equal("6", Cell(again.gridTimes, 9, 8))
+                Assert.Equal("150", Cell(again.gridTimes, 4, 14))
+                Assert.Equal("-25.7", Cell(again.gridTimes, 6, 30))
                 again.Dispose()
             End Sub)
     End Sub
@@ -121,8 +121,8 @@ Public Class MainMenuTests
                 Click(f, "cmdMenu")
                 Dim again = App.Forms.frmStaff
                 again.Show()
-                Assert.Equal("3", CellText(again.gridStaff, 5, 9))
-                Assert.Equal("12", CellText(again.gridStaff, 4, 16))
+                Assert.Equal("3", Cell(again.gridStaff, 5, 9))
+                Assert.Equal("12", Cell(again.gridStaff, 4, 16))
                 again.Dispose()
             End Sub)
     End Sub
@@ -139,9 +139,4 @@ Public Class MainMenuTests
         Assert.Contains("700200002" & vbTab & "Beta Centre", IO.File.ReadAllText(AxFPSpread.PrinterStandIn.OutputFile))
     End Sub
 
-    Private Shared Function CellText(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As String
-        Dim v As Object = Nothing
-        grid.GetText(col, row, v)
-        Return CStr(v)
-    End Function
 End Class

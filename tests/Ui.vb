@@ -97,6 +97,13 @@ Public Module Ui
         view.EndEdit()
     End Sub
 
+    ''' <summary>A grid cell's text, or Nothing for an empty cell.</summary>
+    Public Function Cell(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As String
+        Dim v As Object = Nothing
+        grid.GetText(col, row, v)
+        Return CStr(v)
+    End Function
+
     Public Function Find(Of T As Control)(form As Form, name As String) As T
         Return DirectCast(form.Controls.Find(name, True).Single(), T)
     End Function
