@@ -59,4 +59,93 @@ Public Class SatelliteTests
                 again.Dispose()
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ASatelliteIsEditedDeletedAfterConfirmationAndTheListPrints()
+        cn.Execute("INSERT INTO tbl_Satellite_Information(MainCentreNumber,Satellite_Name) VALUES (700100001,'Hillside')")
+        IO.File.Delete(AxFPSpread.PrinterStandIn.OutputFile)
+        Run(Sub()
+                Dim list = App.Forms.frmSelectSatellite
+                list.Show()
+                Click(list, "cmdPrint")
+                Assert.Contains(vbTab & "Hillside", IO.File.ReadAllText(AxFPSpread.PrinterStandIn.OutputFile))
+                list.gridSatellite.SetActiveCell(1, 1)
+                Click(list, "cmdEdit")
+                Assert.Equal("Hillside", Cell(App.Forms.frmSatelliteInfo1.gridCentre, 4, 5))
+                App.Forms.frmSatelliteInfo1.Dispose()
+                Messages.Clear()
+                Answers.Enqueue(DialogResult.No)
+                Click(list, "cmdDelete")
+                Assert.StartsWith("This action will remove Hillside", Messages.Single())
+                Assert.Single(Query(path, "SELECT * FROM tbl_Satellite_Information"))
+                Click(list, "cmdDelete")
+                Assert.Empty(Query(path, "SELECT * FROM tbl_Satellite_Information"))
+                Assert.Null(Cell(list.gridSatellite, 2, 1))
+                list.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SatelliteTimesAreCheckedSavedReadBackAndNextOpensTheAnnexure()
+        cn.Execute("INSERT INTO tbl_Satellite_Information(MainCentreNumber,Satellite_Name) VALUES (700100001,'Hillside')")
+        Run(Sub()
+                Dim f = App.Forms.frmSatelliteInfo2
+                f.SatelliteNumber = 1
+                f.Show()
+                Dim g = f.gridTimes
+                For Each c In {"6,3,1", "3,5,8", "6,5,2", "9,5,1", "7,7,5", "7,8,6", "7,9,1", "5,12,40", "5,13,-26"}
+                    Dim p = c.Split(","c)
+                    g.SetText(CInt(p(0)), CInt(p(1)), p(2))
+                Next
+                Messages.Clear()
+                Click(f, "cmdSave")
+                Assert.Equal("Longitude value must be between 16 and 33", Messages.Single())
+                g.SetText(5, 12, "28")
+                Click(f, "cmdSave")
+                Assert.Equal({28.0, -26.0, 1.0}, Query(path, "SELECT Longitude, Latitude, AdminComputer FROM tbl_Satellite_Information").Single().Cast(Of Double)())
+                Assert.Equal({8S, 2S, 1S}, Query(path, "SELECT Answer FROM tbl_Satellite_Time ORDER BY TimeOperationalCD").Select(Function(r) r(0)))
+                f.Dispose()
+                Dim again = App.Forms.frmSatelliteInfo2
+                again.SatelliteNumber = 1
+                again.Show()
+                Assert.Equal({"8", "5", "28"}, {Cell(again.gridTimes, 3, 5), Cell(again.gridTimes, 7, 7), Cell(again.gridTimes, 5, 12)})
+                Click(again, "btnNext")
+                Assert.True(App.Forms.frmAnnexure.Visible)
+                App.Forms.frmAnnexure.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnnexurePagesTwoToFourSaveReadBackGoBackAndPrintWithTheirHeader()
+        g_CentreName = "Alpha Centre"
+        IO.File.Delete(AxFPSpread.PrinterStandIn.OutputFile)
+        Run(Sub()
+                Dim first = App.Forms.frmAnnexure
+                first.Show()
+                Click(first, "cmdNext")
+                Dim page2 = App.Forms.frmAnnexure2
+                Assert.True(page2.Visible)
+                TypeInto(page2.grid, 2, 4, "5")
+                Click(page2, "cmdSave")
+                Click(page2, "cmdNext")
+                Dim page3 = App.Forms.frmAnnexure3
+                TypeInto(page3.grid, 5, 4, "6")
+                Click(page3, "cmdSave")
+                Click(page3, "cmdNext")
+                Dim page4 = App.Forms.frmAnnexure4
+                TypeInto(page4.grid, 2, 4, "2")
+                Click(page4, "cmdSave")
+                Assert.Equal({61S, 151S, 181S}, Query(path, "SELECT CountryCD FROM tbl_AnnexureA ORDER BY CountryCD").Select(Function(r) r(0)))
+                Assert.Equal("13", Cell(page4.grid, 5, 7))
+                Click(page4, "cmdPrintPage")
+                Click(page4, "cmdPrevious")
+                Assert.Equal("6", Cell(App.Forms.frmAnnexure3.grid, 5, 4))
+                Click(App.Forms.frmAnnexure3, "cmdPrevious")
+                Assert.Equal("5", Cell(App.Forms.frmAnnexure2.grid, 2, 4))
+                Click(App.Forms.frmAnnexure2, "cmdPrevious")
+                Assert.True(App.Forms.frmAnnexure.Visible)
+                App.Forms.frmAnnexure.Dispose()
+            End Sub)
+        Assert.Contains("== TVET College Alpha Centre: 700100001", IO.File.ReadAllText(AxFPSpread.PrinterStandIn.OutputFile))
+    End Sub
 End Class
