@@ -85,7 +85,7 @@ Public Class frmEducatorData
             ' Close runs FormClosed and CloseCon before the next page is shown. The next form gets
             ' only the educator ID from here.
             Call Me.Close()
-            .ShowDialog()
+            .Show()
         End With
 
     End Sub
@@ -163,7 +163,7 @@ Public Class frmEducatorData
             gridgeneral.GetText(5, 9, country)
             ' Code 2 needs a country. The same cell, column 5 row 9, is stored as
             ' citizenshipcountry.
-            If citizenshipCD.ToString = "2" And (country Is Nothing Or country.ToString.Trim = "") Then
+            If citizenshipCD.ToString = "2" And (country Is Nothing OrElse country.ToString.Trim = "") Then
                 UserMessage("You must enter a Country in 4.10")
                 Exit Sub
             End If
@@ -355,7 +355,7 @@ Public Class frmEducatorData
             '3.6 
             Dim citizenshipCountry As Object = Nothing
             gridgeneral.GetText(5, 9, citizenshipCountry)
-            rs.Fields("citizenshipcountry").Value = safesql(citizenshipCountry.ToString)
+            rs.Fields("citizenshipcountry").Value = safesql(Convert.ToString(citizenshipCountry))
 
 
             '3.7 1

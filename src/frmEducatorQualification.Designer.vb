@@ -123,6 +123,10 @@ Partial Class frmEducatorQualification
         Me.gridQual.Location = New System.Drawing.Point(6, 19)
         Me.gridQual.Name = "gridQual"
         Me.gridQual.OcxState = CType(resources.GetObject("gridQual.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: each tick row's qualification code in column 1; row 10 is a heading.
+        For r As Integer = 5 To 18
+            If r <> 10 Then Me.gridQual.SetText(1, r, r + If(r < 10, 25, 24))
+        Next
         Me.gridQual.Size = New System.Drawing.Size(590, 290)
         Me.gridQual.TabIndex = 0
         '

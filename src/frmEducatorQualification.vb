@@ -68,7 +68,7 @@ Public Class frmEducatorQualification
                 ' The id is passed on before this form is disposed.
                 .EducatorId = Vedid
                 Me.Dispose()
-                .ShowDialog()
+                .Show()
             End With
         End If
     End Sub

@@ -124,6 +124,10 @@ Me.GroupBox2.TabStop = False
 Me.gridQual.Location = New System.Drawing.Point(6, 19)
 Me.gridQual.Name = "gridQual"
 Me.gridQual.OcxState = CType(resources.GetObject("gridQual.OcxState"), System.Windows.Forms.AxHost.State)
+'The layout that the grid's OcxState held: each tick row's qualification code in column 1; rows 9, 23 and 28 are headings.
+For r As Integer = 7 To 38
+    If r <> 9 AndAlso r <> 23 AndAlso r <> 28 Then Me.gridQual.SetText(1, r, r - If(r < 9, 6, If(r < 23, 7, If(r < 28, 8, 9))))
+Next
 Me.gridQual.Size = New System.Drawing.Size(628, 592)
 Me.gridQual.TabIndex = 0
 '

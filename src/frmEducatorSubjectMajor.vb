@@ -41,7 +41,7 @@ Public Class frmEducatorSubjectMajor
             Dim objFrm As frmEducatorQualification = frmEducatorQualification
             objFrm.EducatorId = Vedid
             Me.Dispose()
-            objFrm.ShowDialog()
+            objFrm.Show()
             objFrm = Nothing
 
         End If

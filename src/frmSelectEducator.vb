@@ -102,7 +102,7 @@ Public Class frmSelectEducator
                 With frmEducatorSubjectMajor
                     .EducatorId = CStr(vIDNumber)
                     .EmisNumber = gEmisnumber
-                    .ShowDialog()
+                    .Show()
                 End With
             Else
                 value = "Please select an Educator to continue"
@@ -129,7 +129,7 @@ Public Class frmSelectEducator
                 With frmEducatorQualification
                     .EducatorId = CStr(vIDNumber)
                     .EmisNumber = gEmisnumber
-                    .ShowDialog()
+                    .Show()
                 End With
             Else
                 value = "Please select an Educator to continue"

@@ -1,7 +1,8 @@
 ' Stand-in for the FarPoint Spread ActiveX grid (AxFPSpread.AxvaSpread and FPSpread), which needs
 ' COM and can't be had here. A Windows Forms control over a DataGridView, holding only the
 ' members that the program calls. Cells are addressed by column and row from 1. The design-time
-' layout (OcxState) is not to be had: Nothing is accepted and the grid shows the cells the code fills.
+' layout (OcxState) is not to be had: Nothing is accepted and the grid shows the cells the code fills;
+' the few layout facts that a job needs (check-box cells, code columns) are set in the forms' designers.
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -10,6 +11,11 @@ Namespace FPSpread
         TypeHAlignLeft = 0
         TypeHAlignRight = 1
         TypeHAlignCenter = 2
+    End Enum
+
+    Public Enum CellTypeConstants
+        CellTypeEdit = 1
+        CellTypeCheckBox = 10
     End Enum
 End Namespace
 
@@ -84,6 +90,7 @@ Namespace AxFPSpread
             Public Text As String = ""
             Public BackColor As Color = Color.White
             Public Locked As Boolean
+            Public CheckBox As Boolean
             Public Align As FPSpread.TypeHAlignConstants = FPSpread.TypeHAlignConstants.TypeHAlignLeft
         End Class
 
@@ -249,6 +256,18 @@ Namespace AxFPSpread
             End Set
         End Property
 
+        ''' <summary>A check-box cell reads 0 until it is ticked, shows a Boolean as 1 or 0 and toggles on a double click.</summary>
+        Public Property CellType As FPSpread.CellTypeConstants
+            Get
+                Return If(If(CellAt(Col, Row, False)?.CheckBox, False), FPSpread.CellTypeConstants.CellTypeCheckBox, FPSpread.CellTypeConstants.CellTypeEdit)
+            End Get
+            Set(value As FPSpread.CellTypeConstants)
+                For Each c In Targets()
+                    c.CheckBox = value = FPSpread.CellTypeConstants.CellTypeCheckBox
+                Next
+            End Set
+        End Property
+
         Public Property RowHidden As Boolean
             Get
                 Return hidden.Contains(Row)
@@ -286,7 +305,8 @@ Namespace AxFPSpread
 
         ''' <summary>Gives the cell's text, or Nothing for an empty cell; True when the cell holds text.</summary>
         Public Function GetText(col As Integer, row As Integer, ByRef var As Object) As Boolean
-            Dim t = CellAt(col, row, False)?.Text
+            Dim c = CellAt(col, row, False)
+            Dim t = If(c IsNot Nothing AndAlso c.CheckBox AndAlso c.Text = "", "0", c?.Text)
             If String.IsNullOrEmpty(t) Then
                 var = Nothing
                 Return False
@@ -302,7 +322,8 @@ Namespace AxFPSpread
                 view.Columns(col - 1).HeaderText = If(var Is Nothing, "", var.ToString())
                 Return True
             End If
-            CellAt(col, row, True).Text = If(var Is Nothing OrElse IsDBNull(var), "", var.ToString())
+            Dim c = CellAt(col, row, True)
+            c.Text = If(var Is Nothing OrElse IsDBNull(var), "", If(c.CheckBox AndAlso TypeOf var Is Boolean, If(CBool(var), "1", "0"), var.ToString()))
             Changed()
             Return True
         End Function
@@ -397,7 +418,7 @@ Namespace AxFPSpread
         Private Sub ToggleButton(sender As Object, e As DataGridViewCellEventArgs)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim c = CellAt(e.ColumnIndex + 1, e.RowIndex + 1, False)
-            If c Is Nothing OrElse (c.Text <> "0" AndAlso c.Text <> "1") Then Return
+            If c Is Nothing OrElse (c.Text <> "0" AndAlso c.Text <> "1" AndAlso Not c.CheckBox) Then Return
             view.CancelEdit()
             view.EndEdit()
             c.Text = If(c.Text = "1", "0", "1")

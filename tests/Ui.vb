@@ -97,6 +97,13 @@ Public Module Ui
         view.EndEdit()
     End Sub
 
+    ''' <summary>Double-clicks a grid cell as a user ticks a check box.</summary>
+    Public Sub Tick(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer)
+        Dim view = grid.Controls.OfType(Of DataGridView).Single()
+        grid.SetActiveCell(col, row)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view, {New DataGridViewCellEventArgs(col - 1, row - 1)})
+    End Sub
+
     ''' <summary>A grid cell's text, or Nothing for an empty cell.</summary>
     Public Function Cell(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As String
         Dim v As Object = Nothing
