@@ -127,7 +127,7 @@ Namespace AxFPSpread
             view.SelectionMode = DataGridViewSelectionMode.CellSelect
             view.MultiSelect = False
             Controls.Add(view)
-            AddHandler view.CellValueNeeded, Sub(s, e) e.Value = CellAt(e.ColumnIndex + 1, e.RowIndex + 1, False)?.Text
+            AddHandler view.CellValueNeeded, Sub(s, e) e.Value = TextOf(CellAt(e.ColumnIndex + 1, e.RowIndex + 1, False))
             AddHandler view.CellValuePushed, Sub(s, e) CellAt(e.ColumnIndex + 1, e.RowIndex + 1, True).Text = If(e.Value Is Nothing, "", e.Value.ToString())
             AddHandler view.CellFormatting, AddressOf FormatCell
             AddHandler view.CellBeginEdit, Sub(s, e) e.Cancel = If(CellAt(e.ColumnIndex + 1, e.RowIndex + 1, False)?.Locked, False)
@@ -303,10 +303,14 @@ Namespace AxFPSpread
             If view.Rows(row - 1).Visible Then view.CurrentCell = view(col - 1, row - 1)
         End Sub
 
+        ''' <summary>A cell's text; an unticked check box reads 0.</summary>
+        Private Shared Function TextOf(c As Cell) As String
+            Return If(c IsNot Nothing AndAlso c.CheckBox AndAlso c.Text = "", "0", c?.Text)
+        End Function
+
         ''' <summary>Gives the cell's text, or Nothing for an empty cell; True when the cell holds text.</summary>
         Public Function GetText(col As Integer, row As Integer, ByRef var As Object) As Boolean
-            Dim c = CellAt(col, row, False)
-            Dim t = If(c IsNot Nothing AndAlso c.CheckBox AndAlso c.Text = "", "0", c?.Text)
+            Dim t = TextOf(CellAt(col, row, False))
             If String.IsNullOrEmpty(t) Then
                 var = Nothing
                 Return False
