@@ -147,6 +147,10 @@ Partial Class frmLearnerInfo2_1
         Me.gridRace.Location = New System.Drawing.Point(7, 19)
         Me.gridRace.Name = "gridRace"
         Me.gridRace.OcxState = CType(resources.GetObject("gridRace.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: row 16 totals rows 6 to 15 of each level column.
+        For c As Integer = 3 To 10
+            Me.gridRace.Col = c : Me.gridRace.Row = 16 : Me.gridRace.Formula = "SUM(" & ChrW(64 + c) & "6:" & ChrW(64 + c) & "15)" : Me.gridRace.Lock = True
+        Next
         Me.gridRace.Size = New System.Drawing.Size(705, 315)
         Me.gridRace.TabIndex = 0
         '

@@ -145,6 +145,10 @@ Partial Public Class frmLearnerInfo6
         Me.gridHomeLang.Location = New System.Drawing.Point(7, 20)
         Me.gridHomeLang.Name = "gridHomeLang"
         Me.gridHomeLang.OcxState = CType(resources.GetObject("gridHomeLang.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: row 19 totals the home languages, rows 6 to 18, of each level column.
+        For c As Integer = 2 To 9
+            Me.gridHomeLang.Col = c : Me.gridHomeLang.Row = 19 : Me.gridHomeLang.Formula = "SUM(" & ChrW(64 + c) & "6:" & ChrW(64 + c) & "18)" : Me.gridHomeLang.Lock = True
+        Next
         Me.gridHomeLang.Size = New System.Drawing.Size(672, 611)
         Me.gridHomeLang.TabIndex = 0
         '

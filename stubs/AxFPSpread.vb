@@ -91,6 +91,7 @@ Namespace AxFPSpread
             Public BackColor As Color = Color.White
             Public Locked As Boolean
             Public CheckBox As Boolean
+            Public Formula As String = ""
             Public Align As FPSpread.TypeHAlignConstants = FPSpread.TypeHAlignConstants.TypeHAlignLeft
         End Class
 
@@ -268,6 +269,19 @@ Namespace AxFPSpread
             End Set
         End Property
 
+        ''' <summary>A cell with a formula shows and gives its result, such as SUM(C6:C15).</summary>
+        Public Property Formula As String
+            Get
+                Return If(CellAt(Col, Row, False)?.Formula, "")
+            End Get
+            Set(value As String)
+                For Each c In Targets()
+                    c.Formula = If(value, "")
+                Next
+                Changed()
+            End Set
+        End Property
+
         Public Property RowHidden As Boolean
             Get
                 Return hidden.Contains(Row)
@@ -303,9 +317,23 @@ Namespace AxFPSpread
             If view.Rows(row - 1).Visible Then view.CurrentCell = view(col - 1, row - 1)
         End Sub
 
-        ''' <summary>A cell's text; an unticked check box reads 0.</summary>
-        Private Shared Function TextOf(c As Cell) As String
+        ''' <summary>A cell's text; an unticked check box reads 0 and a formula cell its sum.</summary>
+        Private Function TextOf(c As Cell) As String
+            If c IsNot Nothing AndAlso c.Formula <> "" Then Return Sum(c.Formula).ToString()
             Return If(c IsNot Nothing AndAlso c.CheckBox AndAlso c.Text = "", "0", c?.Text)
+        End Function
+
+        ''' <summary>Works out a formula of the form SUM(C6:C15): the numbers in that block of cells.</summary>
+        Private Function Sum(formula As String) As Double
+            Dim m = System.Text.RegularExpressions.Regex.Match(formula.ToUpperInvariant(), "^SUM\(([A-Z])(\d+):([A-Z])(\d+)\)$")
+            If Not m.Success Then Return 0
+            Dim total As Double = 0, x As Double
+            For c = AscW(m.Groups(1).Value) - 64 To AscW(m.Groups(3).Value) - 64
+                For r = CInt(m.Groups(2).Value) To CInt(m.Groups(4).Value)
+                    If Double.TryParse(CellAt(c, r, False)?.Text, x) Then total += x
+                Next
+            Next
+            Return total
         End Function
 
         ''' <summary>Gives the cell's text, or Nothing for an empty cell; True when the cell holds text.</summary>
@@ -415,6 +443,7 @@ Namespace AxFPSpread
         Private Sub EditorTextChanged(sender As Object, e As EventArgs)
             If view.CurrentCell Is Nothing OrElse Not view.IsCurrentCellInEditMode Then Return
             CellAt(ActiveCol, ActiveRow, True).Text = DirectCast(sender, Control).Text
+            Changed()
             RaiseEvent EditChange(Me, New _DSpreadEvents_EditChangeEvent(ActiveCol, ActiveRow))
         End Sub
 

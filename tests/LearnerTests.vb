@@ -43,18 +43,18 @@ Public Class LearnerTests
         Run(Sub()
                 Dim f = App.Forms.frmLearnerInfo2_1
                 f.Show()
-                f.gridRace.SetText(3, 6, "4") : f.gridRace.SetText(3, 7, "2") : f.gridRace.SetText(3, 16, "6")
+                f.gridRace.SetText(3, 6, "4") : f.gridRace.SetText(3, 7, "2")
                 Messages.Clear()
                 Click(f, "cmdSave")
                 Assert.Equal("THE TOTALS FOR TABLE 3.1 MUST EQUAL THE GRAND TOTAL OF TABLE 2.3", Messages.Single())
                 Assert.Empty(Query(path, "SELECT * FROM tbl_Learner_Race"))
-                f.gridRace.SetText(3, 6, "3") : f.gridRace.SetText(3, 16, "5")
+                f.gridRace.SetText(3, 6, "3")
                 Click(f, "cmdSave")
                 Assert.Equal(5L, Query(path, "SELECT sum(Quantity) FROM tbl_Learner_Race")(0)(0))
                 f.Dispose()
                 Dim again = App.Forms.frmLearnerInfo2_1
                 again.Show()
-                Assert.Equal("3", Cell(again.gridRace, 3, 6))
+                Assert.Equal({"3", "5"}, {Cell(again.gridRace, 3, 6), Cell(again.gridRace, 3, 16)})
                 again.Dispose()
             End Sub)
     End Sub
@@ -135,7 +135,7 @@ Public Class LearnerTests
     <Fact>
     Public Sub LanguagesAreSavedOnlyWhenHomeLanguagesMatchTable23()
         Enrol()
-        SaveAndReadBack("cmdLanguage", Function() App.Forms.frmLearnerInfo6, "gridHomeLang", {"2,6,4", "2,7,1", "2,19,5", "2,24,5"},
+        SaveAndReadBack("cmdLanguage", Function() App.Forms.frmLearnerInfo6, "gridHomeLang", {"2,6,4", "2,7,1", "2,24,5"},
                         "SELECT * FROM tbl_Learner_Language WHERE Quantity > 0", 3,
                         "THE TOTALS FOR TABLE 3.4 MUST EQUAL THE TOTAL OF GRAND TABLE 2.3")
     End Sub
