@@ -14,7 +14,7 @@ Public Class EducatorTests
 
 
     <Fact>
-    Public Sub AnEducatorIsAddedByIDSavedAndListed()
+    Public Sub AnEducatorIsAddedByIDSavedListedAndAKnownIDOpensForEditing()
         Run(Sub()
                 Dim list = App.Forms.frmSelectEducator
                 list.Show()
@@ -42,6 +42,10 @@ Public Class EducatorTests
                 Dim again = App.Forms.frmSelectEducator
                 again.Show()
                 Assert.Contains("8001015009087", Enumerable.Range(1, 5).Select(Function(r) Cell(again.gridEducator, 2, r)))
+                Answers.Enqueue("8001015009087")
+                Click(again, "cmdAddNew")
+                Assert.Equal("Dlamini", Cell(App.Forms.frmEducatorData.gridgeneral, 8, 4))
+                App.Forms.frmEducatorData.Dispose()
                 again.Dispose()
             End Sub)
     End Sub

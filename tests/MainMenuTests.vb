@@ -139,4 +139,21 @@ Public Class MainMenuTests
         Assert.Contains("700200002" & vbTab & "Beta Centre", IO.File.ReadAllText(AxFPSpread.PrinterStandIn.OutputFile))
     End Sub
 
+    <Fact>
+    Public Sub AnnexureAOpensForTheCentreClickedInTheList()
+        Run(Sub()
+                Dim menu = App.Forms.frmSelectSchool
+                menu.Show()
+                Dim row = ListedEmis(menu).IndexOf("700200002") + 1
+                ClickCell(menu.gridSchools, 2, row)
+                Click(menu, "btnAnnexure")
+                Dim f = App.Forms.frmAnnexure
+                Assert.True(f.Visible)
+                TypeInto(f.grid, 2, 5, "7")
+                Click(f, "cmdSave")
+                Assert.Equal(700200002.0, Query(path, "SELECT NatEMIS FROM tbl_AnnexureA").Single()(0))
+                f.Dispose()
+                menu.Dispose()
+            End Sub)
+    End Sub
 End Class

@@ -99,9 +99,14 @@ Public Module Ui
 
     ''' <summary>Double-clicks a grid cell as a user ticks a check box.</summary>
     Public Sub Tick(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer)
+        ClickCell(grid, col, row, "OnCellDoubleClick")
+    End Sub
+
+    ''' <summary>Clicks a grid cell as a user does.</summary>
+    Public Sub ClickCell(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer, Optional handler As String = "OnCellClick")
         Dim view = grid.Controls.OfType(Of DataGridView).Single()
         grid.SetActiveCell(col, row)
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view, {New DataGridViewCellEventArgs(col - 1, row - 1)})
+        GetType(DataGridView).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view, {New DataGridViewCellEventArgs(col - 1, row - 1)})
     End Sub
 
     ''' <summary>A grid cell's text, or Nothing for an empty cell.</summary>
