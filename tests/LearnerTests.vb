@@ -14,7 +14,7 @@ Public Class LearnerTests
 
 
     <Fact>
-    Public Sub TheLearnerMenuOpensTable23WhichIsSavedAndReadBack()
+    Public Sub TheLearnerMenuOpensTable23WhichIsSavedWhenItsSubtotalsMatchAndReadBack()
         Run(Sub()
                 Dim menu = App.Forms.frmLearnerMenu
                 menu.Show()
@@ -23,8 +23,13 @@ Public Class LearnerTests
                 Assert.True(f.Visible)
                 f.gridEnrolment.SetText(3, 10, "3")
                 f.gridEnrolment.SetText(3, 11, "2")
-                f.gridEnrolment.SetText(3, 16, "3")
+                f.gridEnrolment.SetText(3, 16, "2")
                 f.gridEnrolment.SetText(3, 17, "2")
+                Messages.Clear()
+                Click(f, "cmdSave")
+                Assert.Equal("The SubTotal for male in table 2.4.1 + 2.4.2 must equal the male total in table 2.3.1", Messages.Single())
+                Assert.Empty(Query(path, "SELECT * FROM tbl_Learner_Enrolled"))
+                f.gridEnrolment.SetText(3, 16, "3")
                 Click(f, "cmdSave")
                 Assert.Equal({3L, 2L}, Query(path, "SELECT Quantity FROM tbl_Learner_Enrolled WHERE LevelCD = 1 ORDER BY GenderCD").Select(Function(r) r(0)))
                 f.Dispose()
