@@ -2,7 +2,7 @@
 ' COM and can't be had here. A Windows Forms control over a DataGridView, holding only the
 ' members that the program calls. Cells are addressed by column and row from 1. The design-time
 ' layout (OcxState) is not to be had: Nothing is accepted and the grid shows the cells the code fills;
-' the few layout facts that a job needs (check-box cells, code columns) are set in the forms' designers.
+' the few layout facts that a job needs (check-box cells, code columns, total rows) are set in the forms' designers.
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -258,10 +258,7 @@ Namespace AxFPSpread
         End Property
 
         ''' <summary>A check-box cell reads 0 until it is ticked, shows a Boolean as 1 or 0 and toggles on a double click.</summary>
-        Public Property CellType As FPSpread.CellTypeConstants
-            Get
-                Return If(If(CellAt(Col, Row, False)?.CheckBox, False), FPSpread.CellTypeConstants.CellTypeCheckBox, FPSpread.CellTypeConstants.CellTypeEdit)
-            End Get
+        Public WriteOnly Property CellType As FPSpread.CellTypeConstants
             Set(value As FPSpread.CellTypeConstants)
                 For Each c In Targets()
                     c.CheckBox = value = FPSpread.CellTypeConstants.CellTypeCheckBox
@@ -270,10 +267,7 @@ Namespace AxFPSpread
         End Property
 
         ''' <summary>A cell with a formula shows and gives its result, such as SUM(C6:C15).</summary>
-        Public Property Formula As String
-            Get
-                Return If(CellAt(Col, Row, False)?.Formula, "")
-            End Get
+        Public WriteOnly Property Formula As String
             Set(value As String)
                 For Each c In Targets()
                     c.Formula = If(value, "")
@@ -375,7 +369,7 @@ Namespace AxFPSpread
             For r = 1 To cells.Keys.Max(Function(p) p.Y)
                 If hidden.Contains(r) Then Continue For
                 Dim rr = r
-                result.Add(String.Join(vbTab, Enumerable.Range(1, lastCol).Select(Function(c) If(CellAt(c, rr, False)?.Text, ""))))
+                result.Add(String.Join(vbTab, Enumerable.Range(1, lastCol).Select(Function(c) If(TextOf(CellAt(c, rr, False)), ""))))
             Next
             Return result
         End Function

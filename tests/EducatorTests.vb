@@ -6,10 +6,7 @@ Public Class EducatorTests
     Private ReadOnly path As String = NewDatabase()
 
     Public Sub New()
-        gProvCD = 7 : gYear = 2015 : gcaptureCD = 1 : g_user = "Administrator" : g_usercode = 1
-        gEmisnumber = 700100001
-        OpenCon()
-        cn.Execute("INSERT INTO tbl_General_Information(NatEMIS,ProvinceCD,Centres_Name) VALUES (700100001,7,'Alpha Centre')")
+        CaptureAlphaCentre()
     End Sub
 
 

@@ -6,10 +6,7 @@ Public Class LearnerTests
     Private ReadOnly path As String = NewDatabase()
 
     Public Sub New()
-        gProvCD = 7 : gYear = 2015 : gcaptureCD = 1 : g_user = "Administrator" : g_usercode = 1
-        gEmisnumber = 700100001
-        OpenCon()
-        cn.Execute("INSERT INTO tbl_General_Information(NatEMIS,ProvinceCD,Centres_Name) VALUES (700100001,7,'Alpha Centre')")
+        CaptureAlphaCentre()
     End Sub
 
 
@@ -42,9 +39,7 @@ Public Class LearnerTests
 
     <Fact>
     Public Sub RaceIsSavedOnlyWhenItsTotalsMatchTable23()
-        For Each row In {"1,1,3", "1,2,2"}
-            cn.Execute("INSERT INTO tbl_Learner_Enrolled(NatEMIS,ProvinceCD,CaptureCD,DataYear,LevelCD,GenderCD,Quantity) VALUES (700100001,7,1,2015," & row & ")")
-        Next
+        Enrol()
         Run(Sub()
                 Dim f = App.Forms.frmLearnerInfo2_1
                 f.Show()

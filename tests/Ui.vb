@@ -120,6 +120,14 @@ Public Module Ui
         Return DirectCast(form.Controls.Find(name, True).Single(), T)
     End Function
 
+    ''' <summary>Opens the database as the Administrator capturing 2015 in province 7, with Alpha Centre (700100001) picked.</summary>
+    Public Sub CaptureAlphaCentre()
+        ObviRel.gProvCD = 7 : ObviRel.gYear = 2015 : ObviRel.gcaptureCD = 1 : ObviRel.g_user = "Administrator" : ObviRel.g_usercode = 1
+        ObviRel.gEmisnumber = 700100001
+        ObviRel.OpenCon()
+        ObviRel.cn.Execute("INSERT INTO tbl_General_Information(NatEMIS,ProvinceCD,Centres_Name) VALUES (700100001,7,'Alpha Centre')")
+    End Sub
+
     ''' <summary>Makes a survey database file from the program's schema and points the program at it.</summary>
     Public Function NewDatabase() As String
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "survey-" & Guid.NewGuid().ToString("N") & ".mdb")
