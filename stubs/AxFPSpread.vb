@@ -1,8 +1,9 @@
 ' Stand-in for the FarPoint Spread ActiveX grid (AxFPSpread.AxvaSpread and FPSpread), which needs
 ' COM and can't be had here. A Windows Forms control over a DataGridView, holding only the
 ' members that the program calls. Cells are addressed by column and row from 1. The design-time
-' layout (OcxState) is not to be had: Nothing is accepted and the grid shows the cells the code fills;
-' the few layout facts that a job needs (check-box cells, code columns, total rows) are set in the forms' designers.
+' layout (OcxState) is not to be had: Nothing is accepted, and each form's designer sets what it held
+' that a job needs: the grid's size (MaxCols, MaxRows), its headings (row 0 and column 0), check-box
+' cells, code columns and total rows.
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -97,6 +98,7 @@ Namespace AxFPSpread
 
         Private ReadOnly cells As New Dictionary(Of Point, Cell)
         Private ReadOnly hidden As New HashSet(Of Integer)
+        Private ReadOnly rowHeadings As New Dictionary(Of Integer, String)
         Private ReadOnly view As New DataGridView
         Private _maxRows As Integer
 
@@ -125,6 +127,7 @@ Namespace AxFPSpread
             view.AllowUserToDeleteRows = False
             view.AllowUserToResizeRows = False
             view.RowHeadersWidth = 40
+            view.RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders
             view.SelectionMode = DataGridViewSelectionMode.CellSelect
             view.MultiSelect = False
             Controls.Add(view)
@@ -166,7 +169,7 @@ Namespace AxFPSpread
             End While
             If view.RowCount < r Then view.RowCount = r
             For i = 0 To view.RowCount - 1
-                view.Rows(i).HeaderCell.Value = (i + 1).ToString()
+                view.Rows(i).HeaderCell.Value = If(rowHeadings.ContainsKey(i + 1), rowHeadings(i + 1), (i + 1).ToString())
             Next
         End Sub
 
@@ -198,6 +201,19 @@ Namespace AxFPSpread
                 Next
                 view.RowCount = Math.Max(value, 0)
                 Grow(1, value)
+            End Set
+        End Property
+
+        Public Property MaxCols As Integer
+            Get
+                Return view.ColumnCount
+            End Get
+            Set(value As Integer)
+                For Each key In cells.Keys.Where(Function(p) p.X > value).ToList()
+                    cells.Remove(key)
+                Next
+                If view.ColumnCount > value Then view.ColumnCount = Math.Max(value, 0)
+                Grow(value, 1)
             End Set
         End Property
 
@@ -306,8 +322,9 @@ Namespace AxFPSpread
             End Set
         End Property
 
+        ''' <summary>Moves to the cell; a cell outside the grid is ignored.</summary>
         Public Sub SetActiveCell(col As Integer, row As Integer)
-            Grow(col, row)
+            If col < 1 OrElse row < 1 OrElse col > view.ColumnCount OrElse row > view.RowCount Then Return
             If view.Rows(row - 1).Visible Then view.CurrentCell = view(col - 1, row - 1)
         End Sub
 
@@ -341,8 +358,13 @@ Namespace AxFPSpread
             Return True
         End Function
 
-        ''' <summary>Sets the cell's text; row 0 is the column heading.</summary>
+        ''' <summary>Sets the cell's text; row 0 is the column heading and column 0 the row heading.</summary>
         Public Function SetText(col As Integer, row As Integer, var As Object) As Boolean
+            If col = 0 Then
+                rowHeadings(row) = If(var Is Nothing, "", var.ToString())
+                Grow(1, row)
+                Return True
+            End If
             If row = 0 Then
                 Grow(col, 1)
                 view.Columns(col - 1).HeaderText = If(var Is Nothing, "", var.ToString())

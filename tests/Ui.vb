@@ -83,7 +83,7 @@ Public Module Ui
 
     ''' <summary>Types the text into a grid cell as a user would: each key goes through the grid's key handling.</summary>
     Public Sub TypeInto(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer, text As String)
-        Dim view = grid.Controls.OfType(Of DataGridView).Single()
+        Dim view = Shown(grid, col, row)
         grid.SetActiveCell(col, row)
         view.BeginEdit(True)
         Dim editor = view.EditingControl
@@ -104,10 +104,19 @@ Public Module Ui
 
     ''' <summary>Clicks a grid cell as a user does.</summary>
     Public Sub ClickCell(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer, Optional handler As String = "OnCellClick")
-        Dim view = grid.Controls.OfType(Of DataGridView).Single()
+        Dim view = Shown(grid, col, row)
         grid.SetActiveCell(col, row)
         GetType(DataGridView).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view, {New DataGridViewCellEventArgs(col - 1, row - 1)})
     End Sub
+
+    ''' <summary>The grid's view, after checking that it shows the cell, as a user needs it to.</summary>
+    Private Function Shown(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As DataGridView
+        Dim view = grid.Controls.OfType(Of DataGridView).Single()
+        If col > view.ColumnCount OrElse row > view.RowCount OrElse Not view.Rows(row - 1).Visible Then
+            Throw New Exception(grid.Name & " shows no cell (" & col & "," & row & ")")
+        End If
+        Return view
+    End Function
 
     ''' <summary>A grid cell's text, or Nothing for an empty cell.</summary>
     Public Function Cell(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer) As String
