@@ -48,7 +48,7 @@ Public Class frmDataCaptured
 
             With frmEmisNumber
                 .txtoriginalEMIS.Text = gEmisnumber
-                .ShowDialog()
+                .Show()
             End With
 
             ' Cleared after the dialog so a later action cannot reuse this centre's number.

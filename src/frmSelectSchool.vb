@@ -140,6 +140,10 @@ Public Class frmSelectSchool
         MoveToForm(frmSelectSatellite)
     End Sub
     Private Sub cmdAdministration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdministration.Click
+        If Not MaintainSecurity() Then
+            UserMessage("Only a user with System Administration rights can open the administrative functions.")
+            Exit Sub
+        End If
         frmDataCaptured.Show()
     End Sub
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click

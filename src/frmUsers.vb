@@ -165,7 +165,6 @@ Public Class frmUsers
             Exit Sub
 
         End If
-        ModDatabaseConnection.CloseCon()
         Me.Close()
 
     End Sub

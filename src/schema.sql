@@ -43,7 +43,7 @@ CREATE TABLE tbl_Educator_Information (NatEMIS DOUBLE, ProvinceCD SMALLINT, Data
   PersalNo DOUBLE, EmployeeNumber DOUBLE, SACE TEXT, DateOfBirth TEXT, GenderCD SMALLINT, RaceCD SMALLINT, HomeLanguageCD SMALLINT,
   Citizenship SMALLINT, CitizenshipCountry TEXT, DisabilityCD SMALLINT, DisabilityOther TEXT, Telephone_Home TEXT, CellPhone TEXT,
   Category SMALLINT, ActualCategoryCD SMALLINT, AppointmentDurationCD SMALLINT, NatureOfAppointmentCD SMALLINT, RemunerationCD SMALLINT,
-  ICTUsage SMALLINT, ActiveStatus YESNO, QualificationCategory DOUBLE);
+  ICTUsage SMALLINT, ActiveStatus YESNO, QualificationCategory DOUBLE, CaptureCD SMALLINT);
 CREATE TABLE tbl_Educator_QualificationTypes (NatEMIS DOUBLE, IDNumber TEXT, DataYear SMALLINT, QualificationCD SMALLINT, QulificationCategory DOUBLE);
 CREATE TABLE tbl_Educator_Training (NatEMIS DOUBLE, IDNumber TEXT, CaptureCD SMALLINT, DataYear SMALLINT, CourseName TEXT, CourseHours DOUBLE,
   CourseProvider TEXT, Own TEXT, Department TEXT);

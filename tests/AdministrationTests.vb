@@ -44,16 +44,60 @@ Public Class AdministrationTests
                 f.Show()
                 f.gridschools.SetActiveCell(1, 1)
                 Messages.Clear()
-                ModalActions.Enqueue(Sub(emis)
-                                         Find(Of TextBox)(emis, "txtNewEMIS").Text = "700200002"
-                                         Click(emis, "cmdSave")
-                                         Find(Of TextBox)(emis, "txtNewEMIS").Text = "700900009"
-                                         Click(emis, "cmdSave")
-                                     End Sub)
                 Click(f, "cmdChangeEMIS")
+                Dim emis = App.Forms.frmEmisNumber
+                Find(Of TextBox)(emis, "txtNewEMIS").Text = "700200002"
+                Click(emis, "cmdSave")
+                Find(Of TextBox)(emis, "txtNewEMIS").Text = "700900009"
+                Click(emis, "cmdSave")
                 Assert.StartsWith("You already have a centre with the EMIS number 700200002", Messages.Single())
                 Assert.Equal(1, Query(path, "SELECT count(*) FROM tbl_General_Information WHERE NatEMIS = 700900009")(0)(0))
                 Assert.Equal(1, Query(path, "SELECT count(*) FROM tbl_Learner_Enrolled WHERE NatEMIS = 700900009")(0)(0))
+                f.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CancelOnUpdateEmisLeavesTheScreenUsable()
+        Run(Sub()
+                Dim f = App.Forms.frmDataCaptured
+                f.Show()
+                f.gridschools.SetActiveCell(1, 1)
+                Click(f, "cmdChangeEMIS")
+                Assert.True(App.Forms.frmEmisNumber.Visible)
+                Click(App.Forms.frmEmisNumber, "cmdCancel")
+                Assert.True(f.Enabled)
+                Assert.Empty(Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal))
+                f.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheEducatorViewListsACentresEducators()
+        cn.Execute("INSERT INTO tbl_Educator_Information(NatEMIS,IDNumber,DataYear) VALUES (700100001,'8001015009087',2015)")
+        Run(Sub()
+                Dim f = App.Forms.frmDataCaptured
+                Messages.Clear()
+                f.Show()
+                f.optEducator.Checked = True
+                Assert.Empty(Messages)
+                Assert.Equal({"700100001", "Alpha Centre", "1"}, {Cell(f.gridschools, 1, 1), Cell(f.gridschools, 2, 1), Cell(f.gridschools, 3, 1)})
+                f.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteCentreWorksAfterSecurityThenDone()
+        Run(Sub()
+                Dim f = App.Forms.frmDataCaptured
+                f.Show()
+                Click(f, "cmdSecurity")
+                Click(App.Forms.frmUsers, "cmdDone")
+                f.gridschools.SetActiveCell(1, 1)
+                Messages.Clear()
+                Click(f, "cmdDelete")
+                Assert.Equal(2, Messages.Count)
+                Assert.Empty(Query(path, "SELECT * FROM tbl_General_Information WHERE NatEMIS = 700100001"))
                 f.Dispose()
             End Sub)
     End Sub
@@ -112,6 +156,10 @@ Public Class AdministrationTests
                 Find(Of TextBox)(login, "txtUserPassword").Text = "pass9"
                 Click(login, "cmdOk")
                 Assert.Equal("Thandi", g_user)
+                Messages.Clear()
+                Click(App.Forms.frmSelectSchool, "cmdAdministration")
+                Assert.Equal("Only a user with System Administration rights can open the administrative functions.", Messages.Single())
+                Assert.Empty(Application.OpenForms.OfType(Of frmDataCaptured))
                 App.Forms.frmSelectSchool.Dispose()
             End Sub)
     End Sub
