@@ -246,6 +246,12 @@ Namespace ADODB
             If connection Is Nothing Then Throw New InvalidOperationException("The connection cannot be used to perform this operation. It is either closed or invalid in this context.")
             con = connection
             cursor = cursorType
+            ' Each Open gives only its own query's rows and fields.
+            _Fields = New Fields
+            rows.Clear()
+            changed.Clear()
+            original = Nothing
+            adding = False
             Dim m = Regex.Match(sql, "\b(?:FROM|INTO|UPDATE)\s+\[?(\w+)", RegexOptions.IgnoreCase)
             If m.Success Then table = m.Groups(1).Value
             Using cmd = con.NewCommand(sql, values), reader = cmd.ExecuteReader()
