@@ -120,6 +120,11 @@ Partial Class frmAnnexure3
         Me.grid.Location = New System.Drawing.Point(6, 16)
         Me.grid.Name = "grid"
         Me.grid.OcxState = CType(resources.GetObject("grid.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.grid.MaxCols = 5 : Me.grid.MaxRows = 33
+        For r As Integer = 4 To 33
+            Me.grid.SetText(0, r, "CountryCD " & (r + 117) & " (2), " & (r + 147) & " (5)")
+        Next
         Me.grid.Size = New System.Drawing.Size(596, 581)
         Me.grid.TabIndex = 0
         '

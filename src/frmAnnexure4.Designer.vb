@@ -110,6 +110,11 @@ Partial Class frmAnnexure4
         Me.grid.Location = New System.Drawing.Point(6, 16)
         Me.grid.Name = "grid"
         Me.grid.OcxState = CType(resources.GetObject("grid.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.grid.MaxCols = 5 : Me.grid.MaxRows = 33
+        For r As Integer = 4 To 7
+            Me.grid.SetText(0, r, "CountryCD " & (r + 177) & " (2)")
+        Next
         Me.grid.Size = New System.Drawing.Size(596, 149)
         Me.grid.TabIndex = 0
         '

@@ -124,6 +124,30 @@ Partial Class frmSatelliteInfo1
         Me.gridCentre.Location = New System.Drawing.Point(7, 20)
         Me.gridCentre.Name = "gridCentre"
         Me.gridCentre.OcxState = CType(resources.GetObject("gridCentre.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridCentre.MaxCols = 8 : Me.gridCentre.MaxRows = 34
+        Me.gridCentre.SetText(0, 5, "Satellite_Name (4)")
+        Me.gridCentre.SetText(0, 9, "FETHeadOffice (5)")
+        Me.gridCentre.SetText(0, 10, "FETHeadOfficeDistance (5)")
+        Me.gridCentre.SetText(0, 11, "FETCampus (5)")
+        Me.gridCentre.SetText(0, 12, "FETCampusDistance (5)")
+        Me.gridCentre.SetText(0, 13, "Region (5)")
+        Me.gridCentre.SetText(0, 14, "District (5)")
+        Me.gridCentre.SetText(0, 15, "Circuit (5)")
+        Me.gridCentre.SetText(0, 19, "Postal_Box (5)")
+        Me.gridCentre.SetText(0, 20, "Postal_Bag (5)")
+        Me.gridCentre.SetText(0, 21, "Postal_Office (5)")
+        Me.gridCentre.SetText(0, 22, "Postal_Town (5), Postal_Code (8)")
+        Me.gridCentre.SetText(0, 24, "Physical_Building (5)")
+        Me.gridCentre.SetText(0, 25, "Physical_Streetnumber (5)")
+        Me.gridCentre.SetText(0, 26, "Physical_Street (5)")
+        Me.gridCentre.SetText(0, 27, "Physical_Town (5), Physical_Code (8)")
+        Me.gridCentre.SetText(0, 28, "Municipality (5)")
+        Me.gridCentre.SetText(0, 29, "SatelliteManager (5)")
+        Me.gridCentre.SetText(0, 30, "Telephone_Number (6)")
+        Me.gridCentre.SetText(0, 31, "TeleFax_Number (6)")
+        Me.gridCentre.SetText(0, 33, "Telephone_HomeNumber (6)")
+        Me.gridCentre.SetText(0, 34, "Email (5)")
         Me.gridCentre.Size = New System.Drawing.Size(745, 544)
         Me.gridCentre.TabIndex = 0
         '

@@ -63,6 +63,15 @@ Partial Class frmSatelliteInfo2
         Me.gridTimes.Location = New System.Drawing.Point(7, 20)
         Me.gridTimes.Name = "gridTimes"
         Me.gridTimes.OcxState = CType(resources.GetObject("gridTimes.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridTimes.MaxCols = 9 : Me.gridTimes.MaxRows = 13
+        Me.gridTimes.SetText(0, 3, "1.19 InternetAccess (6)")
+        Me.gridTimes.SetText(0, 5, "1.20 TimeOperationalCD 1 (3), 2 (6), 3 (9)")
+        Me.gridTimes.SetText(0, 7, "1.21 DaysOperational (7)")
+        Me.gridTimes.SetText(0, 8, "1.21 HoursOperational (7)")
+        Me.gridTimes.SetText(0, 9, "1.22 AdminComputer (7)")
+        Me.gridTimes.SetText(0, 12, "1.23 Longitude (5)")
+        Me.gridTimes.SetText(0, 13, "1.23 Latitude (5)")
         Me.gridTimes.Size = New System.Drawing.Size(773, 224)
         Me.gridTimes.TabIndex = 0
         '

@@ -62,6 +62,10 @@ Partial Class frmSelectSatellite
         Me.gridSatellite.Location = New System.Drawing.Point(9, 39)
         Me.gridSatellite.Name = "gridSatellite"
         Me.gridSatellite.OcxState = CType(resources.GetObject("gridSatellite.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridSatellite.MaxCols = 3 : Me.gridSatellite.MaxRows = 100
+        Me.gridSatellite.SetText(1, 0, "SatelliteNumber")
+        Me.gridSatellite.SetText(2, 0, "Satellite_Name")
         Me.gridSatellite.Size = New System.Drawing.Size(607, 525)
         Me.gridSatellite.TabIndex = 3
         '
