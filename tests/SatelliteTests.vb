@@ -11,33 +11,34 @@ Public Class SatelliteTests
     End Sub
 
 
+    ''' <summary>Adds a satellite as a user does: Add New with its name, then the physical address in frmSatelliteInfo1's own cells, and Save.</summary>
+    Private Shared Function AddSatellite(name As String) As frmSatelliteInfo1
+        App.Forms.frmSelectSatellite.Show()
+        Answers.Enqueue(name)
+        Click(App.Forms.frmSelectSatellite, "cmdAddNew")
+        Dim info = App.Forms.frmSatelliteInfo1
+        TypeInto(info.gridCentre, 5, 27, "Soweto")
+        TypeInto(info.gridCentre, 8, 27, "1804")
+        Click(info, "cmdSave")
+        Return info
+    End Function
+
     <Fact>
     Public Sub ANewSatelliteIsSavedListedAndOpenedAgainInEditMode()
         Run(Sub()
-                Dim list = App.Forms.frmSelectSatellite
-                list.Show()
+                App.Forms.frmSelectSatellite.Show()
                 Messages.Clear()
                 Answers.Enqueue(DialogResult.Cancel)
-                Click(list, "cmdAddNew")
+                Click(App.Forms.frmSelectSatellite, "cmdAddNew")
                 Assert.Equal("You must enter a satellite name to continue", Messages.Single())
-                Answers.Enqueue("Hillside")
-                Click(list, "cmdAddNew")
-                Dim info = App.Forms.frmSatelliteInfo1
-                Assert.True(info.Visible)
-                Dim g = info.gridCentre
-                g.SetText(4, 5, "Hillside") : g.SetText(5, 13, "East") : g.SetText(5, 27, "Soweto") : g.SetText(8, 27, "1804")
-                Click(info, "cmdSave")
-                Assert.Equal({"Hillside", "East", "Soweto"}, Query(path, "SELECT Satellite_Name, Region, Physical_Town FROM tbl_Satellite_Information WHERE MainCentreNumber = 700100001").Single().Cast(Of String)())
-                Click(info, "cmdNext")
-                Dim times = App.Forms.frmSatelliteInfo2
-                Assert.True(times.Visible)
-                times.Dispose()
+                AddSatellite("Hillside").Dispose()
+                Assert.Equal({"Hillside", "Soweto", "1804"}, Query(path, "SELECT Satellite_Name, Physical_Town, Physical_Code FROM tbl_Satellite_Information WHERE MainCentreNumber = 700100001").Single().Cast(Of String)())
                 Dim again = App.Forms.frmSelectSatellite
                 again.Show()
                 Assert.Equal("Hillside", Cell(again.gridSatellite, 2, 1))
                 Answers.Enqueue("Hillside")
                 Click(again, "cmdAddNew")
-                Assert.Equal("East", Cell(App.Forms.frmSatelliteInfo1.gridCentre, 5, 13))
+                Assert.Equal("Soweto", Cell(App.Forms.frmSatelliteInfo1.gridCentre, 5, 27))
                 App.Forms.frmSatelliteInfo1.Dispose()
             End Sub)
     End Sub
@@ -60,14 +61,14 @@ Public Class SatelliteTests
 
     <Fact>
     Public Sub ASatelliteIsEditedDeletedAfterConfirmationAndTheListPrints()
-        cn.Execute("INSERT INTO tbl_Satellite_Information(MainCentreNumber,Satellite_Name) VALUES (700100001,'Hillside')")
         IO.File.Delete(AxFPSpread.PrinterStandIn.OutputFile)
         Run(Sub()
+                AddSatellite("Hillside").Dispose()
                 Dim list = App.Forms.frmSelectSatellite
                 list.Show()
                 Click(list, "cmdPrint")
                 Assert.Contains(vbTab & "Hillside", IO.File.ReadAllText(AxFPSpread.PrinterStandIn.OutputFile))
-                list.gridSatellite.SetActiveCell(1, 1)
+                ClickCell(list.gridSatellite, 2, 1)
                 Click(list, "cmdEdit")
                 Assert.Equal("Hillside", Cell(App.Forms.frmSatelliteInfo1.gridCentre, 4, 5))
                 App.Forms.frmSatelliteInfo1.Dispose()
@@ -85,20 +86,18 @@ Public Class SatelliteTests
 
     <Fact>
     Public Sub SatelliteTimesAreCheckedSavedReadBackAndNextOpensTheAnnexure()
-        cn.Execute("INSERT INTO tbl_Satellite_Information(MainCentreNumber,Satellite_Name) VALUES (700100001,'Hillside')")
         Run(Sub()
+                Click(AddSatellite("Hillside"), "cmdNext")
                 Dim f = App.Forms.frmSatelliteInfo2
-                f.SatelliteNumber = 1
-                f.Show()
                 Dim g = f.gridTimes
                 For Each c In {"6,3,1", "3,5,8", "6,5,2", "9,5,1", "7,7,5", "7,8,6", "7,9,1", "5,12,40", "5,13,-26"}
                     Dim p = c.Split(","c)
-                    g.SetText(CInt(p(0)), CInt(p(1)), p(2))
+                    TypeInto(g, CInt(p(0)), CInt(p(1)), p(2))
                 Next
                 Messages.Clear()
                 Click(f, "cmdSave")
                 Assert.Equal("Longitude value must be between 16 and 33", Messages.Single())
-                g.SetText(5, 12, "28")
+                TypeInto(g, 5, 12, "28")
                 Click(f, "cmdSave")
                 Assert.Equal({28.0, -26.0, 1.0}, Query(path, "SELECT Longitude, Latitude, AdminComputer FROM tbl_Satellite_Information").Single().Cast(Of Double)())
                 Assert.Equal({8S, 2S, 1S}, Query(path, "SELECT Answer FROM tbl_Satellite_Time ORDER BY TimeOperationalCD").Select(Function(r) r(0)))
