@@ -121,6 +121,33 @@ Partial Class frmGeneralInfo1
         Me.gridCentre.Location = New System.Drawing.Point(6, 19)
         Me.gridCentre.Name = "gridCentre"
         Me.gridCentre.OcxState = CType(resources.GetObject("gridCentre.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridCentre.MaxCols = 11 : Me.gridCentre.MaxRows = 37
+        Me.gridCentre.SetText(0, 4, "Centres_Name (3)")
+        Me.gridCentre.SetText(0, 5, "HostCentre_EmisNo (5)")
+        Me.gridCentre.SetText(0, 7, "1.3 AccommodationType 1 (3), 2 (5), 5 (7), 3 (9), 4 (11)")
+        Me.gridCentre.SetText(0, 11, "CentreType (3)")
+        Me.gridCentre.SetText(0, 12, "BuildingOwnership (3)")
+        Me.gridCentre.SetText(0, 13, "Region (3)")
+        Me.gridCentre.SetText(0, 14, "District (3)")
+        Me.gridCentre.SetText(0, 15, "Circuit (3)")
+        Me.gridCentre.SetText(0, 16, "ClosestTown (3)")
+        Me.gridCentre.SetText(0, 17, "Distance (3)")
+        Me.gridCentre.SetText(0, 20, "Postal_Box (3)")
+        Me.gridCentre.SetText(0, 21, "Postal_Bag (3)")
+        Me.gridCentre.SetText(0, 22, "Postal_Office (3)")
+        Me.gridCentre.SetText(0, 23, "Postal_Town (3), Postal_Code (8)")
+        Me.gridCentre.SetText(0, 25, "Physical_Building (3)")
+        Me.gridCentre.SetText(0, 26, "Physical_Streetnumber (3)")
+        Me.gridCentre.SetText(0, 27, "Physical_Street (3)")
+        Me.gridCentre.SetText(0, 28, "Physical_Town (3), Physical_Code (8)")
+        Me.gridCentre.SetText(0, 29, "Municipality (3)")
+        Me.gridCentre.SetText(0, 30, "CentreManager (3)")
+        Me.gridCentre.SetText(0, 31, "Telephone_Number (5)")
+        Me.gridCentre.SetText(0, 32, "TeleFax_Number (5)")
+        Me.gridCentre.SetText(0, 34, "Telephone_HomeNumber (5)")
+        Me.gridCentre.SetText(0, 35, "CellPhone (5)")
+        Me.gridCentre.SetText(0, 37, "Email (3)")
         Me.gridCentre.Size = New System.Drawing.Size(765, 590)
         Me.gridCentre.TabIndex = 0
         '

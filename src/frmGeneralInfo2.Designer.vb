@@ -134,6 +134,20 @@ Me.GroupBox2.TabStop = False
 Me.gridTimes.Location = New System.Drawing.Point(6, 19)
 Me.gridTimes.Name = "gridTimes"
 Me.gridTimes.OcxState = CType(resources.GetObject("gridTimes.OcxState"), System.Windows.Forms.AxHost.State)
+'The layout that the grid's OcxState held: its size, and headings named from the code.
+Me.gridTimes.MaxCols = 9 : Me.gridTimes.MaxRows = 30
+Me.gridTimes.SetText(0, 3, "1.21 InternetAccess (6)")
+Me.gridTimes.SetText(0, 5, "1.22 TimeOperationalCD 1 (3), 2 (6), 3 (9)")
+Me.gridTimes.SetText(0, 7, "1.23 DaysOperational (9)")
+Me.gridTimes.SetText(0, 8, "1.23 HoursOperational (9)")
+Me.gridTimes.SetText(0, 9, "1.24 AdminComputer (9)")
+Me.gridTimes.SetText(0, 14, "1.25 Fee LevelCD 1 (2) to 8 (9)")
+For r As Integer = 17 To 24
+    Me.gridTimes.SetText(0, r, "1.26 CentreManagementCD " & (r - 16) & " (9)")
+Next
+Me.gridTimes.SetText(0, 25, "1.26.9 CentreManagementCD 9 (9), other (3)")
+Me.gridTimes.SetText(0, 29, "1.27 Longitude (6)")
+Me.gridTimes.SetText(0, 30, "1.27 Latitude (6)")
 Me.gridTimes.Size = New System.Drawing.Size(835, 485)
 Me.gridTimes.TabIndex = 0
 '

@@ -145,6 +145,15 @@ Partial Class frmStaff
         Me.gridStaff.Location = New System.Drawing.Point(6, 11)
         Me.gridStaff.Name = "gridStaff"
         Me.gridStaff.OcxState = CType(resources.GetObject("gridStaff.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridStaff.MaxCols = 11 : Me.gridStaff.MaxRows = 21
+        For r As Integer = 7 To 12
+            Me.gridStaff.SetText(0, r, "StaffCategoryCD " & (r - 5) \ 2 & ", GenderCD " & (2 - r Mod 2))
+            Me.gridStaff.SetText(0, r + 9, "StaffCategoryCD " & (r - 5) \ 2 & ", GenderCD " & (2 - r Mod 2) & ", RemunerationCD 3 (4)")
+        Next
+        For c As Integer = 4 To 11
+            Me.gridStaff.SetText(c, 0, "RemunerationCD " & (c \ 8 + 1) & ", DurationCD " & ((c \ 2) Mod 2 + 1) & ", AppointmentNatureCD " & (c Mod 2 + 1))
+        Next
         Me.gridStaff.Size = New System.Drawing.Size(779, 449)
         Me.gridStaff.TabIndex = 0
         '

@@ -127,7 +127,7 @@ Namespace AxFPSpread
             view.AllowUserToDeleteRows = False
             view.AllowUserToResizeRows = False
             view.RowHeadersWidth = 40
-            view.RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders
+            view.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
             view.SelectionMode = DataGridViewSelectionMode.CellSelect
             view.MultiSelect = False
             Controls.Add(view)
@@ -140,6 +140,7 @@ Namespace AxFPSpread
             AddHandler view.KeyDown, AddressOf OnViewKeyDown
             AddHandler view.CellClick, Sub(s, e) If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then RaiseEvent ClickEvent(Me, New _DSpreadEvents_ClickEvent(e.ColumnIndex + 1, e.RowIndex + 1))
             AddHandler view.CellDoubleClick, AddressOf ToggleButton
+            AddHandler view.MouseDown, Sub(s, e) view.Focus()
             AddHandler view.CellMouseDown, Sub(s, e) RaiseEvent MouseDownEvent(Me, New _DSpreadEvents_MouseDownEvent(CShort(If(e.Button = MouseButtons.Right, 2, 1)), 0, e.X, e.Y))
             Grow(1, 1)
         End Sub
@@ -363,6 +364,7 @@ Namespace AxFPSpread
             If col = 0 Then
                 rowHeadings(row) = If(var Is Nothing, "", var.ToString())
                 Grow(1, row)
+                view.AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders)
                 Return True
             End If
             If row = 0 Then

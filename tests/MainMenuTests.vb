@@ -51,7 +51,7 @@ Public Class MainMenuTests
     End Sub
 
     <Fact>
-    Public Sub ANewCentreIsCapturedSavedAndListed()
+    Public Sub ANewCentreIsCapturedOnBothGeneralInformationPagesListedAndReadBack()
         Run(Sub()
                 Dim menu = App.Forms.frmSelectSchool
                 menu.Show()
@@ -62,49 +62,43 @@ Public Class MainMenuTests
                 Answers.Enqueue("700300003")
                 Click(menu, "cmdNew")
                 Dim general = App.Forms.frmGeneralInfo1
-                Assert.True(general.Visible)
                 Dim g = general.gridCentre
-                g.SetText(3, 4, "Gamma Centre") : g.SetText(5, 7, "X") : g.SetText(3, 13, "North")
-                g.SetText(3, 28, "Pretoria") : g.SetText(8, 28, "0001") : g.SetText(3, 37, "gamma@example.org")
+                TypeInto(g, 3, 4, "Gamma Centre") : TypeInto(g, 5, 7, "X") : TypeInto(g, 3, 13, "North")
+                TypeInto(g, 3, 28, "Pretoria") : TypeInto(g, 3, 37, "gamma@example.org")
+                Messages.Clear()
+                Click(general, "cmdSave")
+                Assert.Equal("You must complete the physical address of the centre before you can save your data.", Messages.Single())
+                TypeInto(g, 8, 28, "0001")
                 Click(general, "cmdSave")
                 Dim row = Query(path, "SELECT Centres_Name, AccommodationType, Region, Physical_Town, Email FROM tbl_General_Information WHERE NatEMIS = 700300003").Single()
                 Assert.Equal({"Gamma Centre", "2", "North", "Pretoria", "gamma@example.org"}, row.Select(Function(v) CStr(v)))
-                Click(general, "cmdMenu")
+                Click(general, "cmdNext")
+                Dim page2 = App.Forms.frmGeneralInfo2
+                Dim t = page2.gridTimes
+                For Each c In {"6,3,1", "3,5,1", "6,5,2", "9,5,1", "9,7,5", "9,8,6", "9,9,2", "4,14,150", "6,29,28.1", "6,30,-40"}
+                    Dim p = c.Split(","c)
+                    TypeInto(t, CInt(p(0)), CInt(p(1)), p(2))
+                Next
+                Messages.Clear()
+                Click(page2, "cmdSave")
+                Assert.Equal("Latitude value must be between -35 and -22", Messages.Single())
+                Assert.Empty(Query(path, "SELECT * FROM tbl_Duration_Operational"))
+                TypeInto(t, 6, 30, "-25.7")
+                Click(page2, "cmdSave")
+                Assert.Equal({5.0, 6.0}, Query(path, "SELECT DaysOperational, HoursOperational FROM tbl_Duration_Operational WHERE NatEMIS = 700300003").Single())
+                Assert.Equal(-25.7, Query(path, "SELECT Latitude FROM tbl_General_Information WHERE NatEMIS = 700300003").Single()(0))
+                Click(page2, "cmdMenu")
                 menu.optAll.Checked = False
                 menu.optAll.Checked = True
                 Assert.Contains("700300003", ListedEmis(menu))
                 App.Forms.frmGeneralInfo1.Show()
-                Assert.Equal("North", Cell(App.Forms.frmGeneralInfo1.gridCentre, 3, 13))
+                Assert.Equal({"Gamma Centre", "X", "0001"}, {Cell(App.Forms.frmGeneralInfo1.gridCentre, 3, 4), Cell(App.Forms.frmGeneralInfo1.gridCentre, 5, 7), Cell(App.Forms.frmGeneralInfo1.gridCentre, 8, 28)})
                 App.Forms.frmGeneralInfo1.Dispose()
-                menu.Dispose()
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub GeneralInformationPageTwoIsSavedAndReadBack()
-        gEmisnumber = 700100001
-        Run(Sub()
-                Dim f = App.Forms.frmGeneralInfo2
-                f.Show()
-                Dim g = f.gridTimes
-                g.SetText(6, 3, "1") : g.SetText(3, 5, "1") : g.SetText(6, 5, "2") : g.SetText(9, 5, "1")
-                g.SetText(9, 7, "5") : g.SetText(9, 8, "6") : g.SetText(9, 9, "2") : g.SetText(4, 14, "150")
-                g.SetText(6, 29, "28.1") : g.SetText(6, 30, "-40")
-                Messages.Clear()
-                Click(f, "cmdSave")
-                Assert.Equal("Latitude value must be between -35 and -22", Messages.Single())
-                Assert.Empty(Query(path, "SELECT * FROM tbl_Duration_Operational"))
-                g.SetText(6, 30, "-25.7")
-                Click(f, "cmdSave")
-                Assert.Equal({5.0, 6.0}, Query(path, "SELECT DaysOperational, HoursOperational FROM tbl_Duration_Operational WHERE NatEMIS = 700100001").Single())
-                Assert.Equal(-25.7, Query(path, "SELECT Latitude FROM tbl_General_Information WHERE NatEMIS = 700100001").Single()(0))
-                f.Dispose()
                 Dim again = App.Forms.frmGeneralInfo2
                 again.Show()
-                Assert.Equal("6", Cell(again.gridTimes, 9, 8))
-                Assert.Equal("150", Cell(again.gridTimes, 4, 14))
-                Assert.Equal("-25.7", Cell(again.gridTimes, 6, 30))
+                Assert.Equal({"6", "150", "-25.7"}, {Cell(again.gridTimes, 9, 8), Cell(again.gridTimes, 4, 14), Cell(again.gridTimes, 6, 30)})
                 again.Dispose()
+                menu.Dispose()
             End Sub)
     End Sub
 
@@ -114,8 +108,8 @@ Public Class MainMenuTests
         Run(Sub()
                 Dim f = App.Forms.frmStaff
                 f.Show()
-                f.gridStaff.SetText(5, 9, "3")
-                f.gridStaff.SetText(4, 16, "12")
+                TypeInto(f.gridStaff, 5, 9, "3")
+                TypeInto(f.gridStaff, 4, 16, "12")
                 Click(f, "cmdSave")
                 Assert.Equal(2, Query(path, "SELECT count(*) FROM tbl_StaffCount WHERE NatEMIS = 700100001")(0)(0))
                 Click(f, "cmdMenu")
