@@ -145,6 +145,17 @@ Partial Class frmLearner9_1
         Me.gridLearningProgramme.Location = New System.Drawing.Point(6, 19)
         Me.gridLearningProgramme.Name = "gridLearningProgramme"
         Me.gridLearningProgramme.OcxState = CType(resources.GetObject("gridLearningProgramme.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridLearningProgramme.MaxCols = 9 : Me.gridLearningProgramme.MaxRows = 32
+        For c As Integer = 2 To 9
+            Me.gridLearningProgramme.SetText(c, 0, "GenderCD " & 1 + c Mod 2)
+        Next
+        For r As Integer = 6 To 21
+            Me.gridLearningProgramme.SetText(0, r, "LearningProgrammeCD " & r - 5 & ", LevelCD 1-4")
+        Next
+        For r As Integer = 27 To 32
+            Me.gridLearningProgramme.SetText(0, r, "ProgrammeCD " & r - 26 & ", LevelCD 5-7")
+        Next
         Me.gridLearningProgramme.Size = New System.Drawing.Size(734, 550)
         Me.gridLearningProgramme.TabIndex = 0
         '

@@ -134,6 +134,15 @@ Partial Class frmLearnerInfo10
 		Me.gridPlacement.Location = New System.Drawing.Point(35, 19)
 		Me.gridPlacement.Name = "gridPlacement"
 		Me.gridPlacement.OcxState = CType(resources.GetObject("gridPlacement.OcxState"), System.Windows.Forms.AxHost.State)
+		'The layout that the grid's OcxState held: its size, and headings named from the code.
+		Me.gridPlacement.MaxCols = 7 : Me.gridPlacement.MaxRows = 32
+		Me.gridPlacement.SetText(0, 3, "3.11 (7)")
+		For r As Integer = 6 To 23
+			Me.gridPlacement.SetText(0, r, "LearningAreaCD " & r - 5 & ", LevelCD 1-4 (3-6)")
+		Next
+		For r As Integer = 28 To 32
+			Me.gridPlacement.SetText(0, r, "GradeCD " & r - 20 & ", GenderCD 1-2 (4-5)")
+		Next
 		Me.gridPlacement.Size = New System.Drawing.Size(599, 579)
 		Me.gridPlacement.TabIndex = 0
 		'

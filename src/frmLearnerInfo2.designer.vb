@@ -143,6 +143,15 @@ Partial Class frmLearnerInfo2
         Me.gridEnrolment.Location = New System.Drawing.Point(9, 19)
         Me.gridEnrolment.Name = "gridEnrolment"
         Me.gridEnrolment.OcxState = CType(resources.GetObject("gridEnrolment.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridEnrolment.MaxCols = 10 : Me.gridEnrolment.MaxRows = 20
+        For c As Integer = 3 To 10
+            Me.gridEnrolment.SetText(c, 0, "LevelCD " & c - 2)
+        Next
+        Me.gridEnrolment.SetText(0, 9, "X: Answer 2")
+        Me.gridEnrolment.SetText(0, 10, "2.3.1 GenderCD 1") : Me.gridEnrolment.SetText(0, 11, "2.3.2 GenderCD 2")
+        Me.gridEnrolment.SetText(0, 16, "CitezenshipCD 1, GenderCD 1") : Me.gridEnrolment.SetText(0, 17, "CitezenshipCD 1, GenderCD 2")
+        Me.gridEnrolment.SetText(0, 19, "CitezenshipCD 0, GenderCD 1") : Me.gridEnrolment.SetText(0, 20, "CitezenshipCD 0, GenderCD 2")
         Me.gridEnrolment.Size = New System.Drawing.Size(818, 394)
         Me.gridEnrolment.TabIndex = 0
         '

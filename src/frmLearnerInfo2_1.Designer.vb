@@ -147,7 +147,14 @@ Partial Class frmLearnerInfo2_1
         Me.gridRace.Location = New System.Drawing.Point(7, 19)
         Me.gridRace.Name = "gridRace"
         Me.gridRace.OcxState = CType(resources.GetObject("gridRace.OcxState"), System.Windows.Forms.AxHost.State)
-        'The layout that the grid's OcxState held: row 16 totals rows 6 to 15 of each level column.
+        'The layout that the grid's OcxState held: its size, headings named from the code, and row 16 totals rows 6 to 15 of each level column.
+        Me.gridRace.MaxCols = 10 : Me.gridRace.MaxRows = 16
+        For c As Integer = 3 To 10
+            Me.gridRace.SetText(c, 0, "LevelCD " & c - 2)
+        Next
+        For r As Integer = 6 To 15
+            Me.gridRace.SetText(0, r, "RaceCD " & (r - 4) \ 2 & ", GenderCD " & 1 + r Mod 2)
+        Next
         For c As Integer = 3 To 10
             Me.gridRace.Col = c : Me.gridRace.Row = 16 : Me.gridRace.Formula = "SUM(" & ChrW(64 + c) & "6:" & ChrW(64 + c) & "15)" : Me.gridRace.Lock = True
         Next

@@ -183,6 +183,14 @@ Partial Class frmLearnerInfo4
         Me.gridAge.Location = New System.Drawing.Point(8, 10)
         Me.gridAge.Name = "gridAge"
         Me.gridAge.OcxState = CType(resources.GetObject("gridAge.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridAge.MaxCols = 9 : Me.gridAge.MaxRows = 48
+        For c As Integer = 2 To 9
+            Me.gridAge.SetText(c, 0, "LevelCD " & c - 1)
+        Next
+        For r As Integer = 7 To 48
+            Me.gridAge.SetText(0, r, "Age " & r + 8)
+        Next
         Me.gridAge.Size = New System.Drawing.Size(677, 550)
         Me.gridAge.TabIndex = 0
         '

@@ -155,6 +155,14 @@ Partial Class frmLearnerInfo5_2
         Me.gridpromoted.Location = New System.Drawing.Point(7, 19)
         Me.gridpromoted.Name = "gridpromoted"
         Me.gridpromoted.OcxState = CType(resources.GetObject("gridpromoted.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridpromoted.MaxCols = 5 : Me.gridpromoted.MaxRows = 48
+        For c As Integer = 2 To 5
+            Me.gridpromoted.SetText(c, 0, "LevelCD " & c - 1)
+        Next
+        For r As Integer = 7 To 48
+            Me.gridpromoted.SetText(0, r, "Age " & r + 8)
+        Next
         Me.gridpromoted.Size = New System.Drawing.Size(475, 480)
         Me.gridpromoted.TabIndex = 0
         '

@@ -145,7 +145,14 @@ Partial Public Class frmLearnerInfo6
         Me.gridHomeLang.Location = New System.Drawing.Point(7, 20)
         Me.gridHomeLang.Name = "gridHomeLang"
         Me.gridHomeLang.OcxState = CType(resources.GetObject("gridHomeLang.OcxState"), System.Windows.Forms.AxHost.State)
-        'The layout that the grid's OcxState held: row 19 totals the home languages, rows 6 to 18, of each level column.
+        'The layout that the grid's OcxState held: its size, headings named from the code, and row 19 totals the home languages, rows 6 to 18, of each level column.
+        Me.gridHomeLang.MaxCols = 9 : Me.gridHomeLang.MaxRows = 36
+        For c As Integer = 2 To 9
+            Me.gridHomeLang.SetText(c, 0, "LevelCD " & c - 1)
+        Next
+        For r As Integer = 6 To 18
+            Me.gridHomeLang.SetText(0, r, "LanguageTypeCD 1, LanguageCD " & r - 5) : Me.gridHomeLang.SetText(0, r + 18, "LanguageTypeCD 2, LanguageCD " & r - 5)
+        Next
         For c As Integer = 2 To 9
             Me.gridHomeLang.Col = c : Me.gridHomeLang.Row = 19 : Me.gridHomeLang.Formula = "SUM(" & ChrW(64 + c) & "6:" & ChrW(64 + c) & "18)" : Me.gridHomeLang.Lock = True
         Next

@@ -146,6 +146,12 @@ Partial Class frmLearnerInfo7
 		Me.gridFirstTimeEnrolment.Location = New System.Drawing.Point(7, 19)
 		Me.gridFirstTimeEnrolment.Name = "gridFirstTimeEnrolment"
 		Me.gridFirstTimeEnrolment.OcxState = CType(resources.GetObject("gridFirstTimeEnrolment.OcxState"), System.Windows.Forms.AxHost.State)
+		'The layout that the grid's OcxState held: its size, and headings named from the code.
+		Me.gridFirstTimeEnrolment.MaxCols = 10 : Me.gridFirstTimeEnrolment.MaxRows = 22
+		Me.gridFirstTimeEnrolment.SetText(0, 6, "GenderCD 1, LevelCD 1-8 (2-9)") : Me.gridFirstTimeEnrolment.SetText(0, 7, "GenderCD 2, LevelCD 1-8 (2-9)")
+		For r As Integer = 13 To 22
+			Me.gridFirstTimeEnrolment.SetText(0, r, "EmploymentStatusCD " & (r - 11) \ 2 & ", GenderCD " & 2 - r Mod 2 & ", LevelCD 1-8 (3-10)")
+		Next
 		Me.gridFirstTimeEnrolment.Size = New System.Drawing.Size(744, 404)
 		Me.gridFirstTimeEnrolment.TabIndex = 0
 		'

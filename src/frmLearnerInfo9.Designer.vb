@@ -134,6 +134,14 @@ Partial Class frmLearnerInfo9
 		Me.gridLearningProgramme.Location = New System.Drawing.Point(6, 19)
 		Me.gridLearningProgramme.Name = "gridLearningProgramme"
 		Me.gridLearningProgramme.OcxState = CType(resources.GetObject("gridLearningProgramme.OcxState"), System.Windows.Forms.AxHost.State)
+		'The layout that the grid's OcxState held: its size, and headings named from the code.
+		Me.gridLearningProgramme.MaxCols = 13 : Me.gridLearningProgramme.MaxRows = 27
+		For c As Integer = 2 To 9
+			Me.gridLearningProgramme.SetText(c, 0, "LevelCD " & c \ 2 & ", GenderCD " & 1 + c Mod 2)
+		Next
+		For r As Integer = 6 To 27
+			Me.gridLearningProgramme.SetText(0, r, "LearningLanguageCD " & r - 5)
+		Next
 		Me.gridLearningProgramme.Size = New System.Drawing.Size(613, 465)
 		Me.gridLearningProgramme.TabIndex = 0
 		'

@@ -143,6 +143,14 @@ Partial Class frmSNELearners
 		Me.gridSNE.Location = New System.Drawing.Point(8, 19)
 		Me.gridSNE.Name = "gridSNE"
 		Me.gridSNE.OcxState = CType(resources.GetObject("gridSNE.OcxState"), System.Windows.Forms.AxHost.State)
+		'The layout that the grid's OcxState held: its size, and headings named from the code.
+		Me.gridSNE.MaxCols = 9 : Me.gridSNE.MaxRows = 21
+		For c As Integer = 2 To 9
+			Me.gridSNE.SetText(c, 0, "LevelCD " & c \ 2 & ", GenderCD " & 1 + c Mod 2)
+		Next
+		For r As Integer = 6 To 21
+			Me.gridSNE.SetText(0, r, "DisabilityCD " & r - 5)
+		Next
 		Me.gridSNE.Size = New System.Drawing.Size(642, 424)
 		Me.gridSNE.TabIndex = 0
 		'

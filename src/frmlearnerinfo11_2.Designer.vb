@@ -147,6 +147,14 @@ Partial Class frmLearnerInfo11_2
         Me.gridRepeating.Location = New System.Drawing.Point(9, 20)
         Me.gridRepeating.Name = "gridRepeating"
         Me.gridRepeating.OcxState = CType(resources.GetObject("gridRepeating.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridRepeating.MaxCols = 9 : Me.gridRepeating.MaxRows = 24
+        For c As Integer = 2 To 9
+            Me.gridRepeating.SetText(c, 0, "LevelCD " & c \ 2 & ", GenderCD " & 1 + c Mod 2)
+        Next
+        For r As Integer = 7 To 24
+            Me.gridRepeating.SetText(0, r, "LearningAreaCD " & r - 6)
+        Next
         Me.gridRepeating.Size = New System.Drawing.Size(602, 434)
         Me.gridRepeating.TabIndex = 0
         '
