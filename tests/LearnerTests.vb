@@ -18,62 +18,52 @@ Public Class LearnerTests
                 Click(menu, "cmdEnrolment")
                 Dim f = App.Forms.frmLearnerInfo2
                 Assert.True(f.Visible)
-                f.gridEnrolment.SetText(3, 10, "3")
-                f.gridEnrolment.SetText(3, 11, "2")
-                f.gridEnrolment.SetText(3, 16, "2")
-                f.gridEnrolment.SetText(3, 17, "2")
+                TypeTable23(f)
+                TypeInto(f.gridEnrolment, 7, 16, "2")
                 Messages.Clear()
                 Click(f, "cmdSave")
                 Assert.Equal("The SubTotal for male in table 2.4.1 + 2.4.2 must equal the male total in table 2.3.1", Messages.Single())
                 Assert.Empty(Query(path, "SELECT * FROM tbl_Learner_Enrolled"))
-                f.gridEnrolment.SetText(3, 16, "3")
+                TypeInto(f.gridEnrolment, 7, 16, "3")
                 Click(f, "cmdSave")
-                Assert.Equal({3L, 2L}, Query(path, "SELECT Quantity FROM tbl_Learner_Enrolled WHERE LevelCD = 1 ORDER BY GenderCD").Select(Function(r) r(0)))
+                Assert.Equal({3L, 2L, 3L, 2L}, Query(path, "SELECT Quantity FROM tbl_Learner_Enrolled WHERE Quantity > 0 ORDER BY LevelCD, GenderCD").Select(Function(r) r(0)))
                 f.Dispose()
                 Dim again = App.Forms.frmLearnerInfo2
                 again.Show()
-                Assert.Equal("3", Cell(again.gridEnrolment, 3, 10))
+                Dim g = again.gridEnrolment
+                Dim read = {Cell(g, 3, 10), Cell(g, 7, 11), Cell(g, 7, 16), Cell(g, 3, 9), Cell(g, 7, 19)}
                 again.Dispose()
+                Assert.Equal({"3", "2", "3", Nothing, Nothing}, read)
             End Sub)
     End Sub
 
-    <Fact>
-    Public Sub RaceIsSavedOnlyWhenItsTotalsMatchTable23()
-        Enrol()
-        Run(Sub()
-                Dim f = App.Forms.frmLearnerInfo2_1
-                f.Show()
-                f.gridRace.SetText(3, 6, "4") : f.gridRace.SetText(3, 7, "2")
-                Messages.Clear()
-                Click(f, "cmdSave")
-                Assert.Equal("THE TOTALS FOR TABLE 3.1 MUST EQUAL THE GRAND TOTAL OF TABLE 2.3", Messages.Single())
-                Assert.Empty(Query(path, "SELECT * FROM tbl_Learner_Race"))
-                f.gridRace.SetText(3, 6, "3")
-                Click(f, "cmdSave")
-                Assert.Equal(5L, Query(path, "SELECT sum(Quantity) FROM tbl_Learner_Race")(0)(0))
-                f.Dispose()
-                Dim again = App.Forms.frmLearnerInfo2_1
-                again.Show()
-                Assert.Equal({"3", "5"}, {Cell(again.gridRace, 3, 6), Cell(again.gridRace, 3, 16)})
-                again.Dispose()
-            End Sub)
-    End Sub
-
-    ''' <summary>Table 2.3's control totals: three men and two women at each level given.</summary>
-    Private Sub Enrol(ParamArray levels As Integer())
-        For Each level In If(levels.Length = 0, {1}, levels)
-            For Each row In {",1,3", ",2,2"}
-                cn.Execute("INSERT INTO tbl_Learner_Enrolled(NatEMIS,ProvinceCD,CaptureCD,DataYear,LevelCD,GenderCD,Quantity) VALUES (700100001,7,1,2015," & level & row & ")")
+    ''' <summary>Types table 2.3 into its screen: at levels 1 and 5 (columns 3 and 7), three men and two women, all local.</summary>
+    Private Sub TypeTable23(f As frmLearnerInfo2)
+        For Each level In {3, 7}
+            For Each c In {"10,3", "11,2", "16,3", "17,2"}
+                TypeInto(f.gridEnrolment, level, CInt(c.Split(","c)(0)), c.Split(","c)(1))
             Next
         Next
+    End Sub
+
+    ''' <summary>Enters table 2.3 for the centre through its own screen.</summary>
+    Private Sub EnterTable23()
+        Run(Sub()
+                Dim f = App.Forms.frmLearnerInfo2
+                f.Show()
+                TypeTable23(f)
+                Click(f, "cmdSave")
+                f.Dispose()
+            End Sub)
     End Sub
 
     ''' <summary>
     ''' Opens the screen from the learner menu, types each cell ("col,row,text") and saves: when a
     ''' mismatch message is given, the first cell alone is refused with it. Then checks the saved rows
-    ''' and that the first cell is read back when the screen opens again.
+    ''' and that every cell is read back when the screen opens again.
     ''' </summary>
     Private Sub SaveAndReadBack(menuButton As String, open As Func(Of Form), gridName As String, cells As String(), sql As String, rows As Integer, Optional mismatch As String = Nothing)
+        EnterTable23()
         Run(Sub()
                 Dim menu = App.Forms.frmLearnerMenu
                 menu.Show()
@@ -96,69 +86,68 @@ Public Class LearnerTests
                 f.Dispose()
                 Dim again = open()
                 again.Show()
-                Dim first = cells(0).Split(","c)
-                Assert.Equal(first(2), Cell(Find(Of AxFPSpread.AxvaSpread)(again, gridName), CInt(first(0)), CInt(first(1))))
+                grid = Find(Of AxFPSpread.AxvaSpread)(again, gridName)
+                Dim read = cells.Select(Function(c) Cell(grid, CInt(c.Split(","c)(0)), CInt(c.Split(","c)(1)))).ToList()
                 again.Dispose()
+                Assert.Equal(cells.Select(Function(c) c.Split(","c)(2)), read)
             End Sub)
     End Sub
 
     <Fact>
+    Public Sub RaceIsSavedOnlyWhenItsTotalsMatchTable23()
+        SaveAndReadBack("cmdRace", Function() App.Forms.frmLearnerInfo2_1, "gridRace", {"3,6,1", "3,8,2", "3,7,2", "7,14,3", "7,15,2"},
+                        "SELECT * FROM tbl_Learner_Race", 5, "THE TOTALS FOR TABLE 3.1 MUST EQUAL THE GRAND TOTAL OF TABLE 2.3")
+    End Sub
+
+    <Fact>
     Public Sub MaleAgesAreSavedOnlyWhenTheyMatchTable23()
-        Enrol()
-        SaveAndReadBack("cmdAge", Function() App.Forms.frmLearnerInfo3, "gridAge", {"2,7,2", "2,8,1"},
-                        "SELECT * FROM tbl_Learner_AgeEnrolment WHERE GenderCD = 1 AND LevelCD = 1 AND Age IN (15, 16)", 2,
+        SaveAndReadBack("cmdAge", Function() App.Forms.frmLearnerInfo3, "gridAge", {"2,7,2", "2,8,1", "6,48,3"},
+                        "SELECT * FROM tbl_Learner_AgeEnrolment WHERE GenderCD = 1", 3,
                         "THE TOTALS FOR TABLE 3.2.1 MUST EQUAL THE GRAND TOTAL OF TABLE 2.3")
     End Sub
 
     <Fact>
     Public Sub FemaleAgesAreSavedOnlyWhenTheyMatchTable23()
-        Enrol()
-        SaveAndReadBack("cmdAge2", Function() App.Forms.frmLearnerInfo4, "gridAge", {"2,7,1", "2,9,1"},
-                        "SELECT * FROM tbl_Learner_AgeEnrolment WHERE GenderCD = 2 AND LevelCD = 1 AND Age IN (15, 17)", 2,
+        SaveAndReadBack("cmdAge2", Function() App.Forms.frmLearnerInfo4, "gridAge", {"2,7,1", "2,9,1", "6,7,2"},
+                        "SELECT * FROM tbl_Learner_AgeEnrolment WHERE GenderCD = 2", 3,
                         "THE TOTALS FOR TABLE 3.2.2 MUST EQUAL THE GRAND TOTAL OF TABLE 2.3")
     End Sub
 
     <Fact>
     Public Sub MalePromotionsAreSavedAndReadBack()
-        Enrol()
-        SaveAndReadBack("cmdPromotion", Function() App.Forms.frmLearnerInfo5, "gridpromoted", {"2,7,1"},
-                        "SELECT * FROM tbl_Learner_AgePromotion WHERE GenderCD = 1 AND LevelCD = 1 AND Age = 15", 1)
+        SaveAndReadBack("cmdPromotion", Function() App.Forms.frmLearnerInfo5, "gridpromoted", {"2,7,1", "2,48,2"},
+                        "SELECT * FROM tbl_Learner_AgePromotion WHERE GenderCD = 1 AND LevelCD = 1", 2)
     End Sub
 
     <Fact>
     Public Sub FemalePromotionsAreSavedAndReadBack()
-        Enrol()
-        SaveAndReadBack("cmdPromotion2", Function() App.Forms.frmLearnerInfo5_2, "gridpromoted", {"2,7,1"},
-                        "SELECT * FROM tbl_Learner_AgePromotion WHERE GenderCD = 2 AND LevelCD = 1 AND Age = 15", 1)
+        SaveAndReadBack("cmdPromotion2", Function() App.Forms.frmLearnerInfo5_2, "gridpromoted", {"2,7,1", "2,48,2"},
+                        "SELECT * FROM tbl_Learner_AgePromotion WHERE GenderCD = 2 AND LevelCD = 1", 2)
     End Sub
 
     <Fact>
     Public Sub LanguagesAreSavedOnlyWhenHomeLanguagesMatchTable23()
-        Enrol()
-        SaveAndReadBack("cmdLanguage", Function() App.Forms.frmLearnerInfo6, "gridHomeLang", {"2,6,4", "2,7,1", "2,24,5"},
-                        "SELECT * FROM tbl_Learner_Language WHERE Quantity > 0", 3,
+        SaveAndReadBack("cmdLanguage", Function() App.Forms.frmLearnerInfo6, "gridHomeLang", {"2,6,4", "2,7,1", "6,18,5", "2,24,5", "6,36,5"},
+                        "SELECT * FROM tbl_Learner_Language WHERE Quantity > 0", 5,
                         "THE TOTALS FOR TABLE 3.4 MUST EQUAL THE TOTAL OF GRAND TABLE 2.3")
     End Sub
 
     <Fact>
     Public Sub FirstTimeEnrolmentAndEmploymentAreSavedAndReadBack()
-        Enrol()
-        SaveAndReadBack("cmdFirstTime", Function() App.Forms.frmLearnerInfo7, "gridFirstTimeEnrolment", {"2,6,1", "3,13,2"},
-                        "SELECT Quantity FROM tbl_Learner_FirstTime_Enrolment UNION ALL SELECT Quantity FROM tbl_Learner_EmploymentStatus", 2)
+        SaveAndReadBack("cmdFirstTime", Function() App.Forms.frmLearnerInfo7, "gridFirstTimeEnrolment", {"2,6,1", "6,7,2", "3,13,2", "7,22,1"},
+                        "SELECT LevelCD FROM tbl_Learner_FirstTime_Enrolment UNION ALL SELECT LevelCD FROM tbl_Learner_EmploymentStatus", 4)
     End Sub
 
     <Fact>
     Public Sub SpecialNeedsAreSavedAndReadBack()
-        Enrol()
-        SaveAndReadBack("cmdSNE", Function() App.Forms.frmSNELearners, "gridSNE", {"2,6,1"},
-                        "SELECT * FROM tbl_Learner_Disability WHERE LevelCD = 1", 1)
+        SaveAndReadBack("cmdSNE", Function() App.Forms.frmSNELearners, "gridSNE", {"2,6,1", "3,21,1"},
+                        "SELECT * FROM tbl_Learner_Disability WHERE LevelCD = 1", 2)
     End Sub
 
     <Fact>
     Public Sub SpecialNeedsAtFETLevelsAreSavedReadBackAndDefinitionsOpen()
-        Enrol(1, 5)
-        SaveAndReadBack("cmdSNE2", Function() App.Forms.frmSNELearners2, "gridSNE", {"2,6,1"},
-                        "SELECT * FROM tbl_Learner_Disability WHERE LevelCD = 5", 1)
+        SaveAndReadBack("cmdSNE2", Function() App.Forms.frmSNELearners2, "gridSNE", {"2,6,1", "3,21,1"},
+                        "SELECT * FROM tbl_Learner_Disability WHERE LevelCD = 5", 2)
         Run(Sub()
                 Dim f = App.Forms.frmSNELearners2
                 f.Show()
@@ -175,31 +164,28 @@ Public Class LearnerTests
 
     <Fact>
     Public Sub LearningProgrammesAreSavedAndReadBack()
-        Enrol()
-        SaveAndReadBack("cmdProgrammes", Function() App.Forms.frmLearnerInfo9, "gridLearningProgramme", {"2,6,1"},
-                        "SELECT * FROM tbl_Learner_LearningLanguage WHERE LevelCD = 1", 1)
+        SaveAndReadBack("cmdProgrammes", Function() App.Forms.frmLearnerInfo9, "gridLearningProgramme", {"2,6,1", "3,27,2"},
+                        "SELECT * FROM tbl_Learner_LearningLanguage WHERE LevelCD = 1", 2)
     End Sub
 
     <Fact>
     Public Sub ProgrammesAndFETProgrammesAreSavedAndReadBack()
-        Enrol(1, 5)
-        SaveAndReadBack("cmdFET", Function() App.Forms.frmLearner9_1, "gridLearningProgramme", {"2,6,1", "2,27,2"},
-                        "SELECT Quantity FROM tbl_Learner_LearningProgramme UNION ALL SELECT Quantity FROM tbl_Learner_FETProgrammes WHERE LevelCD = 5", 2)
+        SaveAndReadBack("cmdFET", Function() App.Forms.frmLearner9_1, "gridLearningProgramme", {"2,6,1", "3,21,1", "2,27,2", "3,32,1"},
+                        "SELECT LevelCD FROM tbl_Learner_LearningProgramme WHERE LevelCD = 1 UNION ALL SELECT LevelCD FROM tbl_Learner_FETProgrammes WHERE LevelCD = 5", 4)
     End Sub
 
     <Fact>
     Public Sub PlacementAndMainstreamAreSavedAndReadBack()
-        Enrol()
-        SaveAndReadBack("cmdPlacement", Function() App.Forms.frmLearnerInfo10, "gridPlacement", {"3,6,1", "4,28,2"},
-                        "SELECT Quantity FROM tbl_Learner_Placement_Test UNION ALL SELECT Quantity FROM tbl_Learner_OrdinarySchools", 2)
+        SaveAndReadBack("cmdPlacement", Function() App.Forms.frmLearnerInfo10, "gridPlacement", {"3,6,1", "3,23,1", "4,28,2", "5,32,1"},
+                        "SELECT Quantity FROM tbl_Learner_Placement_Test UNION ALL SELECT Quantity FROM tbl_Learner_OrdinarySchools", 4)
     End Sub
 
     <Fact>
     Public Sub RepeatersAreSavedAndReadBack()
-        Enrol()
-        SaveAndReadBack("cmdRepeating", Function() App.Forms.frmLearnerInfo11_2, "gridRepeating", {"2,7,1"},
-                        "SELECT * FROM tbl_Learner_Success WHERE SuccessCD = 2", 1)
+        SaveAndReadBack("cmdRepeating", Function() App.Forms.frmLearnerInfo11_2, "gridRepeating", {"2,7,1", "3,24,2"},
+                        "SELECT * FROM tbl_Learner_Success WHERE SuccessCD = 2", 2)
     End Sub
+
     <Fact>
     Public Sub NextAndPreviousFollowTheChainOfLearnerScreens()
         Run(Sub()
@@ -224,7 +210,7 @@ Public Class LearnerTests
 
     <Fact>
     Public Sub AnUnsavedChangeAsksBeforeLeaving()
-        Enrol()
+        EnterTable23()
         Run(Sub()
                 Dim f = App.Forms.frmLearnerInfo7
                 f.Show()
