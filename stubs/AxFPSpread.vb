@@ -369,7 +369,9 @@ Namespace AxFPSpread
             End If
             If row = 0 Then
                 Grow(col, 1)
-                view.Columns(col - 1).HeaderText = If(var Is Nothing, "", var.ToString())
+                Dim column = view.Columns(col - 1)
+                column.HeaderText = If(var Is Nothing, "", var.ToString())
+                column.Width = Math.Max(column.Width, column.GetPreferredWidth(DataGridViewAutoSizeColumnMode.ColumnHeader, True))
                 Return True
             End If
             Dim c = CellAt(col, row, True)
@@ -460,9 +462,12 @@ Namespace AxFPSpread
 
         Private Sub EditorTextChanged(sender As Object, e As EventArgs)
             If view.CurrentCell Is Nothing OrElse Not view.IsCurrentCellInEditMode Then Return
-            CellAt(ActiveCol, ActiveRow, True).Text = DirectCast(sender, Control).Text
+            Dim editor = DirectCast(sender, Control), c = CellAt(ActiveCol, ActiveRow, True)
+            c.Text = editor.Text
             Changed()
             RaiseEvent EditChange(Me, New _DSpreadEvents_EditChangeEvent(ActiveCol, ActiveRow))
+            ' What the handler sets in the cell being edited replaces the typed text, as in the Spread.
+            If c.Text <> editor.Text Then editor.Text = c.Text
         End Sub
 
         ''' <summary>A double click on a cell holding 0 or 1 toggles it as a check box and raises ButtonClicked.</summary>

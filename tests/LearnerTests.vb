@@ -25,15 +25,17 @@ Public Class LearnerTests
                 Assert.Equal("The SubTotal for male in table 2.4.1 + 2.4.2 must equal the male total in table 2.3.1", Messages.Single())
                 Assert.Empty(Query(path, "SELECT * FROM tbl_Learner_Enrolled"))
                 TypeInto(f.gridEnrolment, 7, 16, "3")
+                TypeInto(f.gridEnrolment, 10, 9, "x")
                 Click(f, "cmdSave")
                 Assert.Equal({3L, 2L, 3L, 2L}, Query(path, "SELECT Quantity FROM tbl_Learner_Enrolled WHERE Quantity > 0 ORDER BY LevelCD, GenderCD").Select(Function(r) r(0)))
+                Assert.Equal({8}, Query(path, "SELECT LevelCD FROM tbl_Levels_Offered WHERE Answer = 2").Select(Function(r) CInt(r(0))))
                 f.Dispose()
                 Dim again = App.Forms.frmLearnerInfo2
                 again.Show()
                 Dim g = again.gridEnrolment
-                Dim read = {Cell(g, 3, 10), Cell(g, 7, 11), Cell(g, 7, 16), Cell(g, 3, 9), Cell(g, 7, 19)}
+                Dim read = {3, 7}.SelectMany(Function(c) {9, 10, 11, 16, 17, 19, 20}.Select(Function(r) Cell(g, c, r))).Concat({Cell(g, 10, 9)}).ToList()
                 again.Dispose()
-                Assert.Equal({"3", "2", "3", Nothing, Nothing}, read)
+                Assert.Equal({Nothing, "3", "2", "3", "2", Nothing, Nothing, Nothing, "3", "2", "3", "2", Nothing, Nothing, "X"}, read)
             End Sub)
     End Sub
 
