@@ -151,9 +151,6 @@ Public Class frmEducatorSubjectMajor
         Dim lRecd As Object
         Dim lQDCD As Short
         Try
-            ' Existing rows are deleted and the ticked ones re-inserted. Only codes below 30 for
-            ' this data year are removed, so codes 30 and above stay.
-            cn.Execute("Delete from  tbl_Educator_qualificationtypes where IDnumber = '" & Replace(Vedid, "'", "''") & "' and qualificationCD < 30 and datayear = " & gYear)
             temp = Nothing
             gridQual.GetText(3, 3, temp)
 
@@ -165,6 +162,9 @@ Public Class frmEducatorSubjectMajor
                     Exit Sub
                 End If
             End If
+            ' Existing rows are deleted and the ticked ones re-inserted. Only codes below 30 for
+            ' this data year are removed, so codes 30 and above stay.
+            cn.Execute("Delete from  tbl_Educator_qualificationtypes where IDnumber = '" & Replace(Vedid, "'", "''") & "' and qualificationCD < 30 and datayear = " & gYear)
             For RowCounter = 7 To 38
                 temp = Nothing
                 gridQual.GetText(3, RowCounter, temp)
