@@ -120,6 +120,27 @@ Partial Class frmEducatorData
         Me.gridgeneral.Location = New System.Drawing.Point(12, 19)
         Me.gridgeneral.Name = "gridgeneral"
         Me.gridgeneral.OcxState = CType(resources.GetObject("gridgeneral.OcxState"), System.Windows.Forms.AxHost.State)
+        'The layout that the grid's OcxState held: its size, and headings named from the code.
+        Me.gridgeneral.MaxCols = 9 : Me.gridgeneral.MaxRows = 38
+        Me.gridgeneral.SetText(0, 3, "category (9)")
+        Me.gridgeneral.SetText(0, 4, "title (2), initials (4), surname (8)")
+        Me.gridgeneral.SetText(0, 5, "persalno (2), employeenumber (8)")
+        Me.gridgeneral.SetText(0, 7, "sace (2)")
+        Me.gridgeneral.SetText(0, 8, "genderCD (2), 4.9 citizenship (9)")
+        Me.gridgeneral.SetText(0, 9, "4.10 citizenshipcountry (5)")
+        Me.gridgeneral.SetText(0, 12, "dateofbirth (2), raceCD (9)")
+        Me.gridgeneral.SetText(0, 13, "cellphone (2), telephone_home (8)")
+        Me.gridgeneral.SetText(0, 14, "homelanguageCD (9)")
+        Me.gridgeneral.SetText(0, 15, "disabilityCD (9)")
+        Me.gridgeneral.SetText(0, 16, "DisabilityOther (2)")
+        Me.gridgeneral.SetText(0, 18, "actualcategoryCD (9)")
+        Me.gridgeneral.SetText(0, 19, "NatureofappointmentCD (9)")
+        Me.gridgeneral.SetText(0, 20, "AppointmentDurationCD (9)")
+        Me.gridgeneral.SetText(0, 21, "RemunerationCD (9)")
+        Me.gridgeneral.SetText(0, 22, "ictusage (9)")
+        For r As Integer = 28 To 37
+            Me.gridgeneral.SetText(0, r, "CourseName (2), Own (5), Department (6), CourseHours (7), CourseProvider (8)")
+        Next
         Me.gridgeneral.Size = New System.Drawing.Size(895, 658)
         Me.gridgeneral.TabIndex = 0
         '

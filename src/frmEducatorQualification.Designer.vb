@@ -123,9 +123,11 @@ Partial Class frmEducatorQualification
         Me.gridQual.Location = New System.Drawing.Point(6, 19)
         Me.gridQual.Name = "gridQual"
         Me.gridQual.OcxState = CType(resources.GetObject("gridQual.OcxState"), System.Windows.Forms.AxHost.State)
-        'The layout that the grid's OcxState held: each tick row's qualification code in column 1; row 10 is a heading.
+        'The layout that the grid's OcxState held: its size, headings named from the code, and each tick row's qualification code in column 1; row 10 is a heading.
+        Me.gridQual.MaxCols = 3 : Me.gridQual.MaxRows = 18
         For r As Integer = 5 To 18
-            If r <> 10 Then Me.gridQual.SetText(1, r, r + If(r < 10, 25, 24))
+            Dim code As Integer = r + If(r < 10, 25, 24)
+            If r <> 10 Then Me.gridQual.SetText(1, r, code) : Me.gridQual.SetText(0, r, "qualificationCD " & code & " (3)")
         Next
         Me.gridQual.Size = New System.Drawing.Size(590, 290)
         Me.gridQual.TabIndex = 0

@@ -124,9 +124,12 @@ Me.GroupBox2.TabStop = False
 Me.gridQual.Location = New System.Drawing.Point(6, 19)
 Me.gridQual.Name = "gridQual"
 Me.gridQual.OcxState = CType(resources.GetObject("gridQual.OcxState"), System.Windows.Forms.AxHost.State)
-'The layout that the grid's OcxState held: each tick row's qualification code in column 1; rows 9, 23 and 28 are headings.
+'The layout that the grid's OcxState held: its size, headings named from the code, and each tick row's qualification code in column 1; rows 9, 23 and 28 are headings.
+Me.gridQual.MaxCols = 9 : Me.gridQual.MaxRows = 38
+Me.gridQual.SetText(0, 3, "qualificationCategory (3)")
 For r As Integer = 7 To 38
-    If r <> 9 AndAlso r <> 23 AndAlso r <> 28 Then Me.gridQual.SetText(1, r, r - If(r < 9, 6, If(r < 23, 7, If(r < 28, 8, 9))))
+    Dim code As Integer = r - If(r < 9, 6, If(r < 23, 7, If(r < 28, 8, 9)))
+    If r <> 9 AndAlso r <> 23 AndAlso r <> 28 Then Me.gridQual.SetText(1, r, code) : Me.gridQual.SetText(0, r, "qualificationCD " & code & " (3)")
 Next
 Me.gridQual.Size = New System.Drawing.Size(628, 592)
 Me.gridQual.TabIndex = 0

@@ -158,7 +158,9 @@ Partial Class frmInactiveEducators
 		Me.gridEducator.Location = New System.Drawing.Point(7, 47)
 		Me.gridEducator.Name = "gridEducator"
 		Me.gridEducator.OcxState = CType(resources.GetObject("gridEducator.OcxState"), System.Windows.Forms.AxHost.State)
-		'The layout that the grid's OcxState held: column 4 ticks a restore and column 5 a delete.
+		'The layout that the grid's OcxState held: its size, a heading named from the code, and column 4 ticks a restore and column 5 a delete.
+		Me.gridEducator.MaxCols = 5 : Me.gridEducator.MaxRows = 100
+		Me.gridEducator.SetText(4, 0, "ActiveStatus")
 		Me.gridEducator.Col = 4 : Me.gridEducator.Col2 = 5 : Me.gridEducator.Row = 1 : Me.gridEducator.Row2 = 100
 		Me.gridEducator.BlockMode = True : Me.gridEducator.CellType = FPSpread.CellTypeConstants.CellTypeCheckBox : Me.gridEducator.BlockMode = False
 		Me.gridEducator.Size = New System.Drawing.Size(637, 517)

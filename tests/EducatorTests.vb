@@ -11,7 +11,7 @@ Public Class EducatorTests
 
 
     <Fact>
-    Public Sub AnEducatorIsAddedByIDSavedListedAndAKnownIDOpensForEditing()
+    Public Sub AnEducatorIsAddedByIDThroughItsCellsListedAndAKnownIDOpensForEditing()
         Run(Sub()
                 Dim list = App.Forms.frmSelectEducator
                 list.Show()
@@ -19,52 +19,44 @@ Public Class EducatorTests
                 Answers.Enqueue(DialogResult.Cancel)
                 Click(list, "cmdAddNew")
                 Assert.Equal("You must enter an ID number to continue", Messages.Single())
+                AddEducator(list, "8001015009087", "Dlamini")
+                Assert.Equal({"You must enter an ID number to continue", "Please answer question 4.9"}, Messages)
+                Assert.Equal({"Dlamini", "8001015009087"}, Query(path, "SELECT Surname, IDNumber FROM tbl_Educator_Information WHERE NatEMIS = 700100001").Single().Cast(Of String)())
+                Assert.Equal("8001015009087", Cell(list.gridEducator, 2, 1))
                 Answers.Enqueue("8001015009087")
                 Click(list, "cmdAddNew")
-                Dim data = App.Forms.frmEducatorData
-                Assert.True(data.Visible)
-                Dim g = data.gridgeneral
-                Click(data, "cmdSave")
-                Assert.Equal("Please answer question 4.9", Messages.Last())
-                For Each c In {"9,8", "2,8", "9,12", "9,3", "9,14", "9,21", "9,15", "9,18", "9,19", "9,20", "9,22"}
-                    Dim p = c.Split(","c)
-                    g.SetText(CInt(p(0)), CInt(p(1)), "1")
-                Next
-                g.SetText(2, 4, "Mr") : g.SetText(8, 4, "Dlamini") : g.SetText(4, 4, "S") : g.SetText(2, 12, "1980-01-01") : g.SetText(2, 10, "8001015009087") : g.SetText(5, 9, "South Africa")
-                Click(data, "cmdSave")
-                Assert.True(Query(path, "SELECT * FROM tbl_Educator_Information").Count = 1, String.Join(" | ", Messages))
-                Assert.Equal({"Dlamini", "8001015009087"}, Query(path, "SELECT Surname, IDNumber FROM tbl_Educator_Information WHERE NatEMIS = 700100001").Single().Cast(Of String)())
-                data.Dispose()
-                list.Dispose()
-                Dim again = App.Forms.frmSelectEducator
-                again.Show()
-                Assert.Contains("8001015009087", Enumerable.Range(1, 5).Select(Function(r) Cell(again.gridEducator, 2, r)))
-                Answers.Enqueue("8001015009087")
-                Click(again, "cmdAddNew")
                 Assert.Equal("Dlamini", Cell(App.Forms.frmEducatorData.gridgeneral, 8, 4))
                 App.Forms.frmEducatorData.Dispose()
-                again.Dispose()
+                list.Dispose()
             End Sub)
     End Sub
 
-    Private Sub AddEducator(id As String, surname As String)
-        cn.Execute("INSERT INTO tbl_Educator_Information(NatEMIS,ProvinceCD,DataYear,IDNumber,Title,Surname,Initials,PersalNo,DateOfBirth,GenderCD,RaceCD,HomeLanguageCD,Citizenship,DisabilityCD,Category,ActualCategoryCD,AppointmentDurationCD,NatureOfAppointmentCD,RemunerationCD,ICTUsage,ActiveStatus) " &
-                   "VALUES (700100001,7,2015,'" & id & "','Mr','" & surname & "','S',0,'1980-01-01',1,1,1,1,1,1,1,1,1,1,1,1)")
-        cn.Execute("INSERT INTO tbl_Educator_Training(NatEMIS,IDNumber,CaptureCD,DataYear,CourseName,CourseHours) VALUES (700100001,'" & id & "',1,2015,'First Aid',8)")
-        cn.Execute("INSERT INTO tbl_Educator_QualificationTypes(NatEMIS,IDNumber,DataYear,QualificationCD) VALUES (700100001,'" & id & "',2015,30)")
+    ''' <summary>Adds an educator as a new user does: Add New with the ID, a Save that asks for the answers, the answers and a training line typed into frmEducatorData's cells, Save, back to the list.</summary>
+    Private Sub AddEducator(list As frmSelectEducator, id As String, surname As String)
+        Answers.Enqueue(id)
+        Click(list, "cmdAddNew")
+        Dim g = App.Forms.frmEducatorData.gridgeneral
+        Click(App.Forms.frmEducatorData, "cmdSave")
+        For Each c In {"9,8", "2,8", "9,12", "9,3", "9,14", "9,21", "9,15", "9,18", "9,19", "9,20", "9,22"}
+            Dim p = c.Split(","c)
+            TypeInto(g, CInt(p(0)), CInt(p(1)), "1")
+        Next
+        TypeInto(g, 2, 4, "Mr") : TypeInto(g, 8, 4, surname) : TypeInto(g, 4, 4, "S") : TypeInto(g, 2, 12, "1980-01-01") : TypeInto(g, 2, 28, "First Aid")
+        Click(App.Forms.frmEducatorData, "cmdSave")
+        Click(App.Forms.frmEducatorData, "cmdPrevious")
     End Sub
 
     <Fact>
     Public Sub AnEducatorIsEditedWithTrainingAndNextOpensTheSubjectMajors()
-        AddEducator("8001015009087", "Dlamini")
         Run(Sub()
                 Dim list = App.Forms.frmSelectEducator
                 list.Show()
+                AddEducator(list, "8001015009087", "Dlamini")
                 list.gridEducator.SetActiveCell(1, 1)
                 Click(list, "cmdEdit")
                 Dim data = App.Forms.frmEducatorData
                 Assert.Equal({"Dlamini", "First Aid"}, {Cell(data.gridgeneral, 8, 4), Cell(data.gridgeneral, 2, 28)})
-                data.gridgeneral.SetText(8, 4, "Mokoena") : data.gridgeneral.SetText(2, 29, "Literacy")
+                TypeInto(data.gridgeneral, 8, 4, "Mokoena") : TypeInto(data.gridgeneral, 2, 29, "Literacy")
                 Messages.Clear()
                 Click(data, "cmdSave")
                 Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
@@ -72,7 +64,7 @@ Public Class EducatorTests
                 Assert.Equal({"First Aid", "Literacy"}, Query(path, "SELECT CourseName FROM tbl_Educator_Training ORDER BY CourseName").Select(Function(r) r(0)))
                 Click(data, "cmdNext")
                 Dim majors = App.Forms.frmEducatorSubjectMajor
-                majors.gridQual.SetText(3, 7, "1")
+                TypeInto(majors.gridQual, 3, 7, "1")
                 Click(majors, "cmdSave")
                 majors.Dispose()
                 Assert.Single(Query(path, "SELECT * FROM tbl_Educator_QualificationTypes WHERE QualificationCD = 1 AND IDNumber = '8001015009087'"))
@@ -82,12 +74,16 @@ Public Class EducatorTests
 
     <Fact>
     Public Sub UpdateIDRefusesAnIDInUseAndReKeysTheEducatorsRows()
-        AddEducator("8001015009087", "Dlamini")
-        AddEducator("7502025009088", "Naidoo")
         Run(Sub()
                 Dim list = App.Forms.frmSelectEducator
                 list.Show()
+                AddEducator(list, "8001015009087", "Dlamini")
+                AddEducator(list, "7502025009088", "Naidoo")
                 list.gridEducator.SetActiveCell(1, 1)
+                Click(list, "cmdQualifications")
+                TypeInto(App.Forms.frmEducatorQualification.gridQual, 3, 5, "1")
+                Click(App.Forms.frmEducatorQualification, "cmdSave")
+                App.Forms.frmEducatorQualification.Dispose()
                 Messages.Clear()
                 Answers.Enqueue("7502025009088")
                 Click(list, "cmdUpdateID")
@@ -104,11 +100,11 @@ Public Class EducatorTests
 
     <Fact>
     Public Sub ADeletedEducatorIsListedAsInactivePrintedRestoredAndDeletedForGood()
-        AddEducator("8001015009087", "Dlamini")
         IO.File.Delete(AxFPSpread.PrinterStandIn.OutputFile)
         Run(Sub()
                 Dim list = App.Forms.frmSelectEducator
                 list.Show()
+                AddEducator(list, "8001015009087", "Dlamini")
                 Click(list, "cmdPrint")
                 Assert.Contains("S  Dlamini" & vbTab & "8001015009087", IO.File.ReadAllText(AxFPSpread.PrinterStandIn.OutputFile))
                 list.gridEducator.SetActiveCell(1, 1)
@@ -143,29 +139,33 @@ Public Class EducatorTests
     End Sub
 
     <Fact>
-    Public Sub SubjectMajorsAndQualificationsAreSavedAndReadBack()
-        AddEducator("8001015009087", "Dlamini")
+    Public Sub SubjectMajorsAndQualificationsAreSavedAndReadBackAndARefusedCategoryKeepsTheMajors()
         Run(Sub()
                 Dim list = App.Forms.frmSelectEducator
                 list.Show()
+                AddEducator(list, "8001015009087", "Dlamini")
                 list.gridEducator.SetActiveCell(1, 1)
                 Click(list, "cmdSpecialisation")
                 Dim majors = App.Forms.frmEducatorSubjectMajor
-                majors.gridQual.SetText(3, 3, "12")
-                majors.gridQual.SetText(3, 12, "1")
+                TypeInto(majors.gridQual, 3, 3, "12")
+                TypeInto(majors.gridQual, 3, 12, "1")
                 Click(majors, "cmdSave")
                 Click(majors, "cmdNext")
                 Dim quals = App.Forms.frmEducatorQualification
-                Assert.Equal("1", Cell(quals.gridQual, 3, 5))
-                quals.gridQual.SetText(3, 5, "")
-                quals.gridQual.SetText(3, 18, "1")
+                TypeInto(quals.gridQual, 3, 18, "1")
                 Click(quals, "cmdSave")
                 quals.Dispose()
                 Assert.Equal({5S, 42S}, Query(path, "SELECT QualificationCD FROM tbl_Educator_QualificationTypes ORDER BY QualificationCD").Select(Function(r) r(0)))
                 Assert.Equal(12.0, Query(path, "SELECT QualificationCategory FROM tbl_Educator_Information").Single()(0))
                 Click(list, "cmdSpecialisation")
-                Assert.Equal({"1", "12"}, {Cell(App.Forms.frmEducatorSubjectMajor.gridQual, 3, 12), Cell(App.Forms.frmEducatorSubjectMajor.gridQual, 3, 3)})
-                App.Forms.frmEducatorSubjectMajor.Dispose()
+                majors = App.Forms.frmEducatorSubjectMajor
+                Assert.Equal({"1", "12"}, {Cell(majors.gridQual, 3, 12), Cell(majors.gridQual, 3, 3)})
+                TypeInto(majors.gridQual, 3, 3, "9")
+                Messages.Clear()
+                Click(majors, "cmdSave")
+                Assert.Equal("Please Insert a value for qualification category from a range of 10 to 14 to continue", Messages.Single())
+                Assert.Equal({5S, 42S}, Query(path, "SELECT QualificationCD FROM tbl_Educator_QualificationTypes ORDER BY QualificationCD").Select(Function(r) r(0)))
+                majors.Dispose()
                 list.Dispose()
             End Sub)
     End Sub
