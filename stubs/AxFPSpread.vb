@@ -127,7 +127,6 @@ Namespace AxFPSpread
             view.AllowUserToDeleteRows = False
             view.AllowUserToResizeRows = False
             view.RowHeadersWidth = 40
-            view.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
             view.SelectionMode = DataGridViewSelectionMode.CellSelect
             view.MultiSelect = False
             Controls.Add(view)
@@ -371,7 +370,8 @@ Namespace AxFPSpread
                 Grow(col, 1)
                 Dim column = view.Columns(col - 1)
                 column.HeaderText = If(var Is Nothing, "", var.ToString())
-                column.Width = Math.Max(column.Width, column.GetPreferredWidth(DataGridViewAutoSizeColumnMode.ColumnHeader, True))
+                Dim fits = TextRenderer.MeasureText(column.HeaderText, view.Font, New Size(column.Width - 8, 0), TextFormatFlags.WordBreak)
+                view.ColumnHeadersHeight = Math.Max(view.ColumnHeadersHeight, fits.Height + 8)
                 Return True
             End If
             Dim c = CellAt(col, row, True)
