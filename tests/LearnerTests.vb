@@ -75,8 +75,7 @@ Public Class LearnerTests
                 Dim grid = Find(Of AxFPSpread.AxvaSpread)(f, gridName)
                 Messages.Clear()
                 For Each c In cells
-                    Dim p = c.Split(","c)
-                    TypeInto(grid, CInt(p(0)), CInt(p(1)), p(2))
+                    TypeCells(grid, c)
                     If mismatch IsNot Nothing AndAlso c Is cells(0) Then
                         Click(f, "cmdSave")
                         Assert.Equal(mismatch, Messages.Single())

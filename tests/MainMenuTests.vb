@@ -75,10 +75,7 @@ Public Class MainMenuTests
                 Click(general, "cmdNext")
                 Dim page2 = App.Forms.frmGeneralInfo2
                 Dim t = page2.gridTimes
-                For Each c In {"6,3,1", "3,5,1", "6,5,2", "9,5,1", "9,7,5", "9,8,6", "9,9,2", "4,14,150", "6,29,28.1", "6,30,-40"}
-                    Dim p = c.Split(","c)
-                    TypeInto(t, CInt(p(0)), CInt(p(1)), p(2))
-                Next
+                TypeCells(t, "6,3,1", "3,5,1", "6,5,2", "9,5,1", "9,7,5", "9,8,6", "9,9,2", "4,14,150", "6,29,28.1", "6,30,-40")
                 Messages.Clear()
                 Click(page2, "cmdSave")
                 Assert.Equal("Latitude value must be between -35 and -22", Messages.Single())

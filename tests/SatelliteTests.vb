@@ -90,10 +90,7 @@ Public Class SatelliteTests
                 Click(AddSatellite("Hillside"), "cmdNext")
                 Dim f = App.Forms.frmSatelliteInfo2
                 Dim g = f.gridTimes
-                For Each c In {"6,3,1", "3,5,8", "6,5,2", "9,5,1", "7,7,5", "7,8,6", "7,9,1", "5,12,40", "5,13,-26"}
-                    Dim p = c.Split(","c)
-                    TypeInto(g, CInt(p(0)), CInt(p(1)), p(2))
-                Next
+                TypeCells(g, "6,3,1", "3,5,8", "6,5,2", "9,5,1", "7,7,5", "7,8,6", "7,9,1", "5,12,40", "5,13,-26")
                 Messages.Clear()
                 Click(f, "cmdSave")
                 Assert.Equal("Longitude value must be between 16 and 33", Messages.Single())

@@ -97,6 +97,14 @@ Public Module Ui
         view.EndEdit()
     End Sub
 
+    ''' <summary>Types each "col,row,text" into its grid cell with TypeInto.</summary>
+    Public Sub TypeCells(grid As AxFPSpread.AxvaSpread, ParamArray cells As String())
+        For Each c In cells
+            Dim p = c.Split(","c)
+            TypeInto(grid, CInt(p(0)), CInt(p(1)), p(2))
+        Next
+    End Sub
+
     ''' <summary>Double-clicks a grid cell as a user ticks a check box.</summary>
     Public Sub Tick(grid As AxFPSpread.AxvaSpread, col As Integer, row As Integer)
         ClickCell(grid, col, row, "OnCellDoubleClick")
