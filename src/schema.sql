@@ -1,10 +1,11 @@
 -- The survey database: every table and column that the program's SQL reads or writes.
 -- Make a database file from it with: sqlite3 LANMEROAnnualPRIRIFEN2015.mdb < schema.sql
--- Yes/No columns are YESNO; the first user is Administrator, password admin1 (stored encoded
--- with its user code, as modEncryption.Encode_Decode_Password encodes it).
+-- Yes/No columns are YESNO; the first user is Administrator, password admin (stored encoded
+-- with its user code, as modEncryption.Encode_Decode_Password encodes it). User names match
+-- without regard to case, as Jet matches text.
 
-CREATE TABLE GlobalSec (UserCode INTEGER PRIMARY KEY, UserName TEXT, UserPassword TEXT, SystemAdmin YESNO, SystemUser YESNO, CaptureID SMALLINT);
-INSERT INTO GlobalSec VALUES (1, 'Administrator', 'GOQvfa', 1, 1, 1);
+CREATE TABLE GlobalSec (UserCode INTEGER PRIMARY KEY, UserName TEXT COLLATE NOCASE, UserPassword TEXT, SystemAdmin YESNO, SystemUser YESNO, CaptureID SMALLINT);
+INSERT INTO GlobalSec VALUES (1, 'Administrator', 'GOQvf', 1, 1, 1);
 
 CREATE TABLE DataLogTable (SYear TEXT, UserName TEXT, UserCode INTEGER, DataTable TEXT, NatEMIS DOUBLE, EntryDate DATETIME);
 
@@ -16,9 +17,9 @@ CREATE TABLE tbl_General_Information (NatEMIS DOUBLE, ProvinceCD SMALLINT, Captu
   YearUpdated TEXT, CentreManager TEXT, AdminComputer DOUBLE, InternetAccess DOUBLE, Longitude DOUBLE, Latitude DOUBLE);
 
 CREATE TABLE tbl_Annual_Fee (NatEMIS DOUBLE, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, LevelCD SMALLINT, Fee DOUBLE);
-CREATE TABLE tbl_Duration_Operational (NatEMIS DOUBLE, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, DaysOperational DOUBLE, HoursOperational DOUBLE);
+CREATE TABLE tbl_Duration_Operational (NatEMIS DOUBLE, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, DaysOperational DOUBLE, HoursOperational TEXT);
 CREATE TABLE tbl_Time_Operational (NatEMIS DOUBLE, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, TimeOperationalCD SMALLINT, Answer SMALLINT);
-CREATE TABLE tbl_CentreManagement (NatEMIS DOUBLE, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, CentreManagementCD SMALLINT, Answer SMALLINT);
+CREATE TABLE tbl_CentreManagement (NatEMIS DOUBLE, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, CentreManagementCD SMALLINT, Answer TEXT);
 CREATE TABLE tbl_Levels_Offered (NatEMIS DOUBLE, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, LevelCD SMALLINT, Answer SMALLINT);
 CREATE TABLE tbl_StaffCount (NatEMIS DOUBLE, StaffCategoryCD SMALLINT, GenderCD SMALLINT, RemunerationCD SMALLINT, DurationCD SMALLINT,
   AppointmentNatureCD SMALLINT, DataYear SMALLINT, Quantity INTEGER, CaptureCD SMALLINT);
@@ -54,7 +55,7 @@ CREATE TABLE tbl_Satellite_Information (SatelliteNumber INTEGER PRIMARY KEY AUTO
   Postal_Box TEXT, Postal_Bag TEXT, Postal_Office TEXT, Postal_Town TEXT, Postal_Code TEXT,
   Telephone_Number TEXT, TeleFax_Number TEXT, Telephone_HomeNumber TEXT, Email TEXT, Municipality TEXT, YearUpdated TEXT, SatelliteManager TEXT,
   AdminComputer DOUBLE, InternetAccess DOUBLE, Longitude DOUBLE, Latitude DOUBLE);
-CREATE TABLE tbl_Satellite_Duration (SatelliteNumber INTEGER, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, DaysOperational DOUBLE, HoursOperational DOUBLE);
+CREATE TABLE tbl_Satellite_Duration (SatelliteNumber INTEGER, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, DaysOperational DOUBLE, HoursOperational TEXT);
 CREATE TABLE tbl_Satellite_Time (SatelliteNumber INTEGER, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, TimeOperationalCD SMALLINT, Answer SMALLINT);
 
 CREATE TABLE tbl_AnnexureA (NatEMIS DOUBLE, ProvinceCD SMALLINT, CaptureCD SMALLINT, DataYear SMALLINT, CountryCD SMALLINT, Quantity INTEGER);

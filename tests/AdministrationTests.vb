@@ -174,7 +174,7 @@ Public Class AdministrationTests
                 Answers.Enqueue("wrong1")
                 Click(f, "cmdEdit")
                 Assert.Equal("This is not the correct password.", Messages.Single())
-                Answers.Enqueue("admin1")
+                Answers.Enqueue("admin")
                 ModalActions.Enqueue(Sub(maintain)
                                          Find(Of TextBox)(maintain, "txtPassword").Text = "new22"
                                          Find(Of TextBox)(maintain, "txtConfirm").Text = "new22"

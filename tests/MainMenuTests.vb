@@ -75,14 +75,14 @@ Public Class MainMenuTests
                 Click(general, "cmdNext")
                 Dim page2 = App.Forms.frmGeneralInfo2
                 Dim t = page2.gridTimes
-                TypeCells(t, "6,3,1", "3,5,1", "6,5,2", "9,5,1", "9,7,5", "9,8,6", "9,9,2", "4,14,150", "6,29,28.1", "6,30,-40")
+                TypeCells(t, "6,3,1", "3,5,1", "6,5,2", "9,5,1", "9,7,5", "9,8,7,5", "9,9,2", "9,25,1", "3,25,Church council", "4,14,150", "6,29,28.1", "6,30,-40")
                 Messages.Clear()
                 Click(page2, "cmdSave")
                 Assert.Equal("Latitude value must be between -35 and -22", Messages.Single())
                 Assert.Empty(Query(path, "SELECT * FROM tbl_Duration_Operational"))
                 TypeInto(t, 6, 30, "-25.7")
                 Click(page2, "cmdSave")
-                Assert.Equal({5.0, 6.0}, Query(path, "SELECT DaysOperational, HoursOperational FROM tbl_Duration_Operational WHERE NatEMIS = 700300003").Single())
+                Assert.Equal({5.0, "7,5"}, Query(path, "SELECT DaysOperational, HoursOperational FROM tbl_Duration_Operational WHERE NatEMIS = 700300003").Single())
                 Assert.Equal(-25.7, Query(path, "SELECT Latitude FROM tbl_General_Information WHERE NatEMIS = 700300003").Single()(0))
                 Click(page2, "cmdMenu")
                 menu.optAll.Checked = False
@@ -93,7 +93,7 @@ Public Class MainMenuTests
                 App.Forms.frmGeneralInfo1.Dispose()
                 Dim again = App.Forms.frmGeneralInfo2
                 again.Show()
-                Assert.Equal({"6", "150", "-25.7"}, {Cell(again.gridTimes, 9, 8), Cell(again.gridTimes, 4, 14), Cell(again.gridTimes, 6, 30)})
+                Assert.Equal({"7,5", "Church council", "150", "-25.7"}, {Cell(again.gridTimes, 9, 8), Cell(again.gridTimes, 3, 25), Cell(again.gridTimes, 4, 14), Cell(again.gridTimes, 6, 30)})
                 again.Dispose()
                 menu.Dispose()
             End Sub)

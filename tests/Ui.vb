@@ -100,7 +100,7 @@ Public Module Ui
     ''' <summary>Types each "col,row,text" into its grid cell with TypeInto.</summary>
     Public Sub TypeCells(grid As AxFPSpread.AxvaSpread, ParamArray cells As String())
         For Each c In cells
-            Dim p = c.Split(","c)
+            Dim p = c.Split({","c}, 3)
             TypeInto(grid, CInt(p(0)), CInt(p(1)), p(2))
         Next
     End Sub
