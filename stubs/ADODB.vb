@@ -91,6 +91,20 @@ Namespace ADODB
             Return rs
         End Function
 
+        ''' <summary>Starts a transaction: what runs on the connection until CommitTrans or RollbackTrans is kept or undone as one.</summary>
+        Public Function BeginTrans() As Integer
+            Execute("BEGIN")
+            Return 1
+        End Function
+
+        Public Sub CommitTrans()
+            Execute("COMMIT")
+        End Sub
+
+        Public Sub RollbackTrans()
+            Execute("ROLLBACK")
+        End Sub
+
         Friend Function NewCommand(sql As String, values As IEnumerable(Of Object)) As SqliteCommand
             If Db Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
             Dim cmd As New SqliteCommand(sql, Db)
