@@ -147,8 +147,8 @@ Public Class frmDataCaptured
                 Exit Sub
             End If
 
-            ' The sheet name in the workbook comes from reportString, which the learner and
-            ' educator view options set.
+            ' The sheet name in the workbook comes from reportString, which each loader of the
+            ' general list and the learner and educator view options set.
             exportFile = reportString
 
 
@@ -272,6 +272,7 @@ Public Class frmDataCaptured
 
             ' Setting MaxRows to Nothing gives zero rows and clears the previous view.
             gridschools.MaxRows = Nothing
+            reportString = "General Data"
             col = 1
 
             rowAdd = 1
@@ -416,6 +417,7 @@ Public Class frmDataCaptured
         On Error GoTo Err_Init
 
         gridschools.MaxRows = Nothing
+        reportString = "General Data"
         Dim rowAdd = 1
         gridschools.SetText(3, 0, " ")
         Call OpenCon()

@@ -9,6 +9,7 @@ Public Class frmEmisNumber
 
 	Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
 		Dim rstCentre As Recordset
+		Dim inTrans As Boolean
         Try
             rstCentre = New ADODB.Recordset
             Dim cmdCheck As New ADODB.Command
@@ -25,6 +26,7 @@ Public Class frmEmisNumber
                 Dim msg As String = "You already have a centre with the EMIS number " & Me.txtNewEMIS.Text & " and cannot use this number again. " & "Please enter another valid EMIS number."
                 UserMessage(msg)
                 txtNewEMIS.Text = ""
+                rstCentre.Close()
                 Exit Sub
             End If
             rstCentre.Close()
@@ -32,7 +34,10 @@ Public Class frmEmisNumber
 
 
             ' Every listed table has its natemis rows moved from the original number to the new
-            ' one. A table left off this list keeps the old number.
+            ' one. A table left off this list keeps the old number. They change as one: a failure
+            ' part way rolls back the tables already moved.
+            cn.BeginTrans()
+            inTrans = True
             UpdateTable("tbl_General_Information")
             UpdateTable("tbl_staffcount")
             UpdateTable("tbl_Educator_Information")
@@ -57,12 +62,15 @@ Public Class frmEmisNumber
             UpdateTable("tbl_Levels_Offered")
             UpdateTable("tbl_Time_Operational")
             UpdateTable("tbl_Learner_FETProgrammes")
+            cn.CommitTrans()
+            inTrans = False
 
             ' The overview reloads only after all tables have been updated.
             My.Forms.frmDataCaptured.Getgeneral()
             gEmisnumber = 0
             Me.Close()
         Catch ex As Exception
+            If inTrans Then cn.RollbackTrans()
             ErrorMessage("frmEMISNumber", Err.Description, "Update EMIS number routine", Err.Number)
         End Try
 

@@ -102,6 +102,7 @@ Public Class frmUsers
                                 .Fields(ctr + 2).value = False
                             End If
                         Case 3
+                            .Fields(ctr + 2).value = 0
                             If tvwrights.Nodes("SingleCapture").Checked Then .Fields(ctr + 2).value = 1
                             If tvwrights.Nodes("DoubleCapture").Checked Then .Fields(ctr + 2).value = 2
                     End Select
@@ -152,6 +153,7 @@ Public Class frmUsers
 
 
         Catch ex As Exception
+            ErrorMessage("frmUsers", Err.Description, "Delete user Button", Err.Number)
             Exit Sub
         End Try
 
@@ -287,10 +289,12 @@ Public Class frmUsers
                 CheckRights = True
             Else
                 CheckRights = False
+                Exit Do
             End If
 
             rs.MoveNext()
         Loop
+        rs.Close()
 
     End Function
 

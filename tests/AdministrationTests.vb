@@ -58,6 +58,25 @@ Public Class AdministrationTests
     End Sub
 
     <Fact>
+    Public Sub ChangeEmisThatFailsPartWayKeepsTheOldNumberInEveryTable()
+        cn.Execute("DROP TABLE tbl_Learner_FETProgrammes")
+        Run(Sub()
+                Dim f = App.Forms.frmDataCaptured
+                f.Show()
+                f.gridschools.SetActiveCell(1, 1)
+                Click(f, "cmdChangeEMIS")
+                Dim emis = App.Forms.frmEmisNumber
+                Find(Of TextBox)(emis, "txtNewEMIS").Text = "700900009"
+                Messages.Clear()
+                Click(emis, "cmdSave")
+                Assert.StartsWith("An error occurred in the Update EMIS number routine", Messages.Single())
+                Assert.Equal(1, Query(path, "SELECT count(*) FROM tbl_General_Information WHERE NatEMIS = 700100001")(0)(0))
+                Click(emis, "cmdCancel")
+                f.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CancelOnUpdateEmisLeavesTheScreenUsable()
         Run(Sub()
                 Dim f = App.Forms.frmDataCaptured
@@ -161,6 +180,21 @@ Public Class AdministrationTests
                 Assert.Equal("Only a user with System Administration rights can open the administrative functions.", Messages.Single())
                 Assert.Empty(Application.OpenForms.OfType(Of frmDataCaptured))
                 App.Forms.frmSelectSchool.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DoneStaysOpenWhileAnyUserLacksRights()
+        cn.Execute("INSERT INTO GlobalSec VALUES (2, 'Sipho', 'x', 0, 0, 0)")
+        cn.Execute("INSERT INTO GlobalSec VALUES (3, 'Lerato', 'y', 0, 1, 1)")
+        Run(Sub()
+                Dim f = App.Forms.frmUsers
+                f.Show()
+                Messages.Clear()
+                Click(f, "cmdDone")
+                Assert.StartsWith("Maintain user dialog box cannot be closed.", Messages.Single())
+                Assert.True(f.Visible)
+                f.Dispose()
             End Sub)
     End Sub
 
