@@ -251,7 +251,8 @@ Public Class frmEducatorData
                 Exit Sub
             End If
 
-            Call SaveEducatorInformation(Vedid)
+            ' A failed save has shown its error and keeps the user's entries on screen.
+            If Not SaveEducatorInformation(Vedid) Then Exit Sub
 
 
             ' The saved record is read back into the grid. If no row with this ID is found, the
@@ -302,7 +303,7 @@ Public Class frmEducatorData
         End Try
     End Sub
 
-    Private Sub SaveEducatorInformation(ByRef Vedid As String)
+    Private Function SaveEducatorInformation(ByRef Vedid As String) As Boolean
 
         rs = New ADODB.Recordset
         Try
@@ -333,6 +334,7 @@ Public Class frmEducatorData
             '3.2
             Dim title As Object = Nothing
             gridgeneral.GetText(2, 4, title)
+            If title Is Nothing Then title = ""
             rs.Fields("title").Value = safesql(title)
 
             '3.3
@@ -496,12 +498,13 @@ Public Class frmEducatorData
             ' The log entry is written only after Update succeeds, since an error jumps straight
             ' to the Catch.
             SaveLogData(g_user, g_usercode, "Educator Data :" & Vedid, gEmisnumber, Now)
+            SaveEducatorInformation = True
 
         Catch ex As Exception
 
             ErrorMessage("frmEducatorData", Err.Description, "Save Data Routine", Err.Number)
         End Try
-    End Sub
+    End Function
 
     Private Sub getEducatorData(ByRef Vedid As String)
         'Retrieve Educator Data
@@ -678,9 +681,9 @@ Public Class frmEducatorData
         End With
 
 
-        gridgeneral.GetText(2, 4, surname)
+        gridgeneral.GetText(8, 4, surname)
         With gridgeneral
-            .Col = 2
+            .Col = 8
             .Row = 4
             If surname Is Nothing Or surname = "" Then
                 .BackColor = Color.Yellow
@@ -862,7 +865,7 @@ Public Class frmEducatorData
                 gridgeneral.GetText(8, C, CourseProvider)
                 If CourseHours Is Nothing Then
                     CourseHours = 0
-                ElseIf CourseHours = (TypeOf CourseHours Is Double) Then
+                ElseIf Not IsNumeric(CourseHours) Then
                     CourseHours = 0
                 End If
 
@@ -958,7 +961,6 @@ Public Class frmEducatorData
         Catch ex As Exception
             ErrorMessage("frmEducatorData", Err.Description, "Get Training Data Routine", Err.Number)
 
-            End
         End Try
     End Sub
 

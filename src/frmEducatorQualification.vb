@@ -108,6 +108,10 @@ Public Class frmEducatorQualification
                     qual = rs.Fields("qualificationCD").Value - 25
                 ElseIf teststring >= 35 AndAlso teststring <= 42 Then
                     qual = rs.Fields("qualificationCD").Value - 24
+                Else
+                    ' Codes below 30 are the subject majors page's and have no row here.
+                    rs.MoveNext()
+                    Continue Do
                 End If
                 gridQual.SetText(3, qual, "1")
 
@@ -127,7 +131,7 @@ Public Class frmEducatorQualification
         End Try
     End Sub
 
-    Private Sub SaveEducatorQualifications()
+    Private Function SaveEducatorQualifications() As Boolean
         Dim testnumber As Object
         Dim type As Short
         Dim qual As Short
@@ -155,15 +159,15 @@ Public Class frmEducatorQualification
             ' A yellow Save button marks unsaved edits. It is set on any grid mouse-down and
             ' cleared here only after every insert has run.
             cmdSave.BackColor = System.Drawing.SystemColors.Control
+            SaveEducatorQualifications = True
         Catch ex As Exception
             Call ErrorMessage("frmEducatorQualification", Err.Description, "Save Data Routine", Err.Number)
         End Try
-    End Sub
+    End Function
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try
-            Call SaveEducatorQualifications()
-            Call SaveLogData(g_user, g_usercode, "Educator Qualifications: " & Vedid, gEmisnumber, Now())
+            If SaveEducatorQualifications() Then Call SaveLogData(g_user, g_usercode, "Educator Qualifications: " & Vedid, gEmisnumber, Now())
         Catch ex As Exception
             MsgBox(Err.Description)
 

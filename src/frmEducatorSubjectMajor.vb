@@ -100,6 +100,10 @@ Public Class frmEducatorSubjectMajor
                             Else
                                 If v >= 20 AndAlso v <= 29 Then
                                     lcolumn = .Fields("qualificationCD").Value + 9
+                                Else
+                                    ' Codes 30 and above are the qualifications page's and have no row here.
+                                    .MoveNext()
+                                    Continue Do
                                 End If
                             End If
                         End If
@@ -128,7 +132,7 @@ Public Class frmEducatorSubjectMajor
             With rsname
 
                 .Open("Select * from tbl_educator_information where IDNumber ='" & Replace(Vedid, "'", "''") & "'", cn)
-                gridQual.SetText(3, 3, .Fields("qualificationCategory").Value)
+                If Not .EOF Then gridQual.SetText(3, 3, .Fields("qualificationCategory").Value)
 
                 .Close()
             End With
@@ -141,9 +145,9 @@ Public Class frmEducatorSubjectMajor
 
     ''' <summary>
     ''' Replaces the saved qualification types with the rows ticked "1" and updates the category. It
-    ''' reports its own errors, so callers never see an exception.
+    ''' reports its own errors, so callers never see an exception; True when the save was done.
     ''' </summary>
-    Private Sub SaveEducatorQualifications()
+    Private Function SaveEducatorQualifications() As Boolean
         'Delete all the Qualifications in qualificationtype table
 
         Dim RowCounter As Short
@@ -159,7 +163,7 @@ Public Class frmEducatorSubjectMajor
                 If temp < 10 Or temp > 14 Then
                     MsgBox("Please Insert a value for qualification category from a range of 10 to 14 to continue")
                     gridQual.SetText(9, 38, "")
-                    Exit Sub
+                    Exit Function
                 End If
             End If
             ' Existing rows are deleted and the ticked ones re-inserted. Only codes below 30 for
@@ -200,18 +204,18 @@ Public Class frmEducatorSubjectMajor
             End If
             ' Clears the yellow unsaved marker that a mouse-down on the grid sets.
             cmdSave.BackColor = System.Drawing.SystemColors.Control
+            SaveEducatorQualifications = True
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "FormEducatorSubjectMajor", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
 
-    End Sub
+    End Function
 
     Private Sub cmdSAVE_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
         Try
-            SaveEducatorQualifications()
-            ' The save handles its own errors and early exit, so this log line is written on every
-            ' click.
-            SaveLogData(g_user, g_usercode, "Educator Qualifications: " & Vedid, gEmisnumber, Now)
+            ' The save handles its own errors and early exit, so this log line is written only when
+            ' the save was done.
+            If SaveEducatorQualifications() Then SaveLogData(g_user, g_usercode, "Educator Qualifications: " & Vedid, gEmisnumber, Now)
         Catch ex As Exception
             MsgBox(Err.Description)
         End Try
@@ -258,7 +262,7 @@ Public Class frmEducatorSubjectMajor
             gridQual.RowHidden = True
 
         Catch ex As Exception
-
+            Call ErrorMessage("frmEducatorSubjectmajor", Err.Description, "Print Routine", Err.Number)
         End Try
 
     End Sub

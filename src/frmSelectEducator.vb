@@ -97,7 +97,7 @@ Public Class frmSelectEducator
         gridEducator.GetText(2, mrow, vIDNumber)
 
         If vIDNumber <> "" Then
-            If vIDNumber <> 0 Then
+            If vIDNumber <> "0" Then
                 CloseCon()
                 With frmEducatorSubjectMajor
                     .EducatorId = CStr(vIDNumber)
@@ -124,7 +124,7 @@ Public Class frmSelectEducator
         gridEducator.GetText(2, mrow, vIDNumber)
 
         If vIDNumber <> "" Then
-            If vIDNumber <> 0 Then
+            If vIDNumber <> "0" Then
                 CloseCon()
                 With frmEducatorQualification
                     .EducatorId = CStr(vIDNumber)
@@ -212,7 +212,9 @@ Public Class frmSelectEducator
 
             If Not UserQuestion(value) Then Exit Sub
             ' Removal only sets ActiveStatus to False and keeps the row. GetEducators lists active
-            ' rows only, so the educator leaves the list but can be restored later.
+            ' rows only, so the educator leaves the list but can be restored later. The form that
+            ' was opened from this list may have closed the shared connection, so it is opened again.
+            OpenCon()
             ExecuteWithParameters("Update tbl_Educator_information set ActiveStatus = False where IDNumber = ?", vIDNumber)
             CloseCon()
 

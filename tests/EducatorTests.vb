@@ -56,7 +56,7 @@ Public Class EducatorTests
                 Click(list, "cmdEdit")
                 Dim data = App.Forms.frmEducatorData
                 Assert.Equal({"Dlamini", "First Aid"}, {Cell(data.gridgeneral, 8, 4), Cell(data.gridgeneral, 2, 28)})
-                TypeInto(data.gridgeneral, 8, 4, "Mokoena") : TypeInto(data.gridgeneral, 2, 29, "Literacy")
+                TypeCells(data.gridgeneral, "8,4,Mokoena", "2,29,Literacy", "7,29,ten")
                 Messages.Clear()
                 Click(data, "cmdSave")
                 Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
@@ -108,6 +108,8 @@ Public Class EducatorTests
                 Click(list, "cmdPrint")
                 Assert.Contains("S  Dlamini" & vbTab & "8001015009087", IO.File.ReadAllText(AxFPSpread.PrinterStandIn.OutputFile))
                 list.gridEducator.SetActiveCell(1, 1)
+                Click(list, "cmdEdit")
+                App.Forms.frmEducatorData.Close()
                 Answers.Enqueue(DialogResult.No)
                 Click(list, "cmdDelete")
                 Assert.Equal(True, Query(path, "SELECT ActiveStatus FROM tbl_Educator_Information").Single()(0))
@@ -139,11 +141,11 @@ Public Class EducatorTests
     End Sub
 
     <Fact>
-    Public Sub SubjectMajorsAndQualificationsAreSavedAndReadBackAndARefusedCategoryKeepsTheMajors()
+    Public Sub SubjectMajorsAndQualificationsOfAPassportNumberAreSavedAndReadBackAndARefusedCategoryKeepsTheMajors()
         Run(Sub()
                 Dim list = App.Forms.frmSelectEducator
                 list.Show()
-                AddEducator(list, "8001015009087", "Dlamini")
+                AddEducator(list, "A1234567", "Dlamini")
                 list.gridEducator.SetActiveCell(1, 1)
                 Click(list, "cmdSpecialisation")
                 Dim majors = App.Forms.frmEducatorSubjectMajor
@@ -166,6 +168,10 @@ Public Class EducatorTests
                 Assert.Equal("Please Insert a value for qualification category from a range of 10 to 14 to continue", Messages.Single())
                 Assert.Equal({5S, 42S}, Query(path, "SELECT QualificationCD FROM tbl_Educator_QualificationTypes ORDER BY QualificationCD").Select(Function(r) r(0)))
                 majors.Dispose()
+                Click(list, "cmdQualifications")
+                quals = App.Forms.frmEducatorQualification
+                Assert.Equal({"1", "3"}, {Cell(quals.gridQual, 3, 18), quals.gridQual.Controls.OfType(Of DataGridView).Single().Columns(2).HeaderText})
+                quals.Dispose()
                 list.Dispose()
             End Sub)
     End Sub
