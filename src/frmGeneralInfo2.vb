@@ -495,28 +495,28 @@ Public Class frmGeneralInfo2
         ' Rows 17 to 25 are yes/no cells. Any entry other than 1 or 2 is reset to "2".
         If row = 17 Then
             gridTimes.GetText(col, 17, value)
-            If value < 1 Or value > 2 Then gridTimes.SetText(col, 17, "2")
+            If Val(value) < 1 Or Val(value) > 2 Then gridTimes.SetText(col, 17, "2")
         ElseIf row = 18 Then
             gridTimes.GetText(col, 18, value)
-            If value < 1 Or value > 2 Then gridTimes.SetText(col, 18, "2")
+            If Val(value) < 1 Or Val(value) > 2 Then gridTimes.SetText(col, 18, "2")
         ElseIf row = 19 Then
             gridTimes.GetText(col, 19, value)
-            If value < 1 Or value > 2 Then gridTimes.SetText(col, 19, "2")
+            If Val(value) < 1 Or Val(value) > 2 Then gridTimes.SetText(col, 19, "2")
         ElseIf row = 20 Then
             gridTimes.GetText(col, 20, value)
-            If value < 1 Or value > 2 Then gridTimes.SetText(col, 20, "2")
+            If Val(value) < 1 Or Val(value) > 2 Then gridTimes.SetText(col, 20, "2")
         ElseIf row = 21 Then
             gridTimes.GetText(col, 21, value)
-            If value < 1 Or value > 2 Then gridTimes.SetText(col, 21, "2")
+            If Val(value) < 1 Or Val(value) > 2 Then gridTimes.SetText(col, 21, "2")
         ElseIf row = 22 Then
             gridTimes.GetText(col, 22, value)
-            If value < 1 Or value > 2 Then gridTimes.SetText(col, 22, "2")
+            If Val(value) < 1 Or Val(value) > 2 Then gridTimes.SetText(col, 22, "2")
         ElseIf row = 23 Then
             gridTimes.GetText(col, 23, value)
-            If value < 1 Or value > 2 Then gridTimes.SetText(col, 23, "2")
+            If Val(value) < 1 Or Val(value) > 2 Then gridTimes.SetText(col, 23, "2")
         ElseIf row = 24 Then
             gridTimes.GetText(col, 24, value)
-            If value < 1 Or value > 2 Then gridTimes.SetText(col, 24, "2")
+            If Val(value) < 1 Or Val(value) > 2 Then gridTimes.SetText(col, 24, "2")
         ElseIf row = 25 Then
             gridTimes.GetText(col, 25, value)
             Try

@@ -32,11 +32,12 @@ Public Class frmPasswordExisting
                 If vcount = 3 Then
                     UserMessage("You do not have the correct passwords")
                     Close()
+                    Exit Sub
                 End If
 
                 frmSelectDatabase.GetRegistry()
                 OpenCon()
-                If CheckUserPassword() = False Then Exit Sub
+                If CheckUserPassword() = False Then vcount += 1 : Exit Sub
                 g_user = txtUser.Text
                 CloseCon()
                 Me.Close()

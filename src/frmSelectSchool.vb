@@ -291,7 +291,7 @@ Public Class frmSelectSchool
             gridSchools.GetText(2, row, soid1) 'emisnumber
             ' The EMIS goes to gNumber here; gEmisnumber is set only when a capture screen is
             ' opened.
-            gNumber = CDbl(soid1.ToString)
+            gNumber = Val(soid1)
         End If
 
     End Sub

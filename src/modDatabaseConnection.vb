@@ -19,6 +19,7 @@ Module ModDatabaseConnection
 
             Exit Sub
         Catch ex As Exception
+            ErrorMessage("ModDatabaseConnection", Err.Description, "OpenCon Routine", Err.Number)
             Exit Sub
         End Try
     End Sub

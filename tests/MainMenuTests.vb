@@ -75,8 +75,9 @@ Public Class MainMenuTests
                 Click(general, "cmdNext")
                 Dim page2 = App.Forms.frmGeneralInfo2
                 Dim t = page2.gridTimes
-                TypeCells(t, "6,3,1", "3,5,1", "6,5,2", "9,5,1", "9,7,5", "9,8,7,5", "9,9,2", "9,25,1", "3,25,Church council", "4,14,150", "6,29,28.1", "6,30,-40")
+                TypeCells(t, "6,3,1", "3,5,1", "6,5,2", "9,5,1", "9,7,5", "9,8,7,5", "9,9,2", "9,17,y", "9,25,1", "3,25,Church council", "4,14,150", "6,29,28.1", "6,30,-40")
                 Messages.Clear()
+                Assert.Equal("2", Cell(t, 9, 17))
                 Click(page2, "cmdSave")
                 Assert.Equal("Latitude value must be between -35 and -22", Messages.Single())
                 Assert.Empty(Query(path, "SELECT * FROM tbl_Duration_Operational"))
@@ -95,6 +96,21 @@ Public Class MainMenuTests
                 again.Show()
                 Assert.Equal({"7,5", "Church council", "150", "-25.7"}, {Cell(again.gridTimes, 9, 8), Cell(again.gridTimes, 3, 25), Cell(again.gridTimes, 4, 14), Cell(again.gridTimes, 6, 30)})
                 again.Dispose()
+                menu.Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ACentreListedWithoutEmisIsClickedAndAsksForACentre()
+        cn.Execute("INSERT INTO tbl_General_Information(NatEMIS,ProvinceCD,Centres_Name) VALUES (0,7,'Zero Centre')")
+        Run(Sub()
+                Dim menu = App.Forms.frmSelectSchool
+                menu.Show()
+                ClickCell(menu.gridSchools, 3, Enumerable.Range(1, menu.gridSchools.MaxRows).First(Function(r) Cell(menu.gridSchools, 3, r) = "Zero Centre"))
+                Assert.Equal("Zero Centre", menu.txtSchoolName.Text)
+                Messages.Clear()
+                Click(menu, "cmdMenu2")
+                Assert.Equal("Please select or add a new LANMERO centre to continue.", Messages.Single())
                 menu.Dispose()
             End Sub)
     End Sub

@@ -38,6 +38,7 @@ Public Class SelectDatabaseAndLoginTests
                 Messages.Clear()
                 Dim f = OpenSelectDatabase(other)
                 Click(f, "cmdStart")
+                Assert.Contains("not a database", Messages.First())
                 Assert.Contains("incorrect database", Messages.Last())
                 Find(Of TextBox)(f, "txtPath").Text = ""
                 Click(f, "cmdStart")
@@ -92,6 +93,10 @@ Public Class SelectDatabaseAndLoginTests
                 Assert.Equal("Please enter your user password.", Messages.Last())
                 Login("", "admin")
                 Assert.Contains("Please enter your user name.", Messages)
+                Assert.False(App.Forms.frmSelectSchool.Visible)
+                Login("Administrator", "wrong") : Login("Administrator", "wrong")
+                Login("Administrator", "admin")
+                Assert.Equal("You do not have the correct passwords", Messages.Last())
                 Assert.False(App.Forms.frmSelectSchool.Visible)
                 f.Close()
             End Sub)
