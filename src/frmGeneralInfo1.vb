@@ -52,6 +52,7 @@ Public Class frmGeneralInfo1
             If TestForRecord() = False Then
                 Exit Sub
             End If
+            CloseCon()
             frmGeneralInfo2.Show()
             Me.Dispose()
         Else
@@ -409,6 +410,7 @@ Public Class frmGeneralInfo1
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, centreManager)
                 saveCommand.Execute()
             End If
+            rs.Close()
 
             ' Save data to LogDataBase
             g_CentreName = strLANMERO_EMISNumber

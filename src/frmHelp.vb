@@ -11,10 +11,10 @@ Public Class frmHelp
     Private m_source As String
 
     Private Sub frmHelp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The box is made read-only and disabled before it is filled, so the user cannot change
-        ' the instructions.
+        ' The box is made read-only before it is filled, so the user cannot change the
+        ' instructions, and kept enabled, so a long text can still be scrolled and read.
         txtHelp.ReadOnly = True
-        txtHelp.Enabled = False
+        txtHelp.Enabled = True
         ' Keys are matched exactly as written. Any other value, including an unset key, matches no
         ' Case, so the title and help text stay empty.
         Select Case m_source

@@ -179,6 +179,7 @@ Public Class frmSelectDatabase
             CloseCon()
         Catch ex As Exception
             Testdatabase = False
+            CloseCon()
             cmdStart.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
 
         End Try

@@ -234,6 +234,7 @@ Public Class frmSelectSchool
             CloseCon()
             Exit Sub
         Catch ex As Exception
+            CloseCon()
             ErrorMessage("frmSelectSchool", Err.Description, "Getschools Routine", Err.Number)
             Exit Sub
         End Try
