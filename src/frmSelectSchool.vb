@@ -234,6 +234,7 @@ Public Class frmSelectSchool
             CloseCon()
             Exit Sub
         Catch ex As Exception
+            CloseCon()
             ErrorMessage("frmSelectSchool", Err.Description, "Getschools Routine", Err.Number)
             Exit Sub
         End Try
@@ -291,7 +292,7 @@ Public Class frmSelectSchool
             gridSchools.GetText(2, row, soid1) 'emisnumber
             ' The EMIS goes to gNumber here; gEmisnumber is set only when a capture screen is
             ' opened.
-            gNumber = CDbl(soid1.ToString)
+            gNumber = Val(soid1)
         End If
 
     End Sub
