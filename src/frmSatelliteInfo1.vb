@@ -361,12 +361,14 @@ Public Class frmSatelliteInfo1
                 ' Save Satellite Number
                 rs2 = New Recordset
                 ' Reads back the number the database gave the new row, matching on the same name
-                ' text and main centre that the insert just wrote. Later saves then update this
+                ' text and main centre that the insert just wrote; the highest number is the new
+                ' row where an older satellite has the same name. Later saves then update this
                 ' row instead of inserting another, and Next Page passes this number on.
-                rs2.Open("SELECT SatelliteNumber FROM tbl_Satellite_Information Where Satellite_Name = '" & satelliteCentreName & "' AND MainCentreNumber = " & gEmisnumber, cn)
+                rs2.Open("SELECT SatelliteNumber FROM tbl_Satellite_Information Where Satellite_Name = '" & satelliteCentreName & "' AND MainCentreNumber = " & gEmisnumber & " ORDER BY SatelliteNumber DESC", cn)
                 vSatelliteNumber = rs2.Fields("SatelliteNumber").Value
                 rs2.Close()
             End If
+            rs.Close()
 
             ' Log data for this form
             ' ----------------------

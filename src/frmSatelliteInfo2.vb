@@ -118,9 +118,10 @@ Public Class frmSatelliteInfo2
         Dim vGsObserve As Object
         Dim vNotObserve As Object
         Dim vObserve As Object
+        Dim vTransLevel As Integer
 
         ' Errors are shown through ErrorMessage and not rethrown, so a failed save leaves the form
-        ' open.
+        ' open; an error after the deletes below undoes the whole save, keeping the saved answers.
         Try
             '****Check for completeness
             gridTimes.GetText(6, 3, vInternetAchiev)
@@ -204,6 +205,7 @@ Public Class frmSatelliteInfo2
             End If
 
             '****Delete recs before saving
+            vTransLevel = cn.BeginTrans()
             DeleteRec("tbl_Satellite_Duration", 15, Val(vSatelliteNumber))
             DeleteRec("tbl_Satellite_Time", 15, Val(vSatelliteNumber))
 
@@ -219,6 +221,7 @@ Public Class frmSatelliteInfo2
                        "Longitude = " & Str(Val(vLongitude)) & ", " & _
                        "Latitude = " & Str(Val(vLatitude)) & _
                        " where SatelliteNumber = " & vSatelliteNumber)
+            cn.CommitTrans()
 
             ' Yellow marks unsaved edits. It is cleared only when every check has passed and all
             ' writes have run. An early exit or an error leaves it yellow.
@@ -227,6 +230,7 @@ Public Class frmSatelliteInfo2
         Catch ex As Exception
             'trap error
             ErrorMessage("frmSatelliteInfo2", Err.Description, "Save Data Routine", Err.Number)
+            If vTransLevel > 0 Then cn.RollbackTrans()
 
         End Try
     End Sub
@@ -399,6 +403,8 @@ Public Class frmSatelliteInfo2
         Catch ex As Exception
             'trap error
             ErrorMessage("frmSatelliteInfo1", Err.Description, "SaveSatelliteInfo Routine", Err.Number)
+            ' cmdSave_Click then undoes the save, so the page stays unsaved
+            Throw
 
         End Try
     End Sub

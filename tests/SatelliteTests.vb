@@ -11,12 +11,13 @@ Public Class SatelliteTests
     End Sub
 
 
-    ''' <summary>Adds a satellite as a user does: Add New with its name, then the physical address in frmSatelliteInfo1's own cells, and Save.</summary>
-    Private Shared Function AddSatellite(name As String) As frmSatelliteInfo1
+    ''' <summary>Adds a satellite as a user does: Add New with its name (renamed in its cell if given), then the physical address in frmSatelliteInfo1's own cells, and Save.</summary>
+    Private Shared Function AddSatellite(name As String, Optional renamed As String = Nothing) As frmSatelliteInfo1
         App.Forms.frmSelectSatellite.Show()
         Answers.Enqueue(name)
         Click(App.Forms.frmSelectSatellite, "cmdAddNew")
         Dim info = App.Forms.frmSatelliteInfo1
+        If renamed IsNot Nothing Then TypeInto(info.gridCentre, 4, 5, renamed)
         TypeInto(info.gridCentre, 5, 27, "Soweto")
         TypeInto(info.gridCentre, 8, 27, "1804")
         Click(info, "cmdSave")
@@ -40,6 +41,12 @@ Public Class SatelliteTests
                 Click(again, "cmdAddNew")
                 Assert.Equal("Soweto", Cell(App.Forms.frmSatelliteInfo1.gridCentre, 5, 27))
                 App.Forms.frmSatelliteInfo1.Dispose()
+                ' A second Hillside, named in its cell: its next save updates it, not the first.
+                Dim second = AddSatellite("Eastside", "Hillside")
+                TypeInto(second.gridCentre, 5, 27, "Alexandra")
+                Click(second, "cmdSave")
+                Assert.Equal({"Soweto", "Alexandra"}, Query(path, "SELECT Physical_Town FROM tbl_Satellite_Information ORDER BY SatelliteNumber").Select(Function(r) CStr(r(0))))
+                second.Dispose()
             End Sub)
     End Sub
 
@@ -98,6 +105,12 @@ Public Class SatelliteTests
                 Click(f, "cmdSave")
                 Assert.Equal({28.0, -26.0, 1.0}, Query(path, "SELECT Longitude, Latitude, AdminComputer FROM tbl_Satellite_Information").Single().Cast(Of Double)())
                 Assert.Equal({8S, 2S, 1S}, Query(path, "SELECT Answer FROM tbl_Satellite_Time ORDER BY TimeOperationalCD").Select(Function(r) r(0)))
+                ' A database error on the last time answer keeps the saved answers and the page unsaved.
+                Query(path, "CREATE TRIGGER fail AFTER INSERT ON tbl_Satellite_Time WHEN NEW.TimeOperationalCD = 3 BEGIN SELECT RAISE(ABORT, 'disk full'); END")
+                TypeInto(g, 3, 5, "9")
+                Click(f, "cmdSave")
+                Assert.Equal({8S, 2S, 1S}, Query(path, "SELECT Answer FROM tbl_Satellite_Time ORDER BY TimeOperationalCD").Select(Function(r) r(0)))
+                Assert.Equal(Drawing.Color.Yellow, Find(Of Button)(f, "cmdSave").BackColor)
                 f.Dispose()
                 Dim again = App.Forms.frmSatelliteInfo2
                 again.SatelliteNumber = 1
