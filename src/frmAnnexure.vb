@@ -128,7 +128,7 @@ Public Class frmAnnexure
         grid.ClearRange(5, 4, 5, 33, True)
         oRs = New ADODB.Recordset
         'part of the SQL sentence giving criteria to pull the right information
-        sSQL = "SELECT * from tbl_AnnexureA Where NatEMIS = " & gNumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear & "and CountryCD < 61 and ProvinceCD =" & gProvCD
+        sSQL = "SELECT * from tbl_AnnexureA Where NatEMIS = " & gNumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear & " and CountryCD < 61 and ProvinceCD =" & gProvCD
         OpenCon()
         'open database and recordset
         oRs.Open(sSQL, cn)

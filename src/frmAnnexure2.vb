@@ -130,7 +130,7 @@ Public Class frmAnnexure2
 
         strCourses = "SELECT * from tbl_AnnexureA " & _
             "Where NatEMIS = " & CStr(gNumber) & " and CaptureCD = " & CInt(gcaptureCD) & " and CountryCD > 60" & _
-             " and CountryCD < 121" & " and DataYear =" & CInt(gYear) & "and ProvinceCD =" & CInt(gProvCD)
+             " and CountryCD < 121" & " and DataYear =" & CInt(gYear) & " and ProvinceCD =" & CInt(gProvCD)
 
         OpenCon()
         rs.Open(strCourses, cn)

@@ -106,7 +106,7 @@ Public Class frmAnnexure4
         Dim iIntcountrycd As Integer
         Dim strTotal As String
 
-        strSQL = "SELECT * from tbl_AnnexureA Where NatEMIS = " & gNumber & " and CaptureCD = " & gcaptureCD & " and CountryCD > 180 and DataYear =" & gYear & "and ProvinceCD =" & gProvCD & ""
+        strSQL = "SELECT * from tbl_AnnexureA Where NatEMIS = " & gNumber & " and CaptureCD = " & gcaptureCD & " and CountryCD > 180 and DataYear =" & gYear & " and ProvinceCD =" & gProvCD & ""
         ' The total covers every country code for the centre, capturer and year, not only the four
         ' rows on this grid.
         strTotal = "Select sum(Quantity) from tbl_AnnexureA where NatEMIS = " & gNumber & " and CaptureCD = " & gcaptureCD & " and DataYear = " & gYear & ""
