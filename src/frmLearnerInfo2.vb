@@ -127,7 +127,9 @@ Public Class frmLearnerInfo2
             End While
 
             ' Saving replaces rather than updates. Every row for this NatEMIS, CaptureCD and
-            ' DataYear is deleted from all three tables, then the whole grid is written back.
+            ' DataYear is deleted from all three tables, then the whole grid is written back, in one
+            ' transaction so that a failed save keeps the stored rows.
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_Enrolled Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
             cn.Execute("Delete from tbl_Levels_Offered Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
             cn.Execute("Delete from tbl_Learner_Enrolled_Citizenship Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
@@ -206,10 +208,10 @@ Public Class frmLearnerInfo2
                     Dim LevelsCD As Object = Row - 2
                     Call gridEnrolment.GetText(Row, col, value)
                     If Not value Is Nothing Then
-                        ' Local citizens are written only when the cell is non-empty and non-zero.
-                        ' The foreign rows below always get a row, with 0 for an empty cell. Both
-                        ' read back as blank cells.
-                        If value <> 0 Then
+                        ' Local citizens are written only when the cell is non-empty and non-zero
+                        ' (by Val, as saved). The foreign rows below always get a row, with 0 for
+                        ' an empty cell. Both read back as blank cells.
+                        If Val(value) <> 0 Then
                             cn.Execute("INSERT INTO tbl_Learner_Enrolled_Citizenship(" & _
                                 "NatEMIS," & _
                                 "CaptureCD," & _
@@ -256,6 +258,7 @@ Public Class frmLearnerInfo2
                     End If
                 Next
             Next
+            cn.CommitTrans()
 
             cmdSave.BackColor = System.Drawing.SystemColors.Control
 
@@ -268,6 +271,7 @@ Public Class frmLearnerInfo2
             Call SaveLogData(g_user, g_usercode, "tbl_Levels_Offered", gEmisnumber, Now)
 
         Catch ex As Exception
+            cn.RollbackTrans()
             ErrorMessage("frmLearnerInfo2", Err.Description, "Save Enrolment Data Routine", Err.Number)
             Exit Sub
         End Try

@@ -42,10 +42,8 @@ Public Class frmLearnerInfo2_1
         Me.gridRace.RowHidden = True
         gridRace.Height = 272
 
-        ' Create a thread and assign a thread start delegate of Check.
-        Dim oThread = New System.Threading.Thread(AddressOf Check)
-        ' Start the Thread.
-        oThread.Start()
+        ' Check reads the grid and the shared connection, so it runs on this (the UI) thread.
+        Check()
     End Sub
 
     Private Sub Check()

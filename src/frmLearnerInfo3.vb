@@ -29,8 +29,8 @@ Public Class frmLearnerInfo3
         gridAge.Row = 2
         gridAge.RowHidden = True
         gridAge.Height = CType(512,Integer)
-        Dim t As New Thread(AddressOf Check)
-        t.Start()
+        ' Check reads the grid and the shared connection, so it runs on this (the UI) thread.
+        Check()
     End Sub
 
     Private Sub Check()
@@ -132,7 +132,8 @@ Public Class frmLearnerInfo3
             Dim InsertSQL As String
             Dim col As Object
             Dim Age As Object
-            'Delete all data
+            'Delete all data, in one transaction with the inserts so that a failed save keeps it
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_AgeEnrolment Where LSEN_YN = 0 and GenderCD = 1 and NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
             ' The male rows for this centre, capture and year are deleted before this loop, so a
             ' cell left empty ends up with no row at all.
@@ -161,9 +162,11 @@ Public Class frmLearnerInfo3
                     End If
                 Next
             Next
+            cn.CommitTrans()
             Me.cmdSave.BackColor = System.Drawing.SystemColors.Control
             SaveLogData(g_user, g_usercode, "tbl_Learner_AgeEnrolment", gEmisnumber, Now)
         Catch ex As Exception
+            cn.RollbackTrans()
             ErrorMessage("frmLearnerInfo3", Err.Description, "SaveAgeNotSNEMale Routine", Err.Number)
         End Try
     End Sub

@@ -36,10 +36,9 @@ Public Class frmLearnerInfo4
         gridAge.Row = 2
         gridAge.RowHidden = True
 
-        ' Started last so the grid already holds saved counts and locked columns before totals are
-        ' compared.
-        Dim T As New System.Threading.Thread(AddressOf Check)
-        T.Start()
+        ' Run last so the grid already holds saved counts and locked columns before totals are
+        ' compared; on this (the UI) thread, as it reads the grid and the shared connection.
+        Call Check()
 
 
     End Sub
@@ -244,7 +243,8 @@ Public Class frmLearnerInfo4
             Dim l, col As Short
             Dim FemaleQty, Agecls, GenderCD, AgeCD As Object
 
-            'Remove rows
+            'Remove rows, in one transaction with the inserts so that a failed save keeps them
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_AgeEnrolment Where LSEN_YN = 0 and GenderCD = 2 and NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
 
             Col = 7
@@ -276,8 +276,8 @@ Public Class frmLearnerInfo4
                     If FemaleQty Is Nothing = False Then
 
                         ' GenderCD 2 and LSEN_YN 0 are fixed in the statement. A non-numeric cell
-                        ' makes CDbl throw, and the Catch ends the save: later cells are not
-                        ' written, while the delete and earlier inserts stand.
+                        ' makes CDbl throw, and the Catch ends the save and undoes the delete and
+                        ' earlier inserts.
                         cn.Execute("INSERT INTO tbl_Learner_AgeEnrolment(NatEMIS,CaptureCD,ProvinceCD,Age,levelCD,GenderCD,LSEN_YN,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & Agecls & "," & AgeCD & ",2,0," & CDbl(FemaleQty) & "," & gYear & ")")
 
                     End If
@@ -289,6 +289,7 @@ Public Class frmLearnerInfo4
                 Col = Col + 1
 
             Loop
+            cn.CommitTrans()
             ' This is reached only when every insert succeeded, so a failed save leaves Save
             ' yellow.
             cmdSave.BackColor = SystemColors.Control
@@ -296,6 +297,7 @@ Public Class frmLearnerInfo4
             SaveLogData(g_user, g_usercode, "tbl_Learner_AgeEnrolment", gEmisnumber, Now)
 
         Catch ex As Exception
+            cn.RollbackTrans()
             ErrorMessage("frmLearnerInfo4", Err.Description, "Save Data Routine", Err.Number)
         End Try
 

@@ -38,10 +38,9 @@ Public Class frmLearnerInfo6
         gridHomeLang.Row = 2
         gridHomeLang.RowHidden = True
         gridHomeLang.Height = 612
-        ' The totals check runs on its own thread so the form finishes loading before any warning
-        ' appears.
-        t = New Threading.Thread(AddressOf Check)
-        t.Start()
+        ' The totals check reads the grid and the shared connection, so it runs on this (the UI)
+        ' thread.
+        Check()
     End Sub
 
     Private Sub Check()

@@ -40,7 +40,7 @@ Public Class frmLearnerInfo7
     End Sub
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
 
-        DeleteRec("tbl_Learner_Disability", 2, "")
+        DeleteRec("tbl_Learner_FirstTime_Enrolment", 2, "")
 
         'Save enrollment of learners for the first time.
         SaveFirstTimeEnrolment()

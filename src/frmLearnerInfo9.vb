@@ -138,7 +138,8 @@ Friend Class frmLearnerInfo9
         Try
             ' Every stored row for this capture, school and year is removed, and only non-blank
             ' cells are written back. A cell cleared on screen therefore disappears from the
-            ' table.
+            ' table. Both run in one transaction, so a failed save keeps the stored rows.
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_LearningLanguage where  CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and DataYear =" & gYear & "")
 
             ' This mirrors GetLearningProgramme. The value named row, 2 to 9, is the level and
@@ -172,7 +173,7 @@ Friend Class frmLearnerInfo9
                     gridLearningProgramme.GetText(row, col, varQuantity)
 
                     ' Blank cells are skipped. Non-numeric text makes CDbl throw, which ends the
-                    ' save at that cell.
+                    ' save at that cell and undoes it.
                     If Not varQuantity Is Nothing Then
                         cn.Execute("INSERT INTO tbl_Learner_LearningLanguage(" & _
                         "NatEMIS,CaptureCD,ProvinceCD,LearninglanguageCD,LevelCD,GenderCD,Quantity,DataYear" & _
@@ -180,13 +181,14 @@ Friend Class frmLearnerInfo9
                     End If
                 Next row
             Next col
+            cn.CommitTrans()
 
             Call SaveLogData(g_user, g_usercode, "tbl_Learner_LearningLanguage", gEmisnumber, Now)
             ' The colour is reset only after every insert and the log entry succeed. After an
             ' error it stays yellow.
             cmdSave.BackColor = System.Drawing.SystemColors.Control
         Catch ex As Exception
-
+            cn.RollbackTrans()
             ErrorMessage("frmLearnerInfo9", Err.Description, "Save Data Routine", Err.Number)
             Exit Sub
         End Try
@@ -283,6 +285,8 @@ Friend Class frmLearnerInfo9
                         gridLearningProgramme.Col = 8
                         gridLearningProgramme.Col2 = 9
                 End Select
+                gridLearningProgramme.Row = 1
+                gridLearningProgramme.Row2 = gridLearningProgramme.MaxRows
 
                 gridLearningProgramme.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
                 gridLearningProgramme.Lock = True

@@ -129,8 +129,9 @@ Public Class frmSNELearners
         Try
             ' Every level 1-4 row for this capture, school and year is deleted before the cells
             ' are re-inserted, so a cell left blank is removed rather than kept. Rows of level 5
-            ' and above are left untouched. If an insert fails part-way, the deleted rows stay
-            ' deleted and only the cells already inserted remain.
+            ' and above are left untouched. If an insert fails part-way, the transaction is rolled
+            ' back and the stored rows stay as they were.
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_Disability where CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and LevelCD < 5 and DataYear =" & gYear)
 
             For col = 6 To 21
@@ -174,8 +175,8 @@ Public Class frmSNELearners
                         Dim cmdInsert As New ADODB.Command
                         cmdInsert.ActiveConnection = cn
                         cmdInsert.CommandText = "INSERT INTO tbl_Learner_Disability(NatEMIS,CaptureCD,ProvinceCD,DisabilityCD,LevelCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & lwDisabilityColumn & "," & lwlevel & "," & pdLevel & ",?," & gYear & ")"
-                        ' CDbl throws on non-numeric cell text. The Catch below then reports it,
-                        ' and the save button keeps its unsaved colour.
+                        ' CDbl throws on non-numeric cell text. The Catch below then undoes the
+                        ' save and reports it, and the save button keeps its unsaved colour.
                         cmdInsert.Parameters.Append(cmdInsert.CreateParameter("Quantity", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, 0, CDbl(disno)))
                         cmdInsert.Execute()
 
@@ -185,10 +186,12 @@ Public Class frmSNELearners
             Next col
             SaveLogData(g_user, g_usercode, "tbl_Learner_LearningArea", gEmisnumber, Now)
 
+            cn.CommitTrans()
             'Save has completed, reset the save button colour
             cmdSave.BackColor = System.Drawing.SystemColors.Control
 
         Catch ex As Exception             'ERROR HANDLING
+            cn.RollbackTrans()
             ErrorMessage("frmSNeLearners", Err.Description, "Save Data Routine", Err.Number)
             Exit Sub
         End Try
@@ -289,6 +292,7 @@ Public Class frmSNELearners
                     Case 4
                         gridSNE.Col = 8 : gridSNE.Col2 = 9
                 End Select
+                gridSNE.Row = 1 : gridSNE.Row2 = gridSNE.MaxRows
 
                 'grey out and lock this block
                 gridSNE.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)

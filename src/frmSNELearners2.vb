@@ -30,7 +30,7 @@ Public Class frmSNELearners2
 	Private Sub frmSNELearners2_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Dim row As Short
 		
-		For row = 1 To 4
+		For row = 1 To 8
 			vtotal(row) = 0
 		Next 
 		Call CloseCon()
@@ -249,8 +249,8 @@ err_Renamed:
             ' Levels 5 to 8 lock the same column pairs that SaveSNE reads, so locked levels cannot
             ' be edited.
             If vtotal(Col) = 0 Then
-                ' With BlockMode on, the colour and lock apply to the whole Col to Col2 block; it
-                ' is switched off again so later settings hit single cells.
+                ' With BlockMode on, the colour and lock apply to the whole Col to Col2 block, over
+                ' every row; it is switched off again so later settings hit single cells.
                 gridSNE.BlockMode = True
                 Select Case Col - 5
                     Case 0
@@ -262,6 +262,7 @@ err_Renamed:
                     Case 3
                         gridSNE.Col = 8 : gridSNE.Col2 = 9
                 End Select
+                gridSNE.Row = 1 : gridSNE.Row2 = gridSNE.MaxRows
                 gridSNE.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
                 gridSNE.Lock = True
                 gridSNE.BlockMode = False

@@ -131,8 +131,8 @@ Module modCentralRoutines
 
 
     Private Sub ComputeGenderTotals()
-        SumOfFemales = New List(Of Double)()
-        SumOfMales = New List(Of Double)()
+        SumOfFemales = New List(Of Double)(New Double(7) {})
+        SumOfMales = New List(Of Double)(New Double(7) {})
         rs = New Recordset()
         Try
             rs.Open("SELECT * from tbl_Learner_Enrolled Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD _
@@ -150,20 +150,19 @@ Module modCentralRoutines
 
                 Select Case gend
                     Case 1
-                        ' Insert needs level - 1 to be no larger than the list's current count, so
-                        ' each gender's rows must arrive in ascending LevelCD order with no gaps.
-                        ' Otherwise Insert throws, the catch shows the message, and the lists are
-                        ' left partly filled. Any GenderCD other than 1, including text that Val
-                        ' reads as 0, is counted as female.
-                        SumOfMales.Insert(level - 1, quantity)
+                        ' Both lists start with eight zeros and each row sets its level's entry,
+                        ' so rows may come in any order and a level with no row counts as 0. Any
+                        ' GenderCD other than 1, including text that Val reads as 0, is counted as
+                        ' female.
+                        SumOfMales(level - 1) = quantity
                     Case Else
-                        SumOfFemales.Insert(level - 1, quantity)
+                        SumOfFemales(level - 1) = quantity
                 End Select
                 rs.MoveNext()
             Loop
 
-            ' Padding happens only when no male row was read, and then both lists get eight zeros
-            ' appended. Index 0 holds level 1, because zero is not a level.
+            ' The lists already hold eight entries, so no padding happens here. Index 0 holds level
+            ' 1, because zero is not a level.
             If SumOfMales.Count = 0 Then
                 For i As Integer = 1 To 8  'zero is not a level
                     SumOfMales.Add(0)
@@ -560,12 +559,11 @@ MaintainSecurityErr:
                 Table23Totals.Add(0)
             Next
         Else
-            Table23Totals = New List(Of Integer)
+            Table23Totals = New List(Of Integer)(New Integer(7) {})
             While Not rs.EOF
-                ' Totals are appended in the order rows come back, not placed by LevelCD. If a
-                ' level has no row, every later total moves down one index, and DoTotalsMatch
-                ' compares it against the wrong column.
-                Table23Totals.Add(Convert.ToInt32(rs.Fields("total").Value.ToString))
+                ' Each total is placed by its LevelCD (level 1 at index 0), so a level with no row
+                ' stays 0 and DoTotalsMatch always finds eight entries.
+                Table23Totals(rs.Fields("LevelCD").Value - 1) = Convert.ToInt32(rs.Fields("total").Value.ToString)
                 rs.MoveNext()
             End While
             rs.Close()
@@ -589,8 +587,7 @@ MaintainSecurityErr:
                 value = 0
             End If
 
-            ' This needs Table23Totals to hold at least eight entries. Index is not caught here,
-            ' so a shorter list raises an out-of-range error.
+            ' Build23Totals always gives Table23Totals eight entries, one per level.
             If value <> Table23Totals(index) Then
 
                 message = "You cannot continue as your totals do not match those on Table 2.3"
