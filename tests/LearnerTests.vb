@@ -26,6 +26,7 @@ Public Class LearnerTests
                 Assert.Empty(Query(path, "SELECT * FROM tbl_Learner_Enrolled"))
                 TypeInto(f.gridEnrolment, 7, 16, "3")
                 TypeInto(f.gridEnrolment, 10, 9, "x")
+                TypeInto(f.gridEnrolment, 4, 16, "abc")
                 Click(f, "cmdSave")
                 Assert.Equal({3L, 2L, 3L, 2L}, Query(path, "SELECT Quantity FROM tbl_Learner_Enrolled WHERE Quantity > 0 ORDER BY LevelCD, GenderCD").Select(Function(r) r(0)))
                 Assert.Equal({8}, Query(path, "SELECT LevelCD FROM tbl_Levels_Offered WHERE Answer = 2").Select(Function(r) CInt(r(0))))
@@ -94,6 +95,20 @@ Public Class LearnerTests
             End Sub)
     End Sub
 
+    ''' <summary>Saves the screen again with non-numeric text typed into one more cell: the save fails with its error and keeps the rows saved before.</summary>
+    Private Sub FailedSaveKeepsTheRows(open As Func(Of Form), gridName As String, cell As String, sql As String, rows As Integer)
+        Run(Sub()
+                Dim f = open()
+                f.Show()
+                TypeCells(Find(Of AxFPSpread.AxvaSpread)(f, gridName), cell)
+                Messages.Clear()
+                Click(f, "cmdSave")
+                Assert.StartsWith("An error occurred in the Save Data Routine", Messages.Single())
+                Assert.Equal(rows, Query(path, sql).Count)
+                f.Dispose()
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub RaceIsSavedOnlyWhenItsTotalsMatchTable23()
         SaveAndReadBack("cmdRace", Function() App.Forms.frmLearnerInfo2_1, "gridRace", {"3,6,1", "3,8,2", "3,7,2", "7,14,3", "7,15,2"},
@@ -112,6 +127,7 @@ Public Class LearnerTests
         SaveAndReadBack("cmdAge2", Function() App.Forms.frmLearnerInfo4, "gridAge", {"2,7,1", "2,9,1", "6,7,2"},
                         "SELECT * FROM tbl_Learner_AgeEnrolment WHERE GenderCD = 2", 3,
                         "THE TOTALS FOR TABLE 3.2.2 MUST EQUAL THE GRAND TOTAL OF TABLE 2.3")
+        FailedSaveKeepsTheRows(Function() App.Forms.frmLearnerInfo4, "gridAge", "2,8,abc", "SELECT * FROM tbl_Learner_AgeEnrolment WHERE GenderCD = 2", 3)
     End Sub
 
     <Fact>
@@ -143,6 +159,14 @@ Public Class LearnerTests
     Public Sub SpecialNeedsAreSavedAndReadBack()
         SaveAndReadBack("cmdSNE", Function() App.Forms.frmSNELearners, "gridSNE", {"2,6,1", "3,21,1"},
                         "SELECT * FROM tbl_Learner_Disability WHERE LevelCD = 1", 2)
+        FailedSaveKeepsTheRows(Function() App.Forms.frmSNELearners, "gridSNE", "2,7,abc", "SELECT * FROM tbl_Learner_Disability WHERE LevelCD = 1", 2)
+        Run(Sub()
+                ' Saving first-time enrolment leaves the special-needs rows alone.
+                App.Forms.frmLearnerInfo7.Show()
+                Click(App.Forms.frmLearnerInfo7, "cmdSave")
+                App.Forms.frmLearnerInfo7.Dispose()
+                Assert.Equal(2, Query(path, "SELECT * FROM tbl_Learner_Disability").Count)
+            End Sub)
     End Sub
 
     <Fact>
@@ -167,6 +191,7 @@ Public Class LearnerTests
     Public Sub LearningProgrammesAreSavedAndReadBack()
         SaveAndReadBack("cmdProgrammes", Function() App.Forms.frmLearnerInfo9, "gridLearningProgramme", {"2,6,1", "3,27,2"},
                         "SELECT * FROM tbl_Learner_LearningLanguage WHERE LevelCD = 1", 2)
+        FailedSaveKeepsTheRows(Function() App.Forms.frmLearnerInfo9, "gridLearningProgramme", "2,7,abc", "SELECT * FROM tbl_Learner_LearningLanguage WHERE LevelCD = 1", 2)
     End Sub
 
     <Fact>
@@ -206,6 +231,47 @@ Public Class LearnerTests
                     Assert.True(chain(i - 1)().Visible, chain(i - 1)().Name)
                 Next
                 chain(0)().Dispose()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SavedTablesThatNoLongerMatchTable23WarnAsTheyOpen()
+        EnterTable23()
+        Query(path, "INSERT INTO tbl_Learner_Race(NatEMIS,CaptureCD,DataYear,LevelCD,GenderCD,RaceCD,LSEN_YN,Quantity) VALUES (700100001,1,2015,1,1,1,0,1)")
+        Query(path, "INSERT INTO tbl_Learner_AgeEnrolment(NatEMIS,CaptureCD,DataYear,Age,LevelCD,GenderCD,LSEN_YN,Quantity) VALUES (700100001,1,2015,15,1,1,0,1), (700100001,1,2015,15,1,2,0,1)")
+        Query(path, "INSERT INTO tbl_Learner_Language(NatEMIS,CaptureCD,DataYear,LevelCD,LanguageCD,LanguageTypeCD,LSEN_YN,Quantity) VALUES (700100001,1,2015,1,1,1,0,1)")
+        Run(Sub()
+                Dim screens As Func(Of Form)() = {Function() App.Forms.frmLearnerInfo2_1, Function() App.Forms.frmLearnerInfo3, Function() App.Forms.frmLearnerInfo4, Function() App.Forms.frmLearnerInfo6}
+                Dim tables = {"3.1", "3.2.1", "3.2.2", "3.4"}
+                For i = 0 To 3
+                    Messages.Clear()
+                    screens(i)().Show()
+                    Assert.Equal("THE TOTALS FOR TABLE " & tables(i) & " DO NOT MATCH THE GRAND TOTAL OF TABLE 2.3", Messages.Single())
+                    screens(i)().Dispose()
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LevelsWithoutTable23AreLockedInEveryRow()
+        EnterTable23()
+        Dim screens As Func(Of Form)() = {Function() App.Forms.frmSNELearners2, Function() App.Forms.frmSNELearners, Function() App.Forms.frmLearnerInfo9}
+        Dim grids = {"gridSNE", "gridSNE", "gridLearningProgramme"}
+        Run(Sub()
+                For Each open In screens
+                    open().Show()
+                    open().Close()
+                Next
+            End Sub)
+        Query(path, "DELETE FROM tbl_Learner_Enrolled")
+        Run(Sub()
+                For i = 0 To 2
+                    screens(i)().Show()
+                    Dim grid = Find(Of AxFPSpread.AxvaSpread)(screens(i)(), grids(i))
+                    grid.Col = 2 : grid.Row = 6
+                    Assert.True(grid.Lock, grids(i))
+                    screens(i)().Dispose()
+                Next
             End Sub)
     End Sub
 
