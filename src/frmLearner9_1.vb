@@ -47,6 +47,7 @@ Public Class frmLearner9_1
         Try
             ' Every saved row for this capture, EMIS number and year is deleted before the grid is
             ' written back, so a cell left empty drops its earlier value instead of keeping it.
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_FETPRogrammes where CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and DataYear =" & gYear)
             rownum = 27
             Do While rownum <= 32
@@ -82,11 +83,13 @@ Public Class frmLearner9_1
                 Loop
                 rownum = rownum + 1
             Loop
+            cn.CommitTrans()
             ' The Save button turns yellow on any key in the grid; it is reset only here, after
-            ' both save routines have run from cmdSave_Click.
+            ' both save routines have run from cmdSave_Click without error.
             cmdSave.BackColor = System.Drawing.SystemColors.Control
             SaveLogData(g_user, g_usercode, "tbl_Learner_FETPRogrammes", gEmisnumber, Now)
         Catch ex As Exception
+            cn.RollbackTrans()
             ErrorMessage("frmLearnerInfo9", Err.Description, "Save Data Routine", Err.Number)
             Exit Sub
         End Try
@@ -172,7 +175,7 @@ Public Class frmLearner9_1
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        SaveLearningProgramme()
+        If Not SaveLearningProgramme() Then Exit Sub
         SaveFETProgrammes()
     End Sub
 
@@ -263,7 +266,7 @@ Public Class frmLearner9_1
         Next rownum
     End Sub
 
-    Private Sub SaveLearningProgramme()
+    Private Function SaveLearningProgramme() As Boolean
         ' Saves Learning provision
         Dim programmeCD As Short
         Dim colnum As Short
@@ -272,6 +275,7 @@ Public Class frmLearner9_1
         Dim value As Object
         Dim levelcd As Short
         Try
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_LearningProgramme where  CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and DataYear =" & gYear)
             rownum = 6
             Do While rownum <= 21
@@ -308,12 +312,15 @@ Public Class frmLearner9_1
                 Loop
                 rownum = rownum + 1
             Loop
+            cn.CommitTrans()
             SaveLogData(g_user, g_usercode, "tbl_Learner_LearningProgramme", gEmisnumber, Now)
+            Return True
         Catch ex As Exception
+            cn.RollbackTrans()
             ErrorMessage("frmLearnerInfo9_1", Err.Description, "Save Data Routine", Err.Number)
-            Exit Sub
+            Return False
         End Try
-    End Sub
+    End Function
 
     Private Sub GetLearningProgramme()
         Dim programmeCD As Short

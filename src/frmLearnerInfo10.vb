@@ -74,7 +74,7 @@ Partial Public Class frmLearnerInfo10
 				Exit Sub
 			End If
 		End If
-		SavePlacement()
+		If Not SavePlacement() Then Exit Sub
 		SaveMainstream()
 	End Sub
 
@@ -99,7 +99,7 @@ Partial Public Class frmLearnerInfo10
 	End Sub
 
 
-	Private Sub SavePlacement()
+	Private Function SavePlacement() As Boolean
 		Dim y As Object
 		Dim x As Object
 		Dim b As Short
@@ -109,6 +109,7 @@ Partial Public Class frmLearnerInfo10
 		Try
 			' Saving replaces all rows for this centre, capture and year. Empty cells are not
 			' written, so a cleared cell drops its row.
+			cn.BeginTrans()
 			cn.Execute("Delete from tbl_Learner_Placement_Test Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
 			For learningareacd = 6 To 23
 				' Grid rows 6 to 23 map to learning area codes 1 to 18. Row 6 gives area 1.
@@ -129,12 +130,15 @@ Partial Public Class frmLearnerInfo10
 					End If
 				Next b
 			Next learningareacd
+			cn.CommitTrans()
 			SaveLogData(g_user, g_usercode, "tbl_Learner_Placement", gEmisnumber, Now)
+			Return True
 		Catch saveerror As Exception
+			cn.RollbackTrans()
 			ErrorMessage("frmLearnerInfo", Err.Description, "Save Placement Data Routine", Err.Number)
-			Exit Sub
+			Return False
 		End Try
-	End Sub
+	End Function
 
 	Private Sub GetPlacement()
 		Dim x As Short
@@ -166,6 +170,7 @@ Partial Public Class frmLearnerInfo10
 		Dim e As Object
 		Dim gendercd As Object
 		Try
+			cn.BeginTrans()
 			cn.Execute("Delete from tbl_Learner_OrdinarySchools Where NatEMIS = " & gEmisnumber & " and CaptureCD =" & gcaptureCD & " and DataYear =" & gYear)
 			' Rows 28 to 32 hold grades 8 to 12, so the grade is the row minus 20.
 			For gendercd = 28 To 32
@@ -195,11 +200,13 @@ Partial Public Class frmLearnerInfo10
 					End If
 				Next b
 			Next gendercd
+			cn.CommitTrans()
 			' The button is reset from the yellow set on key press only after both tables are
 			' written without error.
 			cmdSave.BackColor = System.Drawing.SystemColors.Control
 			SaveLogData(g_user, g_usercode, "tbl_Learner_OrdinarySchools", gEmisnumber, Now)
 		Catch saveerror As Exception
+			cn.RollbackTrans()
 			ErrorMessage("frmLearnerInfo10", Err.Description, "Save Ordinary Schools Data Routine", Err.Number)
 			Exit Sub
 		End Try

@@ -120,11 +120,13 @@ Public Class frmLearnerInfo2
             ' centre is never prompted.
             While rs.EOF = False
                 If MessageBox.Show("An Update to the TOTALS is about to be made. This will have an impact on the validation of" + Chr(13) + Chr(10) + "the data on other forms. You will have to update the respective dependent forms to ensure" + Chr(13) + Chr(10) + "that your data is VALID. Do you want to proceed with the update?", "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                    rs.Close()
                     Exit Sub
                 Else
                     Exit While
                 End If
             End While
+            rs.Close()
 
             ' Saving replaces rather than updates. Every row for this NatEMIS, CaptureCD and
             ' DataYear is deleted from all three tables, then the whole grid is written back.

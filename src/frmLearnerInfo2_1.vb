@@ -62,14 +62,17 @@ Public Class frmLearnerInfo2_1
             Dim l_FemaleColumns As New List(Of Integer)(New Integer() {7, 9, 11, 13, 15})
             If CompareGenderTotals(gridRace, l_MaleColumns, 3, 1) = False Then
                 UserMessage("THE TOTALS FOR TABLE 3.1 DO NOT MATCH THE GRAND TOTAL OF TABLE 2.3")
+                rs.Close()
                 Exit Sub
             End If
             If CompareGenderTotals(gridRace, l_FemaleColumns, 3, 2) = False Then
                 UserMessage("THE TOTALS FOR TABLE 3.1 DO NOT MATCH THE GRAND TOTAL OF TABLE 2.3")
+                rs.Close()
                 Exit Sub
             End If
             Exit Do
         Loop
+        rs.Close()
 
     End Sub
 
@@ -139,8 +142,9 @@ Public Class frmLearnerInfo2_1
         End If
 
         If CheckSaveButton(Me.cmdSave, Me) Then
+            ' Close raises FormClosed, which closes the connection before the next form opens one.
+            Me.Close()
             frmLearnerInfo3.Show()
-            Me.Dispose()
         End If
     End Sub
 
@@ -158,14 +162,14 @@ Public Class frmLearnerInfo2_1
         End If
 
         If CheckSaveButton(Me.cmdSave, Me) Then
+            Me.Close()
             frmLearnerInfo2.Show()
-            Me.Dispose()
         End If
     End Sub
 
     Private Sub cmdMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMenu.Click
         If CheckSaveButton(Me.cmdSave, Me) Then
-            Me.Dispose()
+            Me.Close()
         End If
     End Sub
 
@@ -203,6 +207,7 @@ Public Class frmLearnerInfo2_1
         Try
 
             'remove all the records with the current data and then add back the data.  This is an easy way to do the update.
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_Race Where LSEN_YN = No and  NatEMIS =" & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
 
             'now add the records to the database
@@ -250,11 +255,13 @@ Public Class frmLearnerInfo2_1
 
                 Next
             Next
+            cn.CommitTrans()
 
             cmdSave.BackColor = System.Drawing.SystemColors.Control
 
             SaveLogData(g_user, g_usercode, "tbl_Learner_Race", gEmisnumber, Now)
         Catch ex As Exception
+            cn.RollbackTrans()
             ErrorMessage("frmLearnerInfo2", Err.Description, "SaveRaceNotSNE Routine", Err.Number)
         End Try
 
@@ -279,7 +286,7 @@ Public Class frmLearnerInfo2_1
                 Me.gridRace.SetText(lintRow, lintColumn, rs.Fields("Quantity").Value)
                 rs.MoveNext()
             Loop
-
+            rs.Close()
 
         Catch ex As Exception
             ErrorMessage("frmLearnerInfo2", Err.Description, "GetRaceNotSNE Routine", Err.Number)

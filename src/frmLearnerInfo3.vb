@@ -51,6 +51,7 @@ Public Class frmLearnerInfo3
             End If
             Exit Do
         Loop
+        rs.Close()
     End Sub
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim ColsToCompare As List(Of Integer) = New List(Of Integer)

@@ -57,10 +57,12 @@ Public Class frmLearnerInfo6
 
             If Not CompareGenderTotals(gridHomeLang, columnsToTotal, 2, 1, True) Then
                 UserMessage("THE TOTALS FOR TABLE 3.4 DO NOT MATCH THE GRAND TOTAL OF TABLE 2.3")
+                rs.Close()
                 Exit Sub
             End If
             Exit Do
         Loop
+        rs.Close()
     End Sub
     Private Sub frmLearnerInfo6_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' vtotal is not declared in this class. Clearing it on close keeps this page's level

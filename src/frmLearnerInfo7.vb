@@ -43,7 +43,7 @@ Public Class frmLearnerInfo7
         DeleteRec("tbl_Learner_Disability", 2, "")
 
         'Save enrollment of learners for the first time.
-        SaveFirstTimeEnrolment()
+        If Not SaveFirstTimeEnrolment() Then Exit Sub
         'Save employment status
         SaveEmploymentStatus()
 
@@ -101,7 +101,7 @@ Public Class frmLearnerInfo7
 
     End Sub
     'SAVE First time answers 
-    Private Sub SaveFirstTimeEnrolment()
+    Private Function SaveFirstTimeEnrolment() As Boolean
         Dim J As Short
         Dim I As Short
         Dim J1 As Short, I1 As Short
@@ -109,6 +109,7 @@ Public Class frmLearnerInfo7
         Try
             ' Existing rows for this centre, capture and year are removed first. Only non-empty
             ' cells are then inserted, so a cell that was cleared leaves no row.
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_FirstTime_Enrolment Where NatEMIS = " & gEmisnumber & " and " & "CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
             ' J 6 to 7 is gender 1 to 2 and I 2 to 9 is level 1 to 8. These are the same cells
             ' GetColumns locks with Col = V + 1.
@@ -127,14 +128,18 @@ Public Class frmLearnerInfo7
 
                 Next
             Next
+            cn.CommitTrans()
             SaveLogData(g_user, g_usercode, "tbl_Learner_FirstTime_Enrolment", gEmisnumber, Now())
+            Return True
 
         Catch ex As Exception
+            cn.RollbackTrans()
 
             Call ErrorMessage("frmLearnerInfo7", Err.Description, "SaveFirstTimeEnrolment Routine", Err.Number)
+            Return False
         End Try
 
-    End Sub
+    End Function
     'Display First time enrollment data
     Private Sub GetFirstTimeEnrolment()
         Dim Col As Short          'Control Total in spread.
@@ -230,6 +235,7 @@ Public Class frmLearnerInfo7
         Dim employment As Short 'Employed, UNemployed, Strikers, Earning pension etc.
 
         Try
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_EmploymentStatus Where " & " NatEMIS =" & gEmisnumber & " and " & "CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
             ' Positions 13 to 22 hold five employment statuses with two genders each. The status
             ' is (J - 13) \ 2 + 1, and the gender is 1 on even offsets and 2 on odd ones. For
@@ -267,6 +273,7 @@ Public Class frmLearnerInfo7
                     End If
                 Next
             Next
+            cn.CommitTrans()
 
             ' The unsaved marker is cleared only when the employment save finishes without an
             ' exception.
@@ -275,6 +282,7 @@ Public Class frmLearnerInfo7
 
 
         Catch ex As Exception
+            cn.RollbackTrans()
 
             Call ErrorMessage("frmLearnerInfo2", Err.Description, "SaveEmploymentStatus", Err.Number)
         End Try
@@ -303,6 +311,7 @@ Public Class frmLearnerInfo7
 
             Call ErrorMessage("frmLearnerInfo2", Err.Description, "GetEmploymentStatus Routine", Err.Number)
         End Try
+        If rs.State = 1 Then rs.Close() ' 1 is adStateOpen; a failed Open leaves it closed
 
     End Sub
 

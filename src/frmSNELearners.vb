@@ -183,7 +183,7 @@ Public Class frmSNELearners
 
                 Next row
             Next col
-            SaveLogData(g_user, g_usercode, "tbl_Learner_LearningArea", gEmisnumber, Now)
+            SaveLogData(g_user, g_usercode, "tbl_Learner_Disability", gEmisnumber, Now)
 
             'Save has completed, reset the save button colour
             cmdSave.BackColor = System.Drawing.SystemColors.Control
@@ -198,8 +198,8 @@ Public Class frmSNELearners
     Private Sub GetSNE()
         Dim lwlevel, lwGender, i As Short
 
+        Dim rs As Object = New ADODB.Recordset
         Try
-            Dim rs As Object = New ADODB.Recordset
 
 
             rs.Open("SELECT * from tbl_Learner_disability where  CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and levelcd < 5 and DataYear =" & gYear, cn)
@@ -236,6 +236,7 @@ Public Class frmSNELearners
             rs.Close()
 
         Catch ex As Exception             'ERROR HANDLING
+            If rs.State = 1 Then rs.Close() ' 1 is adStateOpen; a failed Open leaves it closed
             ErrorMessage("frmSNeLearners", Err.Description, "Get Data Routine", Err.Number)
             Exit Sub
         End Try

@@ -120,6 +120,7 @@ Public Class frmSNELearners2
 
             ' Every saved figure above level 4 for this centre, capture and year is removed first,
             ' so a cell cleared on the grid leaves no row behind.
+            cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_Disability where CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and LevelCD > 4 and DataYear =" & gYear)
             For col = 6 To 21
                 capacitycd = col - 5
@@ -165,12 +166,14 @@ Public Class frmSNELearners2
                     End If
                 Next
             Next
+            cn.CommitTrans()
 
-            SaveLogData(g_user, g_usercode, "tbl_Learner_LearningArea", gEmisnumber, Now)
+            SaveLogData(g_user, g_usercode, "tbl_Learner_Disability", gEmisnumber, Now)
             ' The normal colour marks the page as saved; a key press in the grid turns the button
             ' yellow again.
             cmdSave.BackColor = System.Drawing.SystemColors.Control
         Catch ex As Exception
+            cn.RollbackTrans()
             ErrorMessage("frmSNELearners2", Err.Description, "Save Data Routine", Err.Number)
         End Try
 

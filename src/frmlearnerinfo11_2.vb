@@ -61,22 +61,23 @@ Public Class frmLearnerInfo11_2
     Private Sub cmdNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNext.Click
 
         If CheckSaveButton(cmdSave, Me) = True Then
+            ' Close raises FormClosed, which closes the connection before the next form opens one.
+            Close()
             frmSelectEducator.Show()
-            Dispose()
         End If
 
     End Sub
     Private Sub cmdPrevious_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrevious.Click
         If CheckSaveButton(cmdSave, Me) = True Then
+            Close()
             frmLearnerInfo10.Show()
-            Dispose()
         End If
 
     End Sub
 
     Private Sub cmdMenu_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMenu.Click
         If CheckSaveButton(cmdSave, Me) = True Then
-            Dispose()
+            Close()
         End If
 
     End Sub

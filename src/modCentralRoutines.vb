@@ -173,7 +173,7 @@ Module modCentralRoutines
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
-        rs.Close()
+        If rs.State = 1 Then rs.Close() ' 1 is adStateOpen; a failed Open leaves it closed
     End Sub
 
     Sub SuppressZero(ByRef grid As AxFPSpread.AxvaSpread, ByRef vrow As Short, ByRef vcol As Short, ByRef StartRow As Short, ByRef StartCol As Short)
