@@ -1,4 +1,3 @@
-Imports System.Threading
 Imports VB = Microsoft.VisualBasic
 Imports ADODB
 Imports System.Data.SqlClient

@@ -12,7 +12,6 @@ Public Class frmLearnerInfo6
 
     Private Sub frmLearnerInfo6_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Text = gYear.ToString & " LANMERO Annual Survey [LEARNER INFORMATION] - (Emis Number = " & gEmisnumber & ",  CaptureID = " & gcaptureCD & ")"
-        Dim t As Threading.Thread
         'load the lables for the columns
         gridHomeLang.SetText(1, 1, "EMIS NUMBER: " & gEmisnumber)
         gridHomeLang.SetText(1, 2, "Learner Information")

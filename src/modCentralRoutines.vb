@@ -161,14 +161,6 @@ Module modCentralRoutines
                 rs.MoveNext()
             Loop
 
-            ' The lists already hold eight entries, so no padding happens here. Index 0 holds level
-            ' 1, because zero is not a level.
-            If SumOfMales.Count = 0 Then
-                For i As Integer = 1 To 8  'zero is not a level
-                    SumOfMales.Add(0)
-                    SumOfFemales.Add(0)
-                Next
-            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
