@@ -88,8 +88,6 @@ Public Class frmEmisNumber
 	End Sub
 
     Private Sub txtNewEMIS_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtNewEMIS.KeyDown
-        Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.KeyData \ &H10000
         ' Typing a new number highlights Save.
         cmdSave.BackColor = System.Drawing.Color.Yellow
     End Sub
