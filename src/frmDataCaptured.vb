@@ -29,14 +29,13 @@ Public Class frmDataCaptured
         Dim iRow As Short
         Dim msg As String
         Dim EMIS As Object
-        Dim sActiveEMIS As Short
 
         EMIS = Nothing
 
         ' Column 1 of the active row holds the EMIS number put there by the grid loaders. EMIS
         ' stays Nothing when that cell gives no text.
-        sActiveEMIS = gridschools.ActiveRow
-        gridschools.GetText(1, sActiveEMIS, EMIS)
+        iRow = gridschools.ActiveRow
+        gridschools.GetText(1, iRow, EMIS)
 
         If Not IsNothing(EMIS) Then
             gEmisnumber = EMIS
