@@ -131,7 +131,6 @@ Public Class frmDataCaptured
         Dim dlgResult As DialogResult
         Dim saveFileDialog1 As New SaveFileDialog()
         Dim exportFile As String
-        Dim export2 As String
         Dim logExists As Boolean
 
         Try
@@ -188,7 +187,6 @@ Public Class frmDataCaptured
     End Sub
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
-        Dim dlgResult As DialogResult
         Dim prt As New Printing.PrintDocument
         Dim prtdlg1 As New PrintDialog
         Try
@@ -199,7 +197,6 @@ Public Class frmDataCaptured
                 gridschools.PrintSheet()
                 Exit Sub
             End If
-            If dlgResult = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
         Catch ex As Exception
             ErrorMessage("frmDataCaptured", Err.Description, "Print Routine", Err.Number)
@@ -265,14 +262,11 @@ Public Class frmDataCaptured
     Sub Getgeneral()
         rs = New ADODB.Recordset
         Try
-            Dim col As Short
             Dim rowAdd As Short
-            Dim msg As String
 
             ' Setting MaxRows to Nothing gives zero rows and clears the previous view.
             gridschools.MaxRows = Nothing
             reportString = "General Data"
-            col = 1
 
             rowAdd = 1
             ' Row 0 is the header row. Column 3 has no data in this view, so its heading is
