@@ -130,8 +130,7 @@ Public Class frmDataCaptured
         Dim msg As String
         Dim dlgResult As DialogResult
         Dim saveFileDialog1 As New SaveFileDialog()
-        Dim exportFile As String
-        Dim logExists As Boolean
+        Dim exported As Boolean
 
         Try
             saveFileDialog1.Filter = "Excel Files (*.xls)|"
@@ -147,15 +146,12 @@ Public Class frmDataCaptured
 
             ' The sheet name in the workbook comes from reportString, which each loader of the
             ' general list and the learner and educator view options set.
-            exportFile = reportString
-
-
             'file path location for txt log file for AxvaSpreadSheet, set to blank for no logging
-            logExists = gridschools.ExportToExcel(saveFileDialog1.FileName, exportFile, "C:\LOGFILE.TXT")
+            exported = gridschools.ExportToExcel(saveFileDialog1.FileName, reportString, "C:\LOGFILE.TXT")
 
             ' A False result means the export failed. The file named last in the call receives the
             ' grid's export log.
-            If logExists Then
+            If exported Then
                 msg = "Export complete."
             Else
                 msg = "Export did not succeed."
