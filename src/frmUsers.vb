@@ -145,7 +145,6 @@ Public Class frmUsers
                 Exit Sub
             End If
 
-            node = tvUsers.SelectedNode
             If Not UserQuestion("Are you sure you want to delete User: " & node.Text & "?") Then Exit Sub
             ModDatabaseConnection.cn.Execute("Delete * from GlobalSec where username = '" & safesql(node.Text) & "' and Usercode = " & ListItemKeyToId(node.Name))
             LoadRights()
@@ -298,9 +297,6 @@ Public Class frmUsers
 
     End Function
 
-    Private Sub Label3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.Click
-
-    End Sub
     Public Function ListItemKeyToId(ByVal Key As String) As String
         ListItemKeyToId = Mid(Key, 2)
     End Function
