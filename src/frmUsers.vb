@@ -31,11 +31,11 @@ Public Class frmUsers
         Try
             If tvUsers.SelectedNode Is Nothing Then Exit Sub
             Dim node As TreeNode = tvUsers.SelectedNode
-            Dim TID, encodedpassword As String
+            Dim userCode, encodedpassword As String
             Dim secid As Integer
-            TID = Mid(node.Name, 2, Len(node.Name))
+            userCode = Mid(node.Name, 2, Len(node.Name))
             rs = New Recordset
-            rs.Open("Select usercode from globalsec where Usercode = " & TID, ModDatabaseConnection.cn)
+            rs.Open("Select usercode from globalsec where Usercode = " & userCode, ModDatabaseConnection.cn)
             If Not rs.EOF Then
                 secid = rs.Fields("usercode").value
             End If
@@ -48,7 +48,7 @@ Public Class frmUsers
             If encodedpassword = node.Tag Then
                 With frmMaintainUsers
                     .UserName = node.Text
-                    .SaveID = CInt(TID)
+                    .SaveID = CInt(userCode)
                     .ShowDialog()
                 End With
             Else
