@@ -198,13 +198,12 @@ Public Class frmUsers
     End Sub
 
     Public Sub LoadRights()
-        Dim node As TreeNode
         tvwrights.Visible = False
         tvwrights.Nodes.Clear()
-        node = tvwrights.Nodes.Add("Admin", "System Administration")
-        node = tvwrights.Nodes.Add("User", "System User")
-        node = tvwrights.Nodes.Add("SingleCapture", "Single Capture")
-        node = tvwrights.Nodes.Add("DoubleCapture", "Double Capture")
+        tvwrights.Nodes.Add("Admin", "System Administration")
+        tvwrights.Nodes.Add("User", "System User")
+        tvwrights.Nodes.Add("SingleCapture", "Single Capture")
+        tvwrights.Nodes.Add("DoubleCapture", "Double Capture")
         tvwrights.Visible = True
 
     End Sub
