@@ -9,7 +9,7 @@ Public Class frmEducatorQualification
     Dim Vedid As String
     Dim rs As ADODB.Recordset
 
-    Private Sub frmfrmEducatorQualification_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEducatorQualification_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
         Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / 2
         Me.Text = gYear.ToString & " LANMERO Annual Survey " & "[EDUCATOR INFORMATION]" & " - (Emis Number = " & gEmisnumber & ",  CaptureID = " & gcaptureCD & ")"
