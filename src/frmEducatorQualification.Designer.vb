@@ -29,7 +29,7 @@ Partial Class frmEducatorQualification
         Me.Label1 = New System.Windows.Forms.Label
         Me.cmdPrintPage = New System.Windows.Forms.Button
         Me.cmdEducatorList = New System.Windows.Forms.Button
-        Me.cmdNext = New System.Windows.Forms.Button
+        Me.cmdPrevious = New System.Windows.Forms.Button
         Me.cmdSave = New System.Windows.Forms.Button
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.gridQual = New AxFPSpread.AxvaSpread
@@ -47,7 +47,7 @@ Partial Class frmEducatorQualification
         Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Controls.Add(Me.cmdPrintPage)
         Me.GroupBox1.Controls.Add(Me.cmdEducatorList)
-        Me.GroupBox1.Controls.Add(Me.cmdNext)
+        Me.GroupBox1.Controls.Add(Me.cmdPrevious)
         Me.GroupBox1.Controls.Add(Me.cmdSave)
         Me.GroupBox1.Location = New System.Drawing.Point(675, 12)
         Me.GroupBox1.Name = "GroupBox1"
@@ -91,14 +91,14 @@ Partial Class frmEducatorQualification
         Me.cmdEducatorList.Text = "Educator List"
         Me.cmdEducatorList.UseVisualStyleBackColor = True
         '
-        'cmdNext
+        'cmdPrevious
         '
-        Me.cmdNext.Location = New System.Drawing.Point(6, 63)
-        Me.cmdNext.Name = "cmdNext"
-        Me.cmdNext.Size = New System.Drawing.Size(124, 23)
-        Me.cmdNext.TabIndex = 1
-        Me.cmdNext.Text = "Previous"
-        Me.cmdNext.UseVisualStyleBackColor = True
+        Me.cmdPrevious.Location = New System.Drawing.Point(6, 63)
+        Me.cmdPrevious.Name = "cmdPrevious"
+        Me.cmdPrevious.Size = New System.Drawing.Size(124, 23)
+        Me.cmdPrevious.TabIndex = 1
+        Me.cmdPrevious.Text = "Previous"
+        Me.cmdPrevious.UseVisualStyleBackColor = True
         '
         'cmdSave
         '
@@ -154,7 +154,7 @@ Partial Class frmEducatorQualification
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cmdPrintPage As System.Windows.Forms.Button
     Friend WithEvents cmdEducatorList As System.Windows.Forms.Button
-    Friend WithEvents cmdNext As System.Windows.Forms.Button
+    Friend WithEvents cmdPrevious As System.Windows.Forms.Button
     Friend WithEvents cmdSave As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents gridQual As AxFPSpread.AxvaSpread

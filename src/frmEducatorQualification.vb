@@ -62,7 +62,7 @@ Public Class frmEducatorQualification
         End If
     End Sub
 
-    Private Sub cmdNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNext.Click
+    Private Sub cmdPrevious_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrevious.Click
         If (CheckSaveButton(cmdSave, Me)) = True Then
             With frmEducatorSubjectMajor
                 ' The id is passed on before this form is disposed.
