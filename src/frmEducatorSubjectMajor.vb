@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports ADODB
-Imports Microsoft
 
 Public Class frmEducatorSubjectMajor
     Private m_EMISNumber As Double

@@ -1,5 +1,3 @@
-Imports VB = Microsoft.VisualBasic
-Imports System
 Imports ADODB
 
 Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility
