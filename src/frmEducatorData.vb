@@ -8,11 +8,7 @@ Public Class frmEducatorData
     Dim rs As ADODB.Recordset
     Private m_EMISNumber As Double
     Private Vedid As String
-    Dim gridcol As Short
-    Dim gridrow As Short
-    Dim GridTxt As Object
     Private m_mode As String
-    Dim newid As Object
 
     Private Sub frmEducatorData_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         'LANMERO ANNUAL SURVEY     

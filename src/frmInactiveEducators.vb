@@ -8,21 +8,9 @@ Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility
 ''' </summary>
 Public Class frmInactiveEducators
     Dim rs As Recordset
-    Dim vcol As Short
-    Dim vSchoolCode As Double
-    Dim VSchoolName As String
-    Dim vprov As Short
-    Dim vEducator
     Dim vIDNumber
-    Dim m_EMISNumber As Double
-    Dim Vedid As String
 
-    Dim gridcol As Short
-    Dim gridrow As Short
-    Dim GridTxt
-    Dim m_mode As String
     Dim recordCount As Short
-    Dim userClick As Boolean
 
 
     Private Sub frmInactiveEducators_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -34,7 +22,6 @@ Public Class frmInactiveEducators
         Me.Text = gYear.ToString & " LANMERO Annual Survey[EDUCATOR LIST] - (Emis Number = " & gEmisnumber & ",  CaptureID = " & gcaptureCD & ")"
 
         OpenCon()
-        vcol = 1
         GetEducators()
 
     End Sub

@@ -3,18 +3,9 @@ Option Explicit On
 Public Class frmSelectEducator
 	Inherits System.Windows.Forms.Form
 	Private rs As ADODB.Recordset
-	Dim vcol As Short
-	Dim vSchoolCode As Double
-	Dim VSchoolName As String
-	Dim vProv As Short
 	Dim vEducator As Object
 	Dim vIDNumber As Object
-	Dim m_EMISNumber As Double
-	Dim Vedid As String
-	Dim gridcol As Short
-	Dim gridrow As Short
 	Dim GridTxt As Object
-    Dim m_mode As String
 
     Public Sub frmSelectEducator_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
