@@ -534,7 +534,6 @@ Public Class frmEducatorData
             gridgeneral.SetText(8, 5, rsf.Fields("employeenumber").Value)
 
             'Category
-            Dim category As Object = Nothing
             gridgeneral.SetText(9, 3, CheckZero(rsf.Fields("category").Value))
 
             ' Sace

@@ -26,22 +26,18 @@ Public Class frmEducatorSubjectMajor
     Private Sub cmdEducatorList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEducatorList.Click
         If CheckSaveButton(cmdSave, Me) Then
 
-            Dim objFrm As frmSelectEducator = frmSelectEducator
             OpenCon()
-            objFrm.GetEducators()
+            frmSelectEducator.GetEducators()
             Me.Dispose()
-            objFrm = Nothing
         End If
     End Sub
 
     Private Sub cmdNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNext.Click
         If CheckSaveButton(cmdSave, Me) Then
 
-            Dim objFrm As frmEducatorQualification = frmEducatorQualification
-            objFrm.EducatorId = Vedid
+            frmEducatorQualification.EducatorId = Vedid
             Me.Dispose()
-            objFrm.Show()
-            objFrm = Nothing
+            frmEducatorQualification.Show()
 
         End If
     End Sub
@@ -270,11 +266,6 @@ Public Class frmEducatorSubjectMajor
         cmdSave.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub gridQual_EditChange(ByVal sender As System.Object, ByVal e As AxFPSpread._DSpreadEvents_EditChangeEvent) Handles gridQual.EditChange
-        Dim Value As Object = Nothing
-        Dim currentRow As Short 'currently selected row
-        Dim currentcol As Short 'currently selected col
-        currentRow = gridQual.ActiveRow
-        currentcol = gridQual.ActiveCol
 
 
     End Sub

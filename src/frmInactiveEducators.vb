@@ -1,7 +1,5 @@
 Imports ADODB
 
-Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility
-
 ''' <summary>
 ''' Lists the current school's inactive educators. Ticked rows can be restored to active status or
 ''' deleted from the educator tables.
@@ -51,9 +49,7 @@ Public Class frmInactiveEducators
                 cmdRestore.Enabled = True
                 cmdDelete.Enabled = True
                 recordCount = vGridRow
-                Dim vFullName
-                vFullName = (rs.Fields("initials").Value & "  " & rs.Fields("surname").Value)
-                gridEducator.SetText(1, vGridRow, (vFullName))
+                gridEducator.SetText(1, vGridRow, rs.Fields("initials").Value & "  " & rs.Fields("surname").Value)
                 gridEducator.SetText(2, vGridRow, rs.Fields("IDNumber").Value)
                 gridEducator.SetText(3, vGridRow, rs.Fields("PersalNo").Value)
                 gridEducator.SetText(4, vGridRow, rs.Fields("ActiveStatus").Value)
@@ -131,7 +127,6 @@ Public Class frmInactiveEducators
                                     updateCommand.Execute()
                                     valdeleteCount += 1
                                     gridEducator.SetText(4, vRecCount, 0)
-                                    Dim vRow = Nothing
                                 End If
                             End If
                         End If
@@ -219,14 +214,11 @@ Public Class frmInactiveEducators
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim result As DialogResult
-        Dim Printer As New VB6.Printer
         Try
-            Dim vFirstCell
-            vFirstCell = Nothing
+            vIDNumber = Nothing
             ' Printing is offered only when the first grid row holds an ID, which means at least
             ' one educator is listed.
-            gridEducator.GetText(2, 1, vFirstCell)
-            vIDNumber = vFirstCell
+            gridEducator.GetText(2, 1, vIDNumber)
             If vIDNumber <> "" Then
                 Dim pd As New System.Drawing.Printing.PrintDocument
                 Dim myDialog As New PrintDialog()

@@ -143,7 +143,7 @@ Public Class frmSelectEducator
         GridTxt = vbNullString
 
         gridEducator.GetText(2, mrow, GridTxt)
-        vIDNumber = Trim(CType(GridTxt, String))
+        vIDNumber = Trim(GridTxt)
 
         If vIDNumber = "" Then
             value = "You must select an educator to continue."
@@ -231,7 +231,6 @@ Public Class frmSelectEducator
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim choice As DialogResult
-        Dim oPrinter As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         Try
             Dim oPrintDoc As New Drawing.Printing.PrintDocument
             Dim dlgPrint As New PrintDialog()
