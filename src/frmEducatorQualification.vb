@@ -92,7 +92,7 @@ Public Class frmEducatorQualification
     End Sub
 
     Private Sub GetEducatorqualifications()
-        Dim teststring As Object
+        Dim qualificationCD As Object
         Dim qual As Short
 
         Try
@@ -100,12 +100,12 @@ Public Class frmEducatorQualification
             ' Single quotes in the educator id are doubled to keep the SQL literal intact.
             rs.Open("select * from tbl_Educator_qualificationtypes " & "where IDnumber = '" & Replace(Vedid, "'", "''") & "' and datayear = " & gYear, cn)
             Do While Not rs.EOF
-                teststring = rs.Fields("qualificationCD").Value
+                qualificationCD = rs.Fields("qualificationCD").Value
                 ' Codes 30-34 go to grid rows 5-9 and codes 35-42 to rows 11-18, so row 10 never
                 ' receives a code. For example, code 30 lands on row 5 and code 42 on row 18.
-                If teststring >= 30 AndAlso teststring <= 34 Then
+                If qualificationCD >= 30 AndAlso qualificationCD <= 34 Then
                     qual = rs.Fields("qualificationCD").Value - 25
-                ElseIf teststring >= 35 AndAlso teststring <= 42 Then
+                ElseIf qualificationCD >= 35 AndAlso qualificationCD <= 42 Then
                     qual = rs.Fields("qualificationCD").Value - 24
                 Else
                     ' Codes below 30 are the subject majors page's and have no row here.

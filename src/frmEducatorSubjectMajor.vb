@@ -67,7 +67,7 @@ Public Class frmEducatorSubjectMajor
 
         Dim lRow As Short
         Dim cnt As Short
-        Dim lcolumn As Short
+        Dim gridRow As Short
         Dim rsname As ADODB.Recordset
         Dim v As Object
 
@@ -85,16 +85,16 @@ Public Class frmEducatorSubjectMajor
                     ' 28. For example, code 5 goes to row 12 and code 20 to row 29. This must stay
                     ' in step with the codes in column 1 that the save reads back.
                     If v = 1 OrElse v = 2 Then
-                        lcolumn = .Fields("qualificationCD").Value + 6
+                        gridRow = .Fields("qualificationCD").Value + 6
                     Else
                         If v >= 3 AndAlso v <= 15 Then
-                            lcolumn = .Fields("qualificationCD").Value + 7
+                            gridRow = .Fields("qualificationCD").Value + 7
                         Else
                             If v >= 16 AndAlso v <= 19 Then
-                                lcolumn = .Fields("qualificationCD").Value + 8
+                                gridRow = .Fields("qualificationCD").Value + 8
                             Else
                                 If v >= 20 AndAlso v <= 29 Then
-                                    lcolumn = .Fields("qualificationCD").Value + 9
+                                    gridRow = .Fields("qualificationCD").Value + 9
                                 Else
                                     ' Codes 30 and above are the qualifications page's and have no row here.
                                     .MoveNext()
@@ -111,11 +111,11 @@ Public Class frmEducatorSubjectMajor
                         gridQual.SetText(3, 3, .Fields("QulificationCategory").Value)
                         lRow = lRow + 1
                     End If
-                    gridQual.SetText(3, lcolumn, "1")
+                    gridQual.SetText(3, gridRow, "1")
 
                     ' Column 2 of each ticked row turns yellow so saved types stand out.
                     gridQual.Col = 2
-                    gridQual.Row = lcolumn
+                    gridQual.Row = gridRow
                     gridQual.BackColor = System.Drawing.Color.Yellow
 
                     .MoveNext()
