@@ -78,46 +78,46 @@ Public Class frmInactiveEducators
 
     End Sub
     Private Sub cmdRestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRestore.Click
-        Dim vConfirm As Object = Nothing, valTesmpCell As Boolean = False
+        Dim vConfirm As Object = Nothing, anyTicked As Boolean = False
         For i As Integer = 1 To recordCount
             vConfirm = Nothing
             gridEducator.GetText(4, i, vConfirm)
             If String.Compare(vConfirm.ToString(), "1") = 0 Then
-                valTesmpCell = True
+                anyTicked = True
                 Exit For
             End If
         Next
 
-        If valTesmpCell = False Then
+        If anyTicked = False Then
             MsgBox("Sorry! No record(s) have been selected for restoration." & vbLf _
                  & "Select the record(s) you would like to restore.")
             Exit Sub
         End If
 
         Try
-            Dim deleteConfirm As Object = Nothing, valdeleteCount As Short = Nothing
+            Dim restoreConfirm As Object = Nothing, valrestoreCount As Short = Nothing
             If UserQuestion("This action will restore the selected Educators. Are you sure you want to continue?") = False Then
                 Exit Sub
             End If
             ' This scans all 100 rows rather than recordCount. Cleared rows read an empty tick
             ' cell and are skipped.
             For vRecCount As Short = 1 To 100
-                deleteConfirm = Nothing
-                gridEducator.GetText(4, vRecCount, deleteConfirm)
-                If deleteConfirm <> "" Then
-                    deleteConfirm = Nothing
-                    gridEducator.GetText(1, 1, deleteConfirm)
+                restoreConfirm = Nothing
+                gridEducator.GetText(4, vRecCount, restoreConfirm)
+                If restoreConfirm <> "" Then
+                    restoreConfirm = Nothing
+                    gridEducator.GetText(1, 1, restoreConfirm)
                     vIDNumber = Nothing
                     gridEducator.GetText(2, vRecCount, vIDNumber)
                     ' A ticked row with an empty ID stops the whole restore with a message, but
                     ' only while nothing has been restored yet.
-                    If valdeleteCount = 0 AndAlso vIDNumber = "" Then MsgBox("There are no records to restore or there are empty records selected for restore.") : valdeleteCount += 1 : Exit Sub
+                    If valrestoreCount = 0 AndAlso vIDNumber = "" Then MsgBox("There are no records to restore or there are empty records selected for restore.") : valrestoreCount += 1 : Exit Sub
                     If vIDNumber <> "" Then
-                        If deleteConfirm <> "" Then
-                            deleteConfirm = Nothing
-                            gridEducator.GetText(4, vRecCount, deleteConfirm)
-                            If deleteConfirm <> "" Then
-                                If deleteConfirm = 1 Then
+                        If restoreConfirm <> "" Then
+                            restoreConfirm = Nothing
+                            gridEducator.GetText(4, vRecCount, restoreConfirm)
+                            If restoreConfirm <> "" Then
+                                If restoreConfirm = 1 Then
                                     Dim updateCommand As New ADODB.Command
                                     updateCommand.ActiveConnection = cn
                                     ' The ID is passed as a parameter rather than pasted into the
@@ -125,7 +125,7 @@ Public Class frmInactiveEducators
                                     updateCommand.CommandText = "Update tbl_Educator_information set ActiveStatus = True where IDNumber = ?"
                                     updateCommand.Parameters.Append(updateCommand.CreateParameter("IDNumber", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, CStr(vIDNumber)))
                                     updateCommand.Execute()
-                                    valdeleteCount += 1
+                                    valrestoreCount += 1
                                     gridEducator.SetText(4, vRecCount, 0)
                                 End If
                             End If
@@ -146,17 +146,17 @@ Public Class frmInactiveEducators
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Dim valdeleteCount As Short
-        Dim vConfirm As Object = Nothing, valTesmpCell As Boolean = False
+        Dim vConfirm As Object = Nothing, anyTicked As Boolean = False
         For i As Integer = 1 To recordCount
             vConfirm = Nothing
             gridEducator.GetText(5, i, vConfirm)
             If String.Compare(vConfirm.ToString(), "1") = 0 Then
-                valTesmpCell = True
+                anyTicked = True
                 Exit For
             End If
         Next
 
-        If valTesmpCell = False Then
+        If anyTicked = False Then
             MsgBox("Sorry! No records have been selected for deletion." & vbLf _
                  & "Select the record(s) you would like to delete.")
             Exit Sub
