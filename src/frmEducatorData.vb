@@ -2,18 +2,13 @@ Option Strict Off
 Option Explicit On
 
 
-Imports VB = Microsoft.VisualBasic
 Imports ADODB
 Public Class frmEducatorData
 
     Dim rs As ADODB.Recordset
     Private m_EMISNumber As Double
     Private Vedid As String
-    Dim gridcol As Short
-    Dim gridrow As Short
-    Dim GridTxt As Object
     Private m_mode As String
-    Dim newid As Object
 
     Private Sub frmEducatorData_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         'LANMERO ANNUAL SURVEY     
@@ -539,7 +534,6 @@ Public Class frmEducatorData
             gridgeneral.SetText(8, 5, rsf.Fields("employeenumber").Value)
 
             'Category
-            Dim category As Object = Nothing
             gridgeneral.SetText(9, 3, CheckZero(rsf.Fields("category").Value))
 
             ' Sace

@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports ADODB
-Imports Microsoft
 
 Public Class frmEducatorSubjectMajor
     Private m_EMISNumber As Double
@@ -27,22 +26,18 @@ Public Class frmEducatorSubjectMajor
     Private Sub cmdEducatorList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEducatorList.Click
         If CheckSaveButton(cmdSave, Me) Then
 
-            Dim objFrm As frmSelectEducator = frmSelectEducator
             OpenCon()
-            objFrm.GetEducators()
+            frmSelectEducator.GetEducators()
             Me.Dispose()
-            objFrm = Nothing
         End If
     End Sub
 
     Private Sub cmdNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNext.Click
         If CheckSaveButton(cmdSave, Me) Then
 
-            Dim objFrm As frmEducatorQualification = frmEducatorQualification
-            objFrm.EducatorId = Vedid
+            frmEducatorQualification.EducatorId = Vedid
             Me.Dispose()
-            objFrm.Show()
-            objFrm = Nothing
+            frmEducatorQualification.Show()
 
         End If
     End Sub
@@ -72,7 +67,7 @@ Public Class frmEducatorSubjectMajor
 
         Dim lRow As Short
         Dim cnt As Short
-        Dim lcolumn As Short
+        Dim gridRow As Short
         Dim rsname As ADODB.Recordset
         Dim v As Object
 
@@ -90,16 +85,16 @@ Public Class frmEducatorSubjectMajor
                     ' 28. For example, code 5 goes to row 12 and code 20 to row 29. This must stay
                     ' in step with the codes in column 1 that the save reads back.
                     If v = 1 OrElse v = 2 Then
-                        lcolumn = .Fields("qualificationCD").Value + 6
+                        gridRow = .Fields("qualificationCD").Value + 6
                     Else
                         If v >= 3 AndAlso v <= 15 Then
-                            lcolumn = .Fields("qualificationCD").Value + 7
+                            gridRow = .Fields("qualificationCD").Value + 7
                         Else
                             If v >= 16 AndAlso v <= 19 Then
-                                lcolumn = .Fields("qualificationCD").Value + 8
+                                gridRow = .Fields("qualificationCD").Value + 8
                             Else
                                 If v >= 20 AndAlso v <= 29 Then
-                                    lcolumn = .Fields("qualificationCD").Value + 9
+                                    gridRow = .Fields("qualificationCD").Value + 9
                                 Else
                                     ' Codes 30 and above are the qualifications page's and have no row here.
                                     .MoveNext()
@@ -116,11 +111,11 @@ Public Class frmEducatorSubjectMajor
                         gridQual.SetText(3, 3, .Fields("QulificationCategory").Value)
                         lRow = lRow + 1
                     End If
-                    gridQual.SetText(3, lcolumn, "1")
+                    gridQual.SetText(3, gridRow, "1")
 
                     ' Column 2 of each ticked row turns yellow so saved types stand out.
                     gridQual.Col = 2
-                    gridQual.Row = lcolumn
+                    gridQual.Row = gridRow
                     gridQual.BackColor = System.Drawing.Color.Yellow
 
                     .MoveNext()
@@ -271,11 +266,6 @@ Public Class frmEducatorSubjectMajor
         cmdSave.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub gridQual_EditChange(ByVal sender As System.Object, ByVal e As AxFPSpread._DSpreadEvents_EditChangeEvent) Handles gridQual.EditChange
-        Dim Value As Object = Nothing
-        Dim currentRow As Short 'currently selected row
-        Dim currentcol As Short 'currently selected col
-        currentRow = gridQual.ActiveRow
-        currentcol = gridQual.ActiveCol
 
 
     End Sub

@@ -1,8 +1,4 @@
-Imports VB = Microsoft.VisualBasic
-Imports System
 Imports ADODB
-
-Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility
 
 ''' <summary>
 ''' Lists the current school's inactive educators. Ticked rows can be restored to active status or
@@ -10,21 +6,9 @@ Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility
 ''' </summary>
 Public Class frmInactiveEducators
     Dim rs As Recordset
-    Dim vcol As Short
-    Dim vSchoolCode As Double
-    Dim VSchoolName As String
-    Dim vprov As Short
-    Dim vEducator
     Dim vIDNumber
-    Dim m_EMISNumber As Double
-    Dim Vedid As String
 
-    Dim gridcol As Short
-    Dim gridrow As Short
-    Dim GridTxt
-    Dim m_mode As String
     Dim recordCount As Short
-    Dim userClick As Boolean
 
 
     Private Sub frmInactiveEducators_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -36,7 +20,6 @@ Public Class frmInactiveEducators
         Me.Text = gYear.ToString & " LANMERO Annual Survey[EDUCATOR LIST] - (Emis Number = " & gEmisnumber & ",  CaptureID = " & gcaptureCD & ")"
 
         OpenCon()
-        vcol = 1
         GetEducators()
 
     End Sub
@@ -66,9 +49,7 @@ Public Class frmInactiveEducators
                 cmdRestore.Enabled = True
                 cmdDelete.Enabled = True
                 recordCount = vGridRow
-                Dim vFullName
-                vFullName = (rs.Fields("initials").Value & "  " & rs.Fields("surname").Value)
-                gridEducator.SetText(1, vGridRow, (vFullName))
+                gridEducator.SetText(1, vGridRow, rs.Fields("initials").Value & "  " & rs.Fields("surname").Value)
                 gridEducator.SetText(2, vGridRow, rs.Fields("IDNumber").Value)
                 gridEducator.SetText(3, vGridRow, rs.Fields("PersalNo").Value)
                 gridEducator.SetText(4, vGridRow, rs.Fields("ActiveStatus").Value)
@@ -97,46 +78,46 @@ Public Class frmInactiveEducators
 
     End Sub
     Private Sub cmdRestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRestore.Click
-        Dim vConfirm As Object = Nothing, valTesmpCell As Boolean = False
+        Dim vConfirm As Object = Nothing, anyTicked As Boolean = False
         For i As Integer = 1 To recordCount
             vConfirm = Nothing
             gridEducator.GetText(4, i, vConfirm)
             If String.Compare(vConfirm.ToString(), "1") = 0 Then
-                valTesmpCell = True
+                anyTicked = True
                 Exit For
             End If
         Next
 
-        If valTesmpCell = False Then
+        If anyTicked = False Then
             MsgBox("Sorry! No record(s) have been selected for restoration." & vbLf _
                  & "Select the record(s) you would like to restore.")
             Exit Sub
         End If
 
         Try
-            Dim deleteConfirm As Object = Nothing, valdeleteCount As Short = Nothing
+            Dim restoreConfirm As Object = Nothing, valrestoreCount As Short = Nothing
             If UserQuestion("This action will restore the selected Educators. Are you sure you want to continue?") = False Then
                 Exit Sub
             End If
             ' This scans all 100 rows rather than recordCount. Cleared rows read an empty tick
             ' cell and are skipped.
             For vRecCount As Short = 1 To 100
-                deleteConfirm = Nothing
-                gridEducator.GetText(4, vRecCount, deleteConfirm)
-                If deleteConfirm <> "" Then
-                    deleteConfirm = Nothing
-                    gridEducator.GetText(1, 1, deleteConfirm)
+                restoreConfirm = Nothing
+                gridEducator.GetText(4, vRecCount, restoreConfirm)
+                If restoreConfirm <> "" Then
+                    restoreConfirm = Nothing
+                    gridEducator.GetText(1, 1, restoreConfirm)
                     vIDNumber = Nothing
                     gridEducator.GetText(2, vRecCount, vIDNumber)
                     ' A ticked row with an empty ID stops the whole restore with a message, but
                     ' only while nothing has been restored yet.
-                    If valdeleteCount = 0 AndAlso vIDNumber = "" Then MsgBox("There are no records to restore or there are empty records selected for restore.") : valdeleteCount += 1 : Exit Sub
+                    If valrestoreCount = 0 AndAlso vIDNumber = "" Then MsgBox("There are no records to restore or there are empty records selected for restore.") : valrestoreCount += 1 : Exit Sub
                     If vIDNumber <> "" Then
-                        If deleteConfirm <> "" Then
-                            deleteConfirm = Nothing
-                            gridEducator.GetText(4, vRecCount, deleteConfirm)
-                            If deleteConfirm <> "" Then
-                                If deleteConfirm = 1 Then
+                        If restoreConfirm <> "" Then
+                            restoreConfirm = Nothing
+                            gridEducator.GetText(4, vRecCount, restoreConfirm)
+                            If restoreConfirm <> "" Then
+                                If restoreConfirm = 1 Then
                                     Dim updateCommand As New ADODB.Command
                                     updateCommand.ActiveConnection = cn
                                     ' The ID is passed as a parameter rather than pasted into the
@@ -144,9 +125,8 @@ Public Class frmInactiveEducators
                                     updateCommand.CommandText = "Update tbl_Educator_information set ActiveStatus = True where IDNumber = ?"
                                     updateCommand.Parameters.Append(updateCommand.CreateParameter("IDNumber", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, CStr(vIDNumber)))
                                     updateCommand.Execute()
-                                    valdeleteCount += 1
+                                    valrestoreCount += 1
                                     gridEducator.SetText(4, vRecCount, 0)
-                                    Dim vRow = Nothing
                                 End If
                             End If
                         End If
@@ -166,17 +146,17 @@ Public Class frmInactiveEducators
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Dim valdeleteCount As Short
-        Dim vConfirm As Object = Nothing, valTesmpCell As Boolean = False
+        Dim vConfirm As Object = Nothing, anyTicked As Boolean = False
         For i As Integer = 1 To recordCount
             vConfirm = Nothing
             gridEducator.GetText(5, i, vConfirm)
             If String.Compare(vConfirm.ToString(), "1") = 0 Then
-                valTesmpCell = True
+                anyTicked = True
                 Exit For
             End If
         Next
 
-        If valTesmpCell = False Then
+        If anyTicked = False Then
             MsgBox("Sorry! No records have been selected for deletion." & vbLf _
                  & "Select the record(s) you would like to delete.")
             Exit Sub
@@ -234,14 +214,11 @@ Public Class frmInactiveEducators
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim result As DialogResult
-        Dim Printer As New VB6.Printer
         Try
-            Dim vFirstCell
-            vFirstCell = Nothing
+            vIDNumber = Nothing
             ' Printing is offered only when the first grid row holds an ID, which means at least
             ' one educator is listed.
-            gridEducator.GetText(2, 1, vFirstCell)
-            vIDNumber = vFirstCell
+            gridEducator.GetText(2, 1, vIDNumber)
             If vIDNumber <> "" Then
                 Dim pd As New System.Drawing.Printing.PrintDocument
                 Dim myDialog As New PrintDialog()

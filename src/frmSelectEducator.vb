@@ -3,18 +3,9 @@ Option Explicit On
 Public Class frmSelectEducator
 	Inherits System.Windows.Forms.Form
 	Private rs As ADODB.Recordset
-	Dim vcol As Short
-	Dim vSchoolCode As Double
-	Dim VSchoolName As String
-	Dim vProv As Short
 	Dim vEducator As Object
 	Dim vIDNumber As Object
-	Dim m_EMISNumber As Double
-	Dim Vedid As String
-	Dim gridcol As Short
-	Dim gridrow As Short
 	Dim GridTxt As Object
-    Dim m_mode As String
 
     Public Sub frmSelectEducator_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
@@ -152,7 +143,7 @@ Public Class frmSelectEducator
         GridTxt = vbNullString
 
         gridEducator.GetText(2, mrow, GridTxt)
-        vIDNumber = Trim(CType(GridTxt, String))
+        vIDNumber = Trim(GridTxt)
 
         If vIDNumber = "" Then
             value = "You must select an educator to continue."
@@ -240,7 +231,6 @@ Public Class frmSelectEducator
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim choice As DialogResult
-        Dim oPrinter As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         Try
             Dim oPrintDoc As New Drawing.Printing.PrintDocument
             Dim dlgPrint As New PrintDialog()
