@@ -27,7 +27,7 @@ Module modCentralRoutines
     Public Fet12M As Short
     Public Fet12F As Short
     Public OM As Short
-    Public OF_Renamed As Short
+    Public [OF] As Short
     Public SumOfMales As List(Of Double)
     Public SumOfFemales As List(Of Double)
     Public gVersionNumber As String = Application.ProductVersion
@@ -428,10 +428,10 @@ TestForRecordErr:
         Exit Function
     End Function
 
-    Function safesql(ByRef str_Renamed As String) As String
+    Function safesql(ByRef text As String) As String
         'simplistic replacement method using the SQL standard
         'for embedding quotes in constant string values
-        safesql = str_Renamed.Replace("'", "''")
+        safesql = text.Replace("'", "''")
     End Function
 
     Function ListItemKeyToId(ByRef Key As String) As String
@@ -441,13 +441,13 @@ TestForRecordErr:
     End Function
     Sub SaveLogData(ByRef vuser As String, ByRef vuserId As Integer, ByRef vtable As String, ByRef vemis As Double, ByRef vdate As Date)
 
-        On Error GoTo Err_Renamed
+        On Error GoTo SaveLogDataErr
         ' Any failure here is dropped without a message. The label is also reached after a
         ' successful insert, and either way the sub just exits.
         cn.Execute("Insert into DataLogTable(SYear,UserName,USercode,DataTable,Natemis,EntryDate)" & _
                    "VALUES('" & gYear & "','" & Replace(vuser, "'", "''") & "'," & vuserId & ",'" & Replace(vtable, "'", "''") & "'," & vemis & ",#" & vdate & "#)")
 
-Err_Renamed:
+SaveLogDataErr:
         Exit Sub
 
     End Sub
@@ -482,7 +482,7 @@ MaintainSecurityErr:
 
         Dim rs As Recordset
         Dim message As String
-        Dim vControlName As Control
+        Dim vControl As Control
         rs = New Recordset
 
         rs.Open("SELECT tbl_Learner_Enrolled.NatEmis,  Sum(tbl_Learner_Enrolled.Quantity) AS Total, tbl_Learner_Enrolled.LevelCD " & _
@@ -493,9 +493,9 @@ MaintainSecurityErr:
         If rs.EOF Then
             message = "You cannot continue as you have not entered your control totals in Question 2.3"
             UserMessage(message)
-            For Each vControlName In frm.Controls
-                If vControlName.Name = "cmdSave" Then
-                    vControlName.Enabled = False
+            For Each vControl In frm.Controls
+                If vControl.Name = "cmdSave" Then
+                    vControl.Enabled = False
                     Exit For
                 End If
             Next
