@@ -50,10 +50,8 @@ Module modCentralRoutines
         Dim endcol As Integer = startCol + 7
         Dim columnList As New List(Of Object)()
         Dim total As New List(Of Double)()
-        Dim columnobject As Object = Nothing
         For Each r In listOfRows
-            columnobject = Nothing
-            columnList.Add(columnobject)
+            columnList.Add(Nothing)
         Next
 
         For col = startCol To endcol
@@ -565,7 +563,6 @@ MaintainSecurityErr:
 
     Public vtotal(9) As Short
 
-    Private flag As Boolean = False
     Public Function DoTotalsMatch(grid As AxFPSpread.AxvaSpread, row As Integer, col As Integer) As Boolean
         Dim value As Object
         Dim index As Integer = 0
