@@ -20,14 +20,14 @@ Public Class frmLearnerInfo2_1
 
         Me.gridRace.SetActiveCell(3, 6)
 
-        Dim l_row As Int16
+        Dim l_level As Int16
 
-        For l_row = 1 To 8
+        For l_level = 1 To 8
             ' vtotal(n) is compared with level column n + 2, the same pairing cmdSave_Click uses.
             ' A level with a zero headcount is locked and greyed so nothing can be entered against
             ' it.
-            If vtotal(l_row) = 0 Then
-                gridRace.Col = l_row + 2
+            If vtotal(l_level) = 0 Then
+                gridRace.Col = l_level + 2
                 gridRace.Lock = True
                 gridRace.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
             End If
@@ -209,16 +209,16 @@ Public Class frmLearnerInfo2_1
             cn.Execute("Delete from tbl_Learner_Race Where LSEN_YN = No and  NatEMIS =" & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
 
             'now add the records to the database
-            Dim lint_grade As Int16
+            Dim lint_row As Int16
             Dim lint_column As Int16
             Dim lintGender As Int16
             Dim lintRace As Int16
             Dim lintLevel As Int16
 
-            For lint_grade = 6 To 15
+            For lint_row = 6 To 15
                 ' Rows come in male/female pairs per race: rows 6/7 are race 1 and rows 14/15 are
                 ' race 5. The even row is male and the odd row is female.
-                Select Case lint_grade
+                Select Case lint_row
                     Case 6, 7
                         lintRace = 1
                     Case 8, 9
@@ -230,7 +230,7 @@ Public Class frmLearnerInfo2_1
                     Case 14, 15
                         lintRace = 5
                 End Select
-                Select Case lint_grade
+                Select Case lint_row
                     'males
                     Case 6, 8, 10, 12, 14
                         lintGender = 1
@@ -243,7 +243,7 @@ Public Class frmLearnerInfo2_1
                     lintLevel = lint_column - 2
                     ' SaveRace reads each level column (3 to 10) of race/gender rows 6 to 15. An
                     ' empty cell inserts no record, so it loads back blank rather than as zero.
-                    gridRace.GetText(lint_column, lint_grade, l_quantity)
+                    gridRace.GetText(lint_column, lint_row, l_quantity)
                     If l_quantity Is Nothing = False Then
                         ' LSEN_YN is written as 0 so the new rows match the "LSEN_YN = No" filter
                         ' used by the delete here and by GetRace and Check.
@@ -267,8 +267,8 @@ Public Class frmLearnerInfo2_1
 
     Private Sub GetRace()
 
-        Dim lintColumn As Int16
         Dim lintRow As Int16
+        Dim lintColumn As Int16
 
         Try
             rs = New ADODB.Recordset
@@ -276,12 +276,12 @@ Public Class frmLearnerInfo2_1
 
             Do While rs.EOF = False 'Step through the recordset
                 ' set the level column on the spread
-                lintRow = Val(rs.Fields("LevelCD").Value) + 2
+                lintColumn = Val(rs.Fields("LevelCD").Value) + 2
 
                 'convert race,gender combination to a row selector
-                lintColumn = (2 * Val(rs.Fields("RaceCD").Value)) + Val(rs.Fields("Gendercd").Value) + 3
+                lintRow = (2 * Val(rs.Fields("RaceCD").Value)) + Val(rs.Fields("Gendercd").Value) + 3
                 'populate the cell
-                Me.gridRace.SetText(lintRow, lintColumn, rs.Fields("Quantity").Value)
+                Me.gridRace.SetText(lintColumn, lintRow, rs.Fields("Quantity").Value)
                 rs.MoveNext()
             Loop
             rs.Close()
@@ -294,11 +294,11 @@ Public Class frmLearnerInfo2_1
     End Sub
 
     Private Sub frmLearnerInfo2_1_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Dim l_row As Int16
-        For l_row = 1 To 8
+        Dim l_level As Int16
+        For l_level = 1 To 8
             ' vtotal is not declared on this form. Zero it on close so its totals do not carry
             ' over once this form is gone.
-            vtotal(l_row) = 0
+            vtotal(l_level) = 0
         Next
 
 
