@@ -136,22 +136,22 @@ Public Class frmLearnerInfo2
             cn.Execute("Delete from tbl_Levels_Offered Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
             cn.Execute("Delete from tbl_Learner_Enrolled_Citizenship Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
 
-            Dim col As Object, genderCD As Short
-            Dim Row As Short
+            Dim row As Object, genderCD As Short
+            Dim col As Short
             Dim value As Object
 
             ' save the male and female totals
-            For col = 10 To 11
+            For row = 10 To 11
                 ' The first argument of GetText and SetText is the grid column, as the Col/Row
-                ' pairs in GetEnrolment show. So Row walks the level columns 3 to 10 and col walks
+                ' pairs in GetEnrolment show. So col walks the level columns 3 to 10 and row walks
                 ' the grid rows. Row 10 gives GenderCD 1 and row 11 gives 2. Column 3 gives
                 ' levelCD 1 and column 10 gives 8.
-                genderCD = col - 9
-                For Row = 3 To 10
+                genderCD = row - 9
+                For col = 3 To 10
                     value = Nothing
 
-                    Dim LevelsCD As Object = Row - 2
-                    Call gridEnrolment.GetText(Row, col, value)
+                    Dim LevelsCD As Object = col - 2
+                    Call gridEnrolment.GetText(col, row, value)
                     If Not value Is Nothing Then
                         ' Val keeps the leading number of the text: "12" saves 12, "12a" saves 12
                         ' and "abc" saves 0.
@@ -182,10 +182,10 @@ Public Class frmLearnerInfo2
                 Next
             Next
             ' fetch the Read and Write Fields in columns 9 to be saved in another column as either enrolled for read or write
-            For Row = 3 To 10
+            For col = 3 To 10
                 value = Nothing
-                Dim LevelsCD As Object = Row - 2
-                Call gridEnrolment.GetText(Row, 9, value)
+                Dim LevelsCD As Object = col - 2
+                Call gridEnrolment.GetText(col, 9, value)
                 Dim read_write As Short
                 ' Only an exact "X" gives Answer 2; blank or any other text gives 1. A typed
                 ' lowercase x has already been turned into "X" by EditChange. read_write is set on
@@ -203,12 +203,12 @@ Public Class frmLearnerInfo2
             Next
 
             ' save the local citizens
-            For col = 16 To 17
-                genderCD = col - 15
-                For Row = 3 To 10
+            For row = 16 To 17
+                genderCD = row - 15
+                For col = 3 To 10
                     value = Nothing
-                    Dim LevelsCD As Object = Row - 2
-                    Call gridEnrolment.GetText(Row, col, value)
+                    Dim LevelsCD As Object = col - 2
+                    Call gridEnrolment.GetText(col, row, value)
                     If Not value Is Nothing Then
                         ' Local citizens are written only when the cell is non-empty and non-zero
                         ' (by Val, as saved). The foreign rows below always get a row, with 0 for
@@ -229,12 +229,12 @@ Public Class frmLearnerInfo2
                 Next
             Next
             ' fetching the Non South Africans too
-            For col = 19 To 20
-                genderCD = col - 18
-                For Row = 3 To 10
+            For row = 19 To 20
+                genderCD = row - 18
+                For col = 3 To 10
                     value = Nothing
-                    Dim LevelsCD As Object = Row - 2
-                    Call gridEnrolment.GetText(Row, col, value)
+                    Dim LevelsCD As Object = col - 2
+                    Call gridEnrolment.GetText(col, row, value)
                     If Not value Is Nothing Then
                         cn.Execute("INSERT INTO tbl_Learner_Enrolled_Citizenship(" & _
                             "NatEMIS," & _
@@ -288,7 +288,7 @@ Public Class frmLearnerInfo2
 
 
         Try
-            Dim colIncrement, rowIncrement As Short
+            Dim row, col As Short
 
             rs = New ADODB.Recordset
 
@@ -300,10 +300,10 @@ Public Class frmLearnerInfo2
 
                 ' This inverts the save mapping: GenderCD 1 goes to row 10 and 2 to row 11, and
                 ' LevelCD 1 goes to column 3.
-                colIncrement = Val(rs.Fields("Gendercd").Value) + 9
-                rowIncrement = rs.Fields("LevelCD").Value + 2
+                row = Val(rs.Fields("Gendercd").Value) + 9
+                col = rs.Fields("LevelCD").Value + 2
                 If rs.Fields("Quantity").Value.ToString <> "0" Then
-                    gridEnrolment.SetText(rowIncrement, colIncrement, rs.Fields("Quantity").Value)
+                    gridEnrolment.SetText(col, row, rs.Fields("Quantity").Value)
                 End If
                 rs.MoveNext()
             End While
@@ -314,10 +314,10 @@ Public Class frmLearnerInfo2
 
             While rs.EOF = False
                 ' Local citizens: GenderCD 1 goes to row 16 and 2 to row 17.
-                colIncrement = Val(rs.Fields("Gendercd").Value) + 15
-                rowIncrement = rs.Fields("LevelCD").Value + 2
+                row = Val(rs.Fields("Gendercd").Value) + 15
+                col = rs.Fields("LevelCD").Value + 2
                 If rs.Fields("Quantity").Value.ToString <> "0" Then
-                    gridEnrolment.SetText(rowIncrement, colIncrement, rs.Fields("Quantity").Value)
+                    gridEnrolment.SetText(col, row, rs.Fields("Quantity").Value)
                 End If
                 rs.MoveNext()
             End While
@@ -326,10 +326,10 @@ Public Class frmLearnerInfo2
 
             While rs.EOF = False
                 ' Foreign citizens: GenderCD 1 goes to row 19 and 2 to row 20.
-                colIncrement = Val(rs.Fields("Gendercd").Value) + 18
-                rowIncrement = rs.Fields("LevelCD").Value + 2
+                row = Val(rs.Fields("Gendercd").Value) + 18
+                col = rs.Fields("LevelCD").Value + 2
                 If rs.Fields("Quantity").Value.ToString <> "0" Then
-                    gridEnrolment.SetText(rowIncrement, colIncrement, rs.Fields("Quantity").Value)
+                    gridEnrolment.SetText(col, row, rs.Fields("Quantity").Value)
                 End If
                 rs.MoveNext()
             End While
@@ -339,15 +339,15 @@ Public Class frmLearnerInfo2
             rs.Close()
             rs.Open("SELECT * from tbl_Levels_Offered Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear, cn)
             While rs.EOF = False
-                rowIncrement = rs.Fields("LevelCD").Value + 2
+                col = rs.Fields("LevelCD").Value + 2
                 ' Answer 2 puts "X" in row 9 of the level's column and locks its rows 10 and 11,
                 ' matching what EditChange does when "X" is typed. Answer 1 changes nothing.
                 If rs.Fields("answer").Value = 2 Then
-                    gridEnrolment.SetText(rowIncrement, 9, "X")
-                    gridEnrolment.Col = rowIncrement
+                    gridEnrolment.SetText(col, 9, "X")
+                    gridEnrolment.Col = col
                     gridEnrolment.Row = 10
                     gridEnrolment.Lock = True
-                    gridEnrolment.Col = rowIncrement
+                    gridEnrolment.Col = col
                     gridEnrolment.Row = 11
                     gridEnrolment.Lock = True
                 End If
