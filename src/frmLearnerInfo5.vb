@@ -100,16 +100,16 @@ Friend Class frmLearnerInfo5
     End Sub
 	
 	''' <summary>
-	''' Grid column c holds age c + 8 and grid row r holds level r - 1. For example, column 7, row 2
-	''' saves age 15, level 1. Gender is always 1 here because row - 2 is between 0 and 3.
+	''' Grid row r holds age r + 8 and grid column c holds level c - 1. For example, row 7, column 2
+	''' saves age 15, level 1. Gender is always 1 here because col - 2 is between 0 and 3.
 	''' </summary>
 	Private Sub SavelearnersPromoted()
 		Dim age As Object
 		Dim gender As Object
-		Dim col As Short
+		Dim row As Short
 		Dim qty As Object
 		Dim levelcd As Object
-		Dim row As Short
+		Dim col As Short
 		
 		
 		On Error GoTo ErrorHandler
@@ -118,16 +118,16 @@ Friend Class frmLearnerInfo5
 		'*************DELETE BEFORE SAVING***********************************
 		cn.Execute("Delete from tbl_Learner_AgePromotion Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and gendercd = 1 and DataYear =" & gYear)
 		'*********************************************************************
-		For col = 7 To 48
-			age = col + 8
-			For row = 2 To 5
+		For row = 7 To 48
+			age = row + 8
+			For col = 2 To 5
 				qty = Nothing
 				gender = 0
-				If (row - 2) >= 0 And (row - 2) <= 7 Then
+				If (col - 2) >= 0 And (col - 2) <= 7 Then
 					gender = 1
 				End If
-				levelcd = row - 1
-				gridpromoted.GetText(row, col, qty)
+				levelcd = col - 1
+				gridpromoted.GetText(col, row, qty)
 				' Only cells for which GetText sets qty are inserted.
 				If Not qty Is Nothing Then
 					Dim cmd As New ADODB.Command
@@ -152,10 +152,8 @@ ErrorHandler:
 	
 	Private Sub GetLearnersPromoted()
 		
-		Dim Age As Short
-		Dim levelCD As Short
-		Dim GenderCD As Short
 		Dim col As Short
+		Dim row As Short
 		
 		On Error GoTo ErrorHandler
 		
@@ -164,15 +162,12 @@ ErrorHandler:
 		rs.Open("SELECT * from tbl_Learner_AgePromotion Where  NatEMIS = " & gEmisnumber & " and gendercd = 1 and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear, cn)
 		Do While Not rs.EOF
 			
-			GenderCD = Trim(rs.Fields("Gendercd").Value)
-			levelCD = Trim(rs.Fields("LevelCD").Value)
-			
-			' This is the grid row (level + 1) and col is the column (age - 8), the reverse of the
+			' col is the grid column (level + 1) and row the grid row (age - 8), the reverse of the
 			' save mapping.
-			Age = rs.Fields("LevelCD").Value + 1
-			col = rs.Fields("Age").Value - 8
+			col = rs.Fields("LevelCD").Value + 1
+			row = rs.Fields("Age").Value - 8
 			
-			gridpromoted.SetText(Age, col, rs.Fields("Quantity").Value)
+			gridpromoted.SetText(col, row, rs.Fields("Quantity").Value)
 			rs.MoveNext()
 		Loop 
 		rs.Close()
