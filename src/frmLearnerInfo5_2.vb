@@ -96,28 +96,28 @@ Public Class frmLearnerInfo5_2
             ' The delete above runs before any insert, so a save replaces every gender-2 record
             ' for this centre, capture and year.
             Dim col, row As Int16
-            For col = 7 To 48
+            For row = 7 To 48
                 Dim tempAge As Object
                 Dim tempLevelCD As Object
                 Dim tempGender As Object
                 Dim tempQty As Object
                 ' Grid rows 7 to 48 hold ages 15 to 56; for example, row 7 is age 15.
                 ' GetLearnersPromoted subtracts 8 to get back the row.
-                tempAge = col + 8
-                For row = 2 To 5
+                tempAge = row + 8
+                For col = 2 To 5
                     tempQty = Nothing
                     tempGender = 0
-                    Select Case row
+                    Select Case col
                         Case 2 To 9
                             tempGender = 2
                     End Select
                     ' Columns 2 to 5 hold levels 1 to 4.
-                    tempLevelCD = row - 1
+                    tempLevelCD = col - 1
 
-                    ' GetText takes the column first, so row is the grid column (level) and col is
+                    ' GetText takes the column first, so col is the grid column (level) and row is
                     ' the grid row (age). An empty cell leaves tempQty Nothing and stores no
                     ' record.
-                    gridpromoted.GetText(row, col, tempQty)
+                    gridpromoted.GetText(col, row, tempQty)
                     If tempQty IsNot Nothing Then
                         Dim insertCmd As New ADODB.Command
                         insertCmd.ActiveConnection = cn
@@ -125,8 +125,8 @@ Public Class frmLearnerInfo5_2
                         insertCmd.Parameters.Append(insertCmd.CreateParameter("Quantity", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, tempQty))
                         insertCmd.Execute()
                     End If
-                Next row
-            Next col
+                Next col
+            Next row
             ' The yellow marker is cleared only after every insert succeeds; an exception leaves
             ' it yellow.
             cmdSave.BackColor = System.Drawing.SystemColors.Control
@@ -141,17 +141,13 @@ Public Class frmLearnerInfo5_2
             rs = New ADODB.Recordset
             rs.Open("SELECT * from tbl_Learner_AgePromotion Where  NatEMIS = " & gEmisnumber & " and gendercd = 2 and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear, cn)
             Dim promotedRow As Int16
-            Dim learnerGender As Int16
-            Dim promotedlevel As Int16
-            Dim promotedAge As Int16
+            Dim promotedCol As Int16
             While rs.EOF = False
-                learnerGender = Trim(rs.Fields("Gendercd").Value)
-                promotedlevel = Trim(rs.Fields("LevelCD").Value)
                 ' This is the inverse of the save mapping: LevelCD 1 goes to column 2, and age 15
                 ' goes to row 7.
-                promotedRow = rs.Fields("LevelCD").Value + 1
-                promotedAge = rs.Fields("Age").Value - 8
-                Me.gridpromoted.SetText(promotedRow, promotedAge, rs.Fields("Quantity").Value)
+                promotedCol = rs.Fields("LevelCD").Value + 1
+                promotedRow = rs.Fields("Age").Value - 8
+                Me.gridpromoted.SetText(promotedCol, promotedRow, rs.Fields("Quantity").Value)
                 rs.MoveNext()
             End While
 
