@@ -130,7 +130,7 @@ Public Class frmLearnerInfo4
         Else
 
 
-            If CheckSaveButton(cmdSave, CType(Me, System.Windows.Forms.Form)) = True Then
+            If CheckSaveButton(cmdSave, Me) = True Then
 
                 frmLearnerInfo5.Show()
                 Me.Dispose()
@@ -160,7 +160,7 @@ Public Class frmLearnerInfo4
 
         Else
 
-            If CheckSaveButton(cmdSave, CType(Me, System.Windows.Forms.Form)) = True Then
+            If CheckSaveButton(cmdSave, Me) = True Then
 
                 frmLearnerInfo3.Show()
                 Me.Dispose()
@@ -172,7 +172,7 @@ Public Class frmLearnerInfo4
 
     Private Sub cmdMenu_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMenu.Click
 
-        If CheckSaveButton(cmdSave, CType(Me, System.Windows.Forms.Form)) = True Then
+        If CheckSaveButton(cmdSave, Me) = True Then
 
             Me.Dispose()
 
@@ -241,7 +241,7 @@ Public Class frmLearnerInfo4
         Try
 
             Dim l, col As Short
-            Dim FemaleQty, Agecls, GenderCD, AgeCD As Object
+            Dim FemaleQty, Age, GenderCD, LevelCD As Object
 
             'Remove rows, in one transaction with the inserts so that a failed save keeps them
             cn.BeginTrans()
@@ -250,9 +250,9 @@ Public Class frmLearnerInfo4
             Col = 7
             Do While Col <= 48
 
-                Agecls = Col + 8
+                Age = Col + 8
 
-                'Rows
+                'Level columns
                 l = 2
 
                 Do While l <= 9
@@ -266,7 +266,7 @@ Public Class frmLearnerInfo4
                             'Do nothing
                     End Select
 
-                    AgeCD = l - 1
+                    LevelCD = l - 1
 
                     ' GetText takes column then row, so l walks levels across columns 2 to 9 and
                     ' Col walks age rows 7 to 48. For example, column 3, row 10 is saved as
@@ -278,7 +278,7 @@ Public Class frmLearnerInfo4
                         ' GenderCD 2 and LSEN_YN 0 are fixed in the statement. A non-numeric cell
                         ' makes CDbl throw, and the Catch ends the save and undoes the delete and
                         ' earlier inserts.
-                        cn.Execute("INSERT INTO tbl_Learner_AgeEnrolment(NatEMIS,CaptureCD,ProvinceCD,Age,levelCD,GenderCD,LSEN_YN,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & Agecls & "," & AgeCD & ",2,0," & CDbl(FemaleQty) & "," & gYear & ")")
+                        cn.Execute("INSERT INTO tbl_Learner_AgeEnrolment(NatEMIS,CaptureCD,ProvinceCD,Age,levelCD,GenderCD,LSEN_YN,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & Age & "," & LevelCD & ",2,0," & CDbl(FemaleQty) & "," & gYear & ")")
 
                     End If
 
@@ -308,25 +308,20 @@ Public Class frmLearnerInfo4
 
         Try
 
-            Dim AgeCD, l, iCol As Short
-            Dim AgeCls As Object
+            Dim col, row As Short
 
             rs = New Recordset
             rs.Open("SELECT * from tbl_Learner_AgeEnrolment Where LSEN_YN = 0 and GenderCD = 2 and NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear, cn)
 
             Do While rs.EOF = False
 
-                iCol = Trim(rs.Fields("Gendercd").Value) ' Column is gender
+                col = rs.Fields("LevelCD").Value + 1 'create the column number
 
-                AgeCls = Trim(rs.Fields("LevelCD").Value)
-
-                AgeCD = rs.Fields("LevelCD").Value + 1 'create the column number
-
-                l = rs.Fields("Age").Value - 8
+                row = rs.Fields("Age").Value - 8
 
 
                 ' This is the inverse of SaveAge: levelCD 2, Age 18 goes to column 3, row 10.
-                gridAge.SetText(AgeCD, l, rs.Fields("Quantity").Value)
+                gridAge.SetText(col, row, rs.Fields("Quantity").Value)
 
                 rs.MoveNext()
 
