@@ -27,7 +27,7 @@ Public Class frmLearnerInfo3
         gridAge.RowHidden = True
         gridAge.Row = 2
         gridAge.RowHidden = True
-        gridAge.Height = CType(512,Integer)
+        gridAge.Height = 512
         ' Check reads the grid and the shared connection, so it runs on this (the UI) thread.
         Check()
     End Sub
@@ -130,7 +130,7 @@ Public Class frmLearnerInfo3
         Try
             Dim InsertCmd As ADODB.Command
             Dim InsertSQL As String
-            Dim col As Object
+            Dim storedAge As Object
             Dim Age As Object
             'Delete all data, in one transaction with the inserts so that a failed save keeps it
             cn.BeginTrans()
@@ -139,7 +139,7 @@ Public Class frmLearnerInfo3
             ' cell left empty ends up with no row at all.
             For k As Int16 = 7 To 48
                 ' Grid row k is stored as Age k + 8, so rows 7 to 48 hold ages 15 to 56.
-                col = (k + 8)
+                storedAge = (k + 8)
                 For LevelCd As Short = 2 To 9
                     Dim Qty = Nothing
                     Select Case LevelCd - 2
@@ -158,7 +158,7 @@ Public Class frmLearnerInfo3
                         InsertCmd.CommandText = InsertSQL
                         ' The values follow the order of the ? placeholders. GenderCD 1 and
                         ' LSEN_YN 0 are fixed in the SQL to match the delete and the load filter.
-                        InsertCmd.Execute(, New Object() {modCentralRoutines.gEmisnumber, modCentralRoutines.gcaptureCD, gProvCD, col, Level, Qty, modCentralRoutines.gYear})
+                        InsertCmd.Execute(, New Object() {modCentralRoutines.gEmisnumber, modCentralRoutines.gcaptureCD, gProvCD, storedAge, Level, Qty, modCentralRoutines.gYear})
                     End If
                 Next
             Next
@@ -173,22 +173,18 @@ Public Class frmLearnerInfo3
 
     Private Sub GetAge()
         Try
-            Dim i As Short
-            Dim cd As Object
-            Dim GS As Short
-            Dim Gender As Short
+            Dim col As Short
+            Dim row As Short
             rs = New ADODB.Recordset
             rs.Open("SELECT * from tbl_Learner_AgeEnrolment Where LSEN_YN = 0 and GenderCD = 1 and NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear, cn)
             Do While rs.EOF = False
-                Gender = Trim(rs.Fields("Gendercd").Value)
                 'display all levels
-                cd = Trim(rs.Fields("LevelCD").Value)
-                i = (rs.Fields("LevelCD").Value +1) ' rows
+                col = (rs.Fields("LevelCD").Value +1)
                 ' Each row holds quantity per grid cell: the column is LevelCD + 1 and the row is
                 ' Age - 8. For example, level 3 at age 20 lands in column 4, row 12. SaveAge
                 ' reverses this exactly.
-                GS = (rs.Fields("Age").Value -8) ' columns+8
-                gridAge.SetText(i, GS, rs.Fields("Quantity").Value)
+                row = (rs.Fields("Age").Value -8)
+                gridAge.SetText(col, row, rs.Fields("Quantity").Value)
                 rs.MoveNext()
             Loop
             rs.Close()
