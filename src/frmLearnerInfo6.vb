@@ -159,17 +159,17 @@ Public Class frmLearnerInfo6
         End Try
     End Sub
     Private Sub GetLOLT()
-        Dim Val As Short
-        Dim Gen As Short
+        Dim col As Short
+        Dim row As Short
         Try
             rs = New Recordset
             rs.Open("SELECT * from tbl_Learner_language Where languageTypecd = 2 and CaptureCD = " & gcaptureCD & " and LSEN_YN = 0 and NatEMIS = " & gEmisnumber & " and DataYear =" & gYear, cn)
             Do While Not rs.EOF
                 ' For example, languageCd 1 maps to row 24 and LevelCD 1 maps to column 2.
-                Gen = Conversion.Val(rs.Fields("languageCd").Value) + 23
-                Val = rs.Fields("LevelCD").Value + 1
+                row = Val(rs.Fields("languageCd").Value) + 23
+                col = rs.Fields("LevelCD").Value + 1
 
-                gridHomeLang.SetText(Val, Gen, rs.Fields("Quantity").Value)
+                gridHomeLang.SetText(col, row, rs.Fields("Quantity").Value)
                 rs.MoveNext()
             Loop
             rs.Close()
@@ -179,25 +179,24 @@ Public Class frmLearnerInfo6
         End Try
     End Sub
     Private Sub SaveLOLT()
-        Dim Fval, Ncol As Short
+        Dim col, row As Short
         Dim tmp As Object
-        Dim lvl As Short
+        Dim langCd As Short
         Try
-            For Ncol = 24 To 36
-                ' Here Ncol is a grid row. Row 24 is saved as LanguageCD 1, and Fval - 1 is saved
-                ' as LevelCD.
-                lvl = Ncol - 23
-                For Fval = 2 To 9
+            For row = 24 To 36
+                ' Row 24 is saved as LanguageCD 1, and col - 1 is saved as LevelCD.
+                langCd = row - 23
+                For col = 2 To 9
 
                     tmp = Nothing
-                    Dim val2 As Short
-                    val2 = Fval - 1
-                    gridHomeLang.GetText(Fval, Ncol, tmp)
+                    Dim levelCd As Short
+                    levelCd = col - 1
+                    gridHomeLang.GetText(col, row, tmp)
                     If Not tmp Is Nothing Then
-                        cn.Execute("INSERT INTO tbl_Learner_language(NatEMIS,CaptureCD,ProvinceCD,LanguageCD,LanguageTypeCD,LevelCD,LSEN_YN,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & lvl & ",2," & val2 & ",0," & CLng(tmp) & "," & gYear & ")")
+                        cn.Execute("INSERT INTO tbl_Learner_language(NatEMIS,CaptureCD,ProvinceCD,LanguageCD,LanguageTypeCD,LevelCD,LSEN_YN,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & langCd & ",2," & levelCd & ",0," & CLng(tmp) & "," & gYear & ")")
                     End If
-                Next Fval
-            Next Ncol
+                Next col
+            Next row
             SaveLogData(g_user, g_usercode, "tbl_Learner_language", gEmisnumber, Now)
 
 
@@ -207,51 +206,50 @@ Public Class frmLearnerInfo6
         End Try
     End Sub
     Private Sub SaveHomelanguage()
-        Dim Fval, Ncol As Short
+        Dim col, row As Short
         Dim tmp As Object
         Dim langCd As Short
         Dim lvl As Object
         Dim sql As String
         Try
-            For Ncol = 6 To 18
-                langCd = Ncol - 5
-                For Fval = 2 To 9
+            For row = 6 To 18
+                langCd = row - 5
+                For col = 2 To 9
                     tmp = Nothing
                     lvl = Nothing
                     ' This builds the level label for the message. For example, column 3 gives
                     ' "LANMERO Level 2", column 7 gives "FET Grade 11", and column 9 gives "Skills
                     ' Development".
-                    Select Case Fval
+                    Select Case col
                         Case 2 To 5
-                            lvl = "LANMERO Level " & Fval - 1
+                            lvl = "LANMERO Level " & col - 1
                         Case 6 To 8
-                            lvl = "FET Grade " & Fval + 4
+                            lvl = "FET Grade " & col + 4
                         Case 9
                             'SDN
                             lvl = "Skills Development"
                     End Select
 
                     Dim msg As String
-                    gridHomeLang.GetText(Fval, 19, tmp)
+                    gridHomeLang.GetText(col, 19, tmp)
                     If tmp Is Nothing Then tmp = 0
-                    If tmp <> vtotal(Fval - 1) Then
+                    If tmp <> vtotal(col - 1) Then
                         msg = "Your total in Column " & lvl & " does not balance with the headcount total for this level entered in Question 2.3" & vbNewLine & "You cannot save your data unless your totals balance"
                         UserMessage(msg)
                         Exit Sub
                     End If
                     If Not tmp Is Nothing Then
                         tmp = Nothing
-                        gridHomeLang.GetText(Fval, Ncol, tmp)
+                        gridHomeLang.GetText(col, row, tmp)
                         ' An empty home-language cell is saved as Quantity 0. An empty
                         ' teaching-language cell is not saved at all.
                         If tmp Is Nothing Then tmp = 0
-                        lvl = Nothing
-                        lvl = Fval - 1
+                        lvl = col - 1
                         sql = "INSERT INTO tbl_Learner_language(NatEMIS,CaptureCD,ProvinceCD,LanguageCD,LanguageTypeCD,LevelCD,LSEN_YN,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & langCd & ",1," & lvl & ",0," & CLng(tmp) & "," & gYear & ")"
                         cn.Execute(sql)
                     End If
-                Next Fval
-            Next Ncol
+                Next col
+            Next row
             cmdSave.BackColor = System.Drawing.SystemColors.Control
             SaveLogData(g_user, g_usercode, "tbl_Learner_language", gEmisnumber, Now)
 
@@ -262,27 +260,25 @@ Public Class frmLearnerInfo6
         End Try
     End Sub
     Private Sub GetHomelanguage()
-        Dim Val As Short
-        Dim Gen As Short
+        Dim col As Short
+        Dim row As Short
         Dim tmp As Object
         Try
             rs = New Recordset
             rs.Open("SELECT * from tbl_Learner_language Where languagetypecd = 1  and CaptureCD = " & gcaptureCD & " and LSEN_YN = 0 and NatEMIS = " & gEmisnumber & " and DataYear =" & gYear, cn)
             Do While Not rs.EOF
-                ' The local variable Val hides the Val function, so Conversion.Val must be named
-                ' in full. For example, languageCd 1 maps to row 6.
-                Gen = Conversion.Val(rs.Fields("languageCd").Value) + 5
-                Val = rs.Fields("LevelCD").Value + 1
+                ' For example, languageCd 1 maps to row 6.
+                row = Val(rs.Fields("languageCd").Value) + 5
+                col = rs.Fields("LevelCD").Value + 1
 
-                tmp = Nothing
                 tmp = rs.Fields("Quantity").Value
                 If Not tmp Is Nothing Then
                     ' A stored 0 is shown as a blank cell, so zeros saved from empty cells reload
                     ' as empty.
                     If tmp = 0 Then
-                        gridHomeLang.SetText(Val, Gen, "")
+                        gridHomeLang.SetText(col, row, "")
                     Else
-                        gridHomeLang.SetText(Val, Gen, tmp)
+                        gridHomeLang.SetText(col, row, tmp)
                     End If
                 End If
                 rs.MoveNext()
