@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports ADODB
-Imports System.Math
 Imports System.Drawing.Printing
 
 Public Class frmLearnerInfo2

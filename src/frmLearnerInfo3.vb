@@ -1,7 +1,4 @@
-Imports VB = Microsoft.VisualBasic
 Imports ADODB
-Imports System.Data.SqlClient
-Imports System.Windows.Forms
 
 Public Class frmLearnerInfo3
     Dim rs As ADODB.Recordset

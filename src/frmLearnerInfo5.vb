@@ -1,9 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports Microsoft.VisualBasic.PowerPacks
 Imports ADODB
-Imports Microsoft.VisualBasic.Compatibility
 Friend Class frmLearnerInfo5
 	Inherits System.Windows.Forms.Form
 	
