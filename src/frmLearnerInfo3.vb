@@ -137,17 +137,17 @@ Public Class frmLearnerInfo3
             For k As Int16 = 7 To 48
                 ' Grid row k is stored as Age k + 8, so rows 7 to 48 hold ages 15 to 56.
                 storedAge = (k + 8)
-                For LevelCd As Short = 2 To 9
+                For levelCol As Short = 2 To 9
                     Dim Qty = Nothing
-                    Select Case LevelCd - 2
+                    Select Case levelCol - 2
                         Case 0, 1, 2, 3, 4, 5, 6, 7
                             Age = 1
                     End Select
                     Dim Level As Object
-                    ' Grid column LevelCd is stored as levelCD LevelCd - 1, so columns 2 to 9 hold
+                    ' Grid column levelCol is stored as levelCD levelCol - 1, so columns 2 to 9 hold
                     ' levels 1 to 8, matching the column locks in GetColumns.
-                    Level = LevelCd - 1 'this is for the quantity colum in the spreadsheet
-                    gridAge.GetText(LevelCd, k, Qty)
+                    Level = levelCol - 1
+                    gridAge.GetText(levelCol, k, Qty)
                     If Qty IsNot Nothing Then
                         InsertSQL = "INSERT INTO tbl_Learner_AgeEnrolment(NatEMIS,CaptureCD,ProvinceCD,Age,levelCD,GenderCD,LSEN_YN,Quantity,DataYear)VALUES (?,?,?,?,?,1,0,?,?)"
                         InsertCmd = New ADODB.Command
