@@ -23,7 +23,7 @@ Public Class frmAnnexure
         'Check if text boxes and grids have been saved before exiting
         If CheckSaveButton(cmdSave, Me) = False Then Exit Sub
 
-        'Hide the present form and show the next form (Annexure B Page 1)
+        'Hide the present form and show the next form (Annexure A page 2)
         frmAnnexure2.Show()
         Me.Dispose()
     End Sub
