@@ -48,18 +48,14 @@ Public Class frmAnnexure2
 
     Private Sub SaveAnnexure()
         Dim lngRow As Integer
-        Dim lngCol As Integer
-        Dim strLastQtr As String
-        Dim strThisQtr As String
-        Dim intSql As Integer
+        Dim strValue As String
+        Dim strValue2 As String
         Dim strSql As String
-        Dim lngCC As Integer
-        Dim lngTC As Integer
-        Dim lngCCTQ As Integer
-        Dim lngTCTQ As Integer
+        Dim lngCountryCD As Integer
+        Dim lngCountryCD2 As Integer
+        Dim lngQuantity As Integer
+        Dim lngQuantity2 As Integer
 
-
-        intSql = 0
 
         ' Every stored code from 61 to 120 is deleted first, so cells left blank or zero end up
         ' with no row at all.
@@ -70,43 +66,43 @@ Public Class frmAnnexure2
         cn.Execute(strSql)
         CloseCon()
 
-        strLastQtr = ""
-        strThisQtr = ""
-        lngCC = 0
-        lngTC = 0
-        lngCCTQ = 0
-        lngTCTQ = 0
+        strValue = ""
+        strValue2 = ""
+        lngCountryCD = 0
+        lngCountryCD2 = 0
+        lngQuantity = 0
+        lngQuantity2 = 0
 
         ' Grid rows 4 to 33 map to two code ranges. Column 2 becomes CountryCD row + 57 and column
         ' 5 becomes row + 87, so row 4 gives 61 and 91 and row 33 gives 90 and 120.
         For lngRow = 4 To 33
             grid.Row = lngRow
             grid.Col = 2
-            strLastQtr = grid.Value.ToString
+            strValue = grid.Value.ToString
             ' TryParse sets the result to 0 when it fails, so blank or non-numeric cells count as
             ' 0 and are skipped below.
-            Integer.TryParse(strLastQtr, lngCCTQ)
+            Integer.TryParse(strValue, lngQuantity)
             grid.Col = 5
-            strThisQtr = grid.Value.ToString
-            Integer.TryParse(strThisQtr, lngTCTQ)
+            strValue2 = grid.Value.ToString
+            Integer.TryParse(strValue2, lngQuantity2)
 
-            If lngCCTQ <> 0 Then
-                lngCC = lngRow + 57
+            If lngQuantity <> 0 Then
+                lngCountryCD = lngRow + 57
 
                 OpenCon()
                 cn.Execute("Insert into tbl_AnnexureA(NatEmis,ProvinceCD,CaptureCD,CountryCD,DataYear,Quantity)" & _
-                            "VALUES(" & gNumber & "," & CInt(gProvCD) & "," & CInt(gcaptureCD) & "," & CInt(lngCC) _
-                            & "," & CInt(gYear) & "," & CInt(lngCCTQ) & ")")
+                            "VALUES(" & gNumber & "," & CInt(gProvCD) & "," & CInt(gcaptureCD) & "," & lngCountryCD _
+                            & "," & gYear & "," & lngQuantity & ")")
                 CloseCon()
             End If
 
-            If lngTCTQ <> 0 Then
-                lngTC = lngRow + 87
+            If lngQuantity2 <> 0 Then
+                lngCountryCD2 = lngRow + 87
 
                 OpenCon()
                 cn.Execute("Insert into tbl_AnnexureA(NatEmis,ProvinceCD,CaptureCD,CountryCD,DataYear,Quantity)" & _
-                           "VALUES(" & gNumber & "," & CInt(gProvCD) & "," & CInt(gcaptureCD) & "," & CInt(lngTC) _
-                           & "," & CInt(gYear) & "," & CInt(lngTCTQ) & ")")
+                           "VALUES(" & gNumber & "," & CInt(gProvCD) & "," & CInt(gcaptureCD) & "," & lngCountryCD2 _
+                           & "," & gYear & "," & lngQuantity2 & ")")
                 CloseCon()
             End If
 
@@ -117,44 +113,42 @@ Public Class frmAnnexure2
     ''' Both columns are cleared first, so values deleted from the database do not linger on screen.
     ''' </summary>
     Private Sub GetAnnexure()
-        Dim intCoursePos As Integer
-        Dim strCourses As String
-        Dim lngCourseCD As Integer
+        Dim intRow As Integer
+        Dim strSql As String
+        Dim lngCountryCD As Integer
         Dim rs As New ADODB.Recordset
 
         'Clear the grid
         grid.ClearRange(2, 4, 2, 33, True)
         grid.ClearRange(5, 4, 5, 33, True)
 
-        strCourses = ""
-
-        strCourses = "SELECT * from tbl_AnnexureA " & _
+        strSql = "SELECT * from tbl_AnnexureA " & _
             "Where NatEMIS = " & CStr(gNumber) & " and CaptureCD = " & CInt(gcaptureCD) & " and CountryCD > 60" & _
              " and CountryCD < 121" & " and DataYear =" & CInt(gYear) & " and ProvinceCD =" & CInt(gProvCD)
 
         OpenCon()
-        rs.Open(strCourses, cn)
+        rs.Open(strSql, cn)
 
         Do While rs.EOF = False
-            lngCourseCD = CInt((rs.Fields("CountryCD").Value).ToString)
+            lngCountryCD = CInt((rs.Fields("CountryCD").Value).ToString)
             ' This reverses the save mapping, so codes 61 to 90 go back to column 2 at row code -
             ' 57, and codes 91 to 120 to column 5 at row code - 87.
-            If lngCourseCD >= 61 And lngCourseCD <= 90 Then
-                intCoursePos = CInt((rs.Fields("CountryCD").Value).ToString) - 57
+            If lngCountryCD >= 61 And lngCountryCD <= 90 Then
+                intRow = CInt((rs.Fields("CountryCD").Value).ToString) - 57
 
 
                 ' A stored quantity of 0 leaves the cell blank, matching how the save step skips
                 ' zeros.
                 If (rs.Fields("Quantity").Value).ToString = "0" Then
                 Else
-                    grid.SetText(2, intCoursePos, (rs.Fields("Quantity").Value).ToString)
+                    grid.SetText(2, intRow, (rs.Fields("Quantity").Value).ToString)
                 End If
-            ElseIf lngCourseCD >= 91 And lngCourseCD <= 120 Then
-                intCoursePos = CInt((rs.Fields("CountryCD").Value).ToString) - 87
+            ElseIf lngCountryCD >= 91 And lngCountryCD <= 120 Then
+                intRow = CInt((rs.Fields("CountryCD").Value).ToString) - 87
 
                 If (rs.Fields("Quantity").Value).ToString = "0" Then
                 Else
-                    grid.SetText(5, intCoursePos, (rs.Fields("Quantity").Value).ToString)
+                    grid.SetText(5, intRow, (rs.Fields("Quantity").Value).ToString)
                 End If
             End If
 
