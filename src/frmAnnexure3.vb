@@ -57,8 +57,8 @@ Public Class frmAnnexure3
 
         Dim XQuantAttendColumn As String = ""
         Dim XQuantQualColumn As String = ""
-        Dim gridCountryCDColumn As Integer = 0
-        Dim countryCDColumnF As Integer = 0
+        Dim countryCD As Integer = 0
+        Dim countryCD2 As Integer = 0
         Dim Quantqual As Integer = 0
         Dim QuantAttend As Integer = 0
 
@@ -82,18 +82,18 @@ Public Class frmAnnexure3
             If QuantAttend <> 0 Then
                 ' Column 2 rows map to CountryCD 121 to 150. Row 4 gives 121 and row 33 gives 150.
                 ' GetAnnexure subtracts 117 to reverse this.
-                gridCountryCDColumn = loopvalue + 117
+                countryCD = loopvalue + 117
                 OpenCon()
-                cn.Execute("Insert into tbl_AnnexureA(NatEmis,ProvinceCD,CaptureCD,CountryCD,DataYear,Quantity)VALUES(" & gNumber & "," & gProvCD & "," & gcaptureCD & "," & gridCountryCDColumn & "," & gYear & "," & QuantAttend & ")")
+                cn.Execute("Insert into tbl_AnnexureA(NatEmis,ProvinceCD,CaptureCD,CountryCD,DataYear,Quantity)VALUES(" & gNumber & "," & gProvCD & "," & gcaptureCD & "," & countryCD & "," & gYear & "," & QuantAttend & ")")
                 CloseCon()
             End If
 
             If Quantqual <> 0 Then
                 ' Column 5 rows map to CountryCD 151 to 180. Row 4 gives 151 and row 33 gives 180.
                 ' GetAnnexure subtracts 147 to reverse this.
-                countryCDColumnF = loopvalue + 147
+                countryCD2 = loopvalue + 147
                 OpenCon()
-                cn.Execute("Insert into tbl_AnnexureA(NatEmis,ProvinceCD,CaptureCD,CountryCD,DataYear,Quantity)VALUES(" & gNumber & "," & gProvCD & "," & gcaptureCD & "," & countryCDColumnF & "," & gYear & "," & Quantqual & ")")
+                cn.Execute("Insert into tbl_AnnexureA(NatEmis,ProvinceCD,CaptureCD,CountryCD,DataYear,Quantity)VALUES(" & gNumber & "," & gProvCD & "," & gcaptureCD & "," & countryCD2 & "," & gYear & "," & Quantqual & ")")
                 CloseCon()
             End If
 
@@ -110,12 +110,12 @@ Public Class frmAnnexure3
         grid.ClearRange(5, 4, 5, 33, True)
 
         Dim SQLCommand As String
-        Dim specificColumn As Integer
+        Dim gridRow As Integer
 
         'set the recordset source 
         Dim rs As New ADODB.Recordset
 
-        Dim CountryCDColumn As Integer
+        Dim countryCD As Integer
 
         SQLCommand = "SELECT * from tbl_AnnexureA Where NatEMIS = " & gNumber & " and CaptureCD = " & gcaptureCD & " and CountryCD > 120  and CountryCD < 181 and DataYear =" & gYear & _
         "and ProvinceCD =" & gProvCD
@@ -128,28 +128,27 @@ Public Class frmAnnexure3
         While Not rs.EOF
 
             'gets the country code from the recordset
-            CountryCDColumn = CInt(rs.Fields("CountryCD").Value.ToString)
+            countryCD = CInt(rs.Fields("CountryCD").Value.ToString)
 
-            If CountryCDColumn > 120 AndAlso CountryCDColumn < 151 Then
+            If countryCD > 120 AndAlso countryCD < 151 Then
 
-                ' Despite its name, specificColumn is the grid row passed to SetText.
-                specificColumn = CInt(rs.Fields("CountryCD").Value.ToString) - 117
+                gridRow = CInt(rs.Fields("CountryCD").Value.ToString) - 117
 
                 ' Zero quantities stay blank, matching the save, which never stores zero.
                 If rs.Fields("Quantity").Value.ToString = "0" Then GoTo NextRecord
 
                 'this part of the code places the values into the grid if the gridcd is in the 121 to 150 country range
-                grid.SetText(2, specificColumn, rs.Fields("Quantity").Value.ToString)
+                grid.SetText(2, gridRow, rs.Fields("Quantity").Value.ToString)
 
 
-            ElseIf CountryCDColumn > 150 AndAlso CountryCDColumn < 181 Then
+            ElseIf countryCD > 150 AndAlso countryCD < 181 Then
 
-                specificColumn = CInt(rs.Fields("CountryCD").Value.ToString) - 147
+                gridRow = CInt(rs.Fields("CountryCD").Value.ToString) - 147
 
                 If rs.Fields("Quantity").Value.ToString = "0" Then GoTo NextRecord
 
                 'this part of the code places the values into the grid if the gridcd is in the 151 to 180 country range
-                grid.SetText(5, specificColumn, rs.Fields("Quantity").Value.ToString)
+                grid.SetText(5, gridRow, rs.Fields("Quantity").Value.ToString)
 
             End If
 
