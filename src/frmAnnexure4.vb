@@ -1,5 +1,4 @@
 Imports System.Drawing.Color
-Imports System.Data.OleDb
 Public Class frmAnnexure4
 
     Private Sub cmdPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrevious.Click
@@ -44,11 +43,10 @@ Public Class frmAnnexure4
     Private Sub SaveAnnexure()
 
         Dim curValue As String
-        Dim i As Integer
         Dim iIntQty As Integer
         Dim iIntcountrycd As Integer
         Dim iDeleteSQL As String
-        Dim iFp As Integer = 0
+        Dim iRow As Integer = 0
 
         OpenCon()
 
@@ -59,15 +57,14 @@ Public Class frmAnnexure4
         cn.Execute(iDeleteSQL)
 
         curValue = ""
-        i = 0
         iIntQty = 0
         iIntcountrycd = 0
 
         'do grid for 1st column
         'column zim soverign
-        For iFp = 4 To 7 Step 1
+        For iRow = 4 To 7
 
-            grid.Row = iFp
+            grid.Row = iRow
             grid.Col = 2
 
             curValue = grid.Value.ToString()
@@ -79,7 +76,7 @@ Public Class frmAnnexure4
 
                 ' Grid rows 4 to 7 map to CountryCD 181 to 184, e.g. row 4 + 177 = 181;
                 ' GetAnnexure uses the reverse offset.
-                iIntcountrycd = iFp + 177
+                iIntcountrycd = iRow + 177
 
                 OpenCon()
 
@@ -103,7 +100,7 @@ Public Class frmAnnexure4
         Dim rec As New ADODB.Recordset
         Dim recTotals As New ADODB.Recordset
         Dim strSQL As String
-        Dim iIntcountrycd As Integer
+        Dim iRow As Integer
         Dim strTotal As String
 
         strSQL = "SELECT * from tbl_AnnexureA Where NatEMIS = " & gNumber & " and CaptureCD = " & gcaptureCD & " and CountryCD > 180 and DataYear =" & gYear & " and ProvinceCD =" & gProvCD & ""
@@ -121,11 +118,11 @@ Public Class frmAnnexure4
                 Case 181, 182, 183, 184
 
                     ' Reverse of the save mapping, e.g. 183 - 177 = row 6.
-                    iIntcountrycd = CInt(rec.Fields("CountryCD").Value.ToString) - 177
+                    iRow = CInt(rec.Fields("CountryCD").Value.ToString) - 177
 
                     If rec.Fields("Quantity").Value.ToString = "0" Then
                     Else
-                        grid.SetText(2, iIntcountrycd, rec.Fields("Quantity").Value.ToString)
+                        grid.SetText(2, iRow, rec.Fields("Quantity").Value.ToString)
 
                     End If
 
