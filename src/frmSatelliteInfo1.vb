@@ -169,7 +169,7 @@ Public Class frmSatelliteInfo1
         Dim satelliteCentreName As Object
         Dim FETHeadOffice, FETCampus, Region, District, Circuit, municipality As String
         Dim physical_building, Physical_streetnumber, street_name As String
-        Dim town, postal_code, postal_box, postal_bag, postal_town, postal_code2 As String
+        Dim town, postal_code, postal_box, postal_bag, postal_town, physical_code As String
         Dim postal_office As String
         Dim Telephone_Number, Telephone_Fax, email, Telephone_Home As String
         Dim Satellite_Manager As String
@@ -177,8 +177,8 @@ Public Class frmSatelliteInfo1
         Dim rs2 As Recordset
         Dim satcentre As String
         Dim MainCentre As Double
-        Dim vFETDist As Double
-        Dim vFETDist1 As Double
+        Dim vHeadOfficeDistance As Double
+        Dim vCampusDistance As Double
 
         Try
             satelliteCentreName = Nothing
@@ -207,7 +207,7 @@ Public Class frmSatelliteInfo1
             End If
             ' Val reads the leading number and gives 0 for text or a blank cell, so "12.5 km"
             ' stores 12.5 and "" stores 0.
-            vFETDist = Val(fetheadofficedistance)
+            vHeadOfficeDistance = Val(fetheadofficedistance)
 
 
             gridCentre.GetText(5, 11, FETCampus)
@@ -220,7 +220,7 @@ Public Class frmSatelliteInfo1
             If fetcampusdistance Is Nothing Then
                 fetcampusdistance = ""
             End If
-            vFETDist1 = Val(fetcampusdistance)
+            vCampusDistance = Val(fetcampusdistance)
 
             gridCentre.GetText(5, 13, Region)
             If Region Is Nothing Then
@@ -296,11 +296,11 @@ Public Class frmSatelliteInfo1
             End If
             town = safesql(town)
 
-            gridCentre.GetText(8, 27, postal_code2)
-            If postal_code2 Is Nothing Then
-                postal_code2 = ""
+            gridCentre.GetText(8, 27, physical_code)
+            If physical_code Is Nothing Then
+                physical_code = ""
             End If
-            postal_code2 = safesql(postal_code2)
+            physical_code = safesql(physical_code)
 
             gridCentre.GetText(5, 28, municipality)
             If municipality Is Nothing Then
@@ -340,7 +340,7 @@ Public Class frmSatelliteInfo1
 
 
             '  check essential info before saving 
-            If (town = "" Or postal_code2 = "") Then
+            If (town = "" Or physical_code = "") Then
                 UserMessage("You must complete the physical address of the satellite before you can save your data.")
                 Exit Sub
             End If
@@ -354,10 +354,10 @@ Public Class frmSatelliteInfo1
             If Not rs.EOF Then
                 ' The update takes the main centre from the EmisNumber property while the insert
                 ' uses gEmisnumber; if EmisNumber was never set, this writes 0.
-                cn.Execute("UPDATE tbl_Satellite_Information SET MainCentreNumber = " & Val(CStr(m_EMISNumber)) & ", ProvinceCD = " & Val(CStr(gProvCD)) & ",  Satellite_Name = '" & satelliteCentreName & "', FETHeadOffice = '" & FETHeadOffice & "', FETHeadOfficeDistance = " & vFETDist & ", FETCampus = '" & FETCampus & "', FETCampusDistance = " & vFETDist1 & ",Region = '" & Region & "',District = '" & District & "',Circuit = '" & Circuit & "',  Physical_Street = '" & street_name & "', Physical_Building = '" & physical_building & "',Physical_Streetnumber = '" & Physical_streetnumber & "', Physical_Town = '" & town & "', Physical_Code = '" & postal_code2 & "',  Postal_Office = '" & postal_office & "',Postal_Bag = '" & postal_bag & "', Postal_Box = '" & postal_box & "', Postal_Town = '" & postal_town & "', Postal_Code = '" & postal_code & "',  Telephone_Number = '" & Telephone_Number & "',  TeleFax_Number = '" & Telephone_Fax & "',Telephone_HomeNumber = '" & Telephone_Home & "', Municipality = '" & municipality & "', Email = '" & email & "', yearupdated = '" & gYear & "', SatelliteManager = '" & Satellite_Manager & "' Where SatelliteNumber = " & vSatelliteNumber)
+                cn.Execute("UPDATE tbl_Satellite_Information SET MainCentreNumber = " & Val(CStr(m_EMISNumber)) & ", ProvinceCD = " & Val(CStr(gProvCD)) & ",  Satellite_Name = '" & satelliteCentreName & "', FETHeadOffice = '" & FETHeadOffice & "', FETHeadOfficeDistance = " & vHeadOfficeDistance & ", FETCampus = '" & FETCampus & "', FETCampusDistance = " & vCampusDistance & ",Region = '" & Region & "',District = '" & District & "',Circuit = '" & Circuit & "',  Physical_Street = '" & street_name & "', Physical_Building = '" & physical_building & "',Physical_Streetnumber = '" & Physical_streetnumber & "', Physical_Town = '" & town & "', Physical_Code = '" & physical_code & "',  Postal_Office = '" & postal_office & "',Postal_Bag = '" & postal_bag & "', Postal_Box = '" & postal_box & "', Postal_Town = '" & postal_town & "', Postal_Code = '" & postal_code & "',  Telephone_Number = '" & Telephone_Number & "',  TeleFax_Number = '" & Telephone_Fax & "',Telephone_HomeNumber = '" & Telephone_Home & "', Municipality = '" & municipality & "', Email = '" & email & "', yearupdated = '" & gYear & "', SatelliteManager = '" & Satellite_Manager & "' Where SatelliteNumber = " & vSatelliteNumber)
             Else
                 ' Save new  details
-                cn.Execute("Insert INTO tbl_Satellite_Information(MainCentreNumber, ProvinceCD, Satellite_Name, FETHeadOffice, FETHeadOfficeDistance,FETCampus,FETCampusDistance,Region, District, Circuit, Physical_building, Physical_streetnumber, Physical_Street,Physical_Town, Physical_Code,Postal_Box, Postal_Bag,Postal_office,Postal_town, Postal_Code, Telephone_Number,TeleFax_Number,  Telephone_HomeNumber, Email, Municipality,YearUpdated, SatelliteManager)Values (" & gEmisnumber & "," & gProvCD & ",'" & satelliteCentreName & "','" & FETHeadOffice & "'," & vFETDist & ",'" & FETCampus & "'," & vFETDist1 & ",'" & Region & "','" & District & "','" & Circuit & "','" & physical_building & "','" & Physical_streetnumber & "','" & street_name & "','" & town & "','" & postal_code2 & "','" & postal_box & "','" & postal_bag & "','" & postal_office & "','" & postal_town & "','" & postal_code & "','" & Telephone_Number & "','" & Telephone_Fax & "','" & Telephone_Home & "','" & email & "','" & municipality & "','" & gYear & "','" & Satellite_Manager & "')")
+                cn.Execute("Insert INTO tbl_Satellite_Information(MainCentreNumber, ProvinceCD, Satellite_Name, FETHeadOffice, FETHeadOfficeDistance,FETCampus,FETCampusDistance,Region, District, Circuit, Physical_building, Physical_streetnumber, Physical_Street,Physical_Town, Physical_Code,Postal_Box, Postal_Bag,Postal_office,Postal_town, Postal_Code, Telephone_Number,TeleFax_Number,  Telephone_HomeNumber, Email, Municipality,YearUpdated, SatelliteManager)Values (" & gEmisnumber & "," & gProvCD & ",'" & satelliteCentreName & "','" & FETHeadOffice & "'," & vHeadOfficeDistance & ",'" & FETCampus & "'," & vCampusDistance & ",'" & Region & "','" & District & "','" & Circuit & "','" & physical_building & "','" & Physical_streetnumber & "','" & street_name & "','" & town & "','" & physical_code & "','" & postal_box & "','" & postal_bag & "','" & postal_office & "','" & postal_town & "','" & postal_code & "','" & Telephone_Number & "','" & Telephone_Fax & "','" & Telephone_Home & "','" & email & "','" & municipality & "','" & gYear & "','" & Satellite_Manager & "')")
                 ' Save Satellite Number
                 rs2 = New Recordset
                 ' Reads back the number the database gave the new row, matching on the same name
