@@ -156,8 +156,7 @@ Public Class frmSatelliteInfo1
 
         Catch ex As Exception
             ' handle the error 
-            Dim ErrMsg As String = "frmSatelliteInfo"
-            ErrorMessage(ErrMsg, Err.Description, "Print Routine", Err.Number)
+            ErrorMessage("frmSatelliteInfo", Err.Description, "Print Routine", Err.Number)
         End Try
 
     End Sub
@@ -176,7 +175,6 @@ Public Class frmSatelliteInfo1
         Dim fetcampusdistance, fetheadofficedistance As Object
         Dim rs2 As Recordset
         Dim satcentre As String
-        Dim MainCentre As Double
         Dim vHeadOfficeDistance As Double
         Dim vCampusDistance As Double
 
@@ -190,8 +188,6 @@ Public Class frmSatelliteInfo1
             satelliteCentreName = safesql(satcentre)
 
 
-            ' get main centre number
-            MainCentre = gEmisnumber
             ' Each cell address here must match the one GetSatelliteInfo fills, or a save stores
             ' one field in another column. Values sit in column 5, codes in column 8 beside their
             ' town, phone numbers in column 6.
@@ -382,8 +378,7 @@ Public Class frmSatelliteInfo1
             cmdSave.BackColor = System.Drawing.SystemColors.Control
 
         Catch ex As Exception
-            Dim ErrMsg As String = "frmSatelliteInfo1"
-            ErrorMessage(ErrMsg, Err.Description, "SaveSatelliteInfo Routine", Err.Number)
+            ErrorMessage("frmSatelliteInfo1", Err.Description, "SaveSatelliteInfo Routine", Err.Number)
         End Try
 
     End Sub
@@ -447,8 +442,7 @@ Public Class frmSatelliteInfo1
             rs.Close()
 
         Catch ex As Exception
-            Dim ErrMsg As String = "frmSatelliteInfo1"
-            ErrorMessage(ErrMsg, Err.Description, "GetSatelliteInfo Routine", Err.Number)
+            ErrorMessage("frmSatelliteInfo1", Err.Description, "GetSatelliteInfo Routine", Err.Number)
         End Try
 
     End Sub
