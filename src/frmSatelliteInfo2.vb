@@ -110,22 +110,22 @@ Public Class frmSatelliteInfo2
 
         Dim vLongitude As Object
         Dim vLatitude As Object
-        Dim vInternetAchiev As Object
+        Dim vInternetAccess As Object
 
-        Dim vDurationOperational As Object
-        Dim vHourOperational As Object
+        Dim vDaysOperational As Object
+        Dim vHoursOperational As Object
         Dim vTimeOperational As Object
-        Dim vGsObserve As Object
-        Dim vNotObserve As Object
-        Dim vObserve As Object
+        Dim vInmarOperational As Object
+        Dim vInternetOperational As Object
+        Dim vAdminComputer As Object
         Dim vTransLevel As Integer
 
         ' Errors are shown through ErrorMessage and not rethrown, so a failed save leaves the form
         ' open; an error after the deletes below undoes the whole save, keeping the saved answers.
         Try
             '****Check for completeness
-            gridTimes.GetText(6, 3, vInternetAchiev)
-            If vInternetAchiev Is Nothing Then
+            gridTimes.GetText(6, 3, vInternetAccess)
+            If vInternetAccess Is Nothing Then
                 UserMessage("You must complete Question 1.19 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
@@ -133,47 +133,47 @@ Public Class frmSatelliteInfo2
 
             ' Val returns 0 for blank or non-numeric text, so a zero, a blank or text all count as
             ' unanswered.
-            If Val(vInternetAchiev) = 0 Then
+            If Val(vInternetAccess) = 0 Then
                 UserMessage("You must complete Question 1.19 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
             End If
 
             gridTimes.GetText(3, 5, vTimeOperational)
-            gridTimes.GetText(6, 5, vGsObserve)
-            gridTimes.GetText(9, 5, vNotObserve)
+            gridTimes.GetText(6, 5, vInmarOperational)
+            gridTimes.GetText(9, 5, vInternetOperational)
 
-            If vTimeOperational Is Nothing Or vGsObserve Is Nothing Or vNotObserve Is Nothing Then
+            If vTimeOperational Is Nothing Or vInmarOperational Is Nothing Or vInternetOperational Is Nothing Then
                 UserMessage("You must complete all questions in Question 1.20 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
             End If
 
-            gridTimes.GetText(7, 7, vDurationOperational)
-            gridTimes.GetText(7, 8, vHourOperational)
-            gridTimes.GetText(7, 9, vObserve)
+            gridTimes.GetText(7, 7, vDaysOperational)
+            gridTimes.GetText(7, 8, vHoursOperational)
+            gridTimes.GetText(7, 9, vAdminComputer)
 
-            If vDurationOperational Is Nothing Or vHourOperational Is Nothing Then
+            If vDaysOperational Is Nothing Or vHoursOperational Is Nothing Then
                 UserMessage("You must complete all questions in Question 1.21 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
             End If
 
             ' Zero days or zero hours is treated the same as an empty answer.
-            If Val(vDurationOperational) = 0 Or Val(vHourOperational) = 0 Then
+            If Val(vDaysOperational) = 0 Or Val(vHoursOperational) = 0 Then
                 UserMessage("You must complete all questions in Question 1.21 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
             End If
 
 
-            If vObserve Is Nothing Then
+            If vAdminComputer Is Nothing Then
                 UserMessage("You must complete Question 1.22 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
             End If
 
-            If Val(vObserve) = 0 Then
+            If Val(vAdminComputer) = 0 Then
                 UserMessage("You must complete Question 1.22 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
@@ -216,8 +216,8 @@ Public Class frmSatelliteInfo2
 
             '****Save Satellite info
             cn.Execute("Update tbl_Satellite_Information set " & _
-                       "AdminComputer = " & Str(Val(vObserve)) & ", " & _
-                       "InternetAccess = " & Str(Val(vInternetAchiev)) & ", " & _
+                       "AdminComputer = " & Str(Val(vAdminComputer)) & ", " & _
+                       "InternetAccess = " & Str(Val(vInternetAccess)) & ", " & _
                        "Longitude = " & Str(Val(vLongitude)) & ", " & _
                        "Latitude = " & Str(Val(vLatitude)) & _
                        " where SatelliteNumber = " & vSatelliteNumber)
