@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
-Imports adodb
 ''' <summary>
 ''' This is the second satellite page. It captures Questions 1.19 to 1.23 in gridTimes and saves
 ''' them for the satellite given in SatelliteNumber, filtered by gYear and gcaptureCD.
