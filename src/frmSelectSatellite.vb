@@ -40,10 +40,10 @@ Public Class frmSelectSatellite
             msg = "You must enter a satellite name to continue"
             UserMessage(msg)
         Else
-            'check if a VedName already exists
+            'check if a satellite of this name already exists
             Dim return_value As Boolean
             return_value = testSatelliteName(vSatelliteName)
-            'if the VedName does not exist call the the form with all info boxes empty
+            'if the name does not exist call the the form with all info boxes empty
 
             If return_value = False Then
                 Dim frm As frmSatelliteInfo1
@@ -76,16 +76,16 @@ Public Class frmSelectSatellite
 
     Private Sub cmdEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEdit.Click
         Dim SelectRow As Short
-        Dim Vallet As Object
-        Dim VallName As Object
-        Vallet = Nothing
-        VallName = Nothing
+        Dim numberCell As Object
+        Dim nameCell As Object
+        numberCell = Nothing
+        nameCell = Nothing
         SelectRow = gridSatellite.ActiveRow
 
-        gridSatellite.GetText(1, SelectRow, Vallet)
-        gridSatellite.GetText(2, SelectRow, VallName)
-        vSatelliteNumber = Vallet
-        vSatelliteName = VallName
+        gridSatellite.GetText(1, SelectRow, numberCell)
+        gridSatellite.GetText(2, SelectRow, nameCell)
+        vSatelliteNumber = numberCell
+        vSatelliteName = nameCell
 
         ' An empty number cell means no row is selected, so it is turned into 0 and handled by the
         ' else branch.
@@ -114,16 +114,16 @@ Public Class frmSelectSatellite
         Try
 
             Dim SelectRow As Short
-            Dim Vallet As Object
-            Dim VallName As Object
-            Vallet = Nothing
-            VallName = Nothing
+            Dim numberCell As Object
+            Dim nameCell As Object
+            numberCell = Nothing
+            nameCell = Nothing
             SelectRow = gridSatellite.ActiveRow
-            gridSatellite.GetText(1, SelectRow, Vallet)
-            gridSatellite.GetText(2, SelectRow, VallName)
+            gridSatellite.GetText(1, SelectRow, numberCell)
+            gridSatellite.GetText(2, SelectRow, nameCell)
 
-            vSatelliteNumber = Vallet
-            vSatelliteName = VallName
+            vSatelliteNumber = numberCell
+            vSatelliteName = nameCell
 
             Dim msg As String
             ' Column 1 holds the site number, so an empty cell here means no site was picked.
@@ -212,16 +212,16 @@ Public Class frmSelectSatellite
 
             txtNumber.Text = rs.RecordCount.ToString
 
-            Dim VolunteerName As Object
-            Dim gridVolunteerCode As Object
+            Dim satelliteName As Object
+            Dim satelliteNumber As Object
 
             While Not rs.EOF
 
-                gridVolunteerCode = rs.Fields("SatelliteNumber").Value
-                VolunteerName = rs.Fields("Satellite_Name").Value
+                satelliteNumber = rs.Fields("SatelliteNumber").Value
+                satelliteName = rs.Fields("Satellite_Name").Value
 
-                gridSatellite.SetText(1, row, gridVolunteerCode)
-                gridSatellite.SetText(2, row, VolunteerName)
+                gridSatellite.SetText(1, row, satelliteNumber)
+                gridSatellite.SetText(2, row, satelliteName)
 
                 ' RowHidden acts on the grid's current row, so Row must be set first.
                 gridSatellite.Row = row
@@ -245,7 +245,7 @@ Public Class frmSelectSatellite
     ''' Returns True when a site with exactly this name is already recorded under the current
     ''' centre. The same name under another centre does not count.
     ''' </summary>
-    Private Function testSatelliteName(ByVal VedName As String) As Boolean
+    Private Function testSatelliteName(ByVal satelliteName As String) As Boolean
         Dim exists As Boolean
         Dim strsql As String
         Dim cmd As ADODB.Command
@@ -258,7 +258,7 @@ Public Class frmSelectSatellite
         cmd.CommandText = strsql
         ' The parameter size follows the name's length so the whole value is sent. The floor of 1
         ' keeps the size positive even for an empty name.
-        cmd.Parameters.Append(cmd.CreateParameter("Satellite_Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(VedName)), VedName))
+        cmd.Parameters.Append(cmd.CreateParameter("Satellite_Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(satelliteName)), satelliteName))
         rs.Open(cmd)
         If Not rs.EOF Then
             exists = True
@@ -271,23 +271,23 @@ Public Class frmSelectSatellite
     ''' Returns 0 when no site with this name exists for the current centre. The caller expects cn
     ''' to be open already.
     ''' </summary>
-    Private Function getSatelliteNumber(ByVal VedName As String) As Integer
-        Dim VedNumber As Integer
+    Private Function getSatelliteNumber(ByVal satelliteName As String) As Integer
+        Dim satelliteNumber As Integer
         Dim strsql As String
         Dim cmd As ADODB.Command
-        VedNumber = 0
+        satelliteNumber = 0
         rs = New ADODB.Recordset
         strsql = "select SatelliteNumber from tbl_Satellite_information where Satellite_Name = ? and MainCentreNumber = " & CStr(gEmisnumber)
         cmd = New ADODB.Command
         cmd.ActiveConnection = cn
         cmd.CommandText = strsql
-        cmd.Parameters.Append(cmd.CreateParameter("Satellite_Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(VedName)), VedName))
+        cmd.Parameters.Append(cmd.CreateParameter("Satellite_Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(satelliteName)), satelliteName))
         rs.Open(cmd)
         If Not rs.EOF Then
-            VedNumber = Convert.ToInt32(rs.Fields("SatelliteNumber").Value)
+            satelliteNumber = Convert.ToInt32(rs.Fields("SatelliteNumber").Value)
         End If
         rs.Close()
-        Return VedNumber
+        Return satelliteNumber
     End Function
 
 End Class
