@@ -5,18 +5,8 @@
 Public Class frmSelectSatellite
 
     Private rs As ADODB.Recordset
-    Private vcol As Integer
-    Private vSchoolCode As Double
-    Private VSchoolName As String
-    Private vProv As Integer
     Private vSatelliteName As String
     Private vSatelliteNumber As String
-    Private m_EMISNumber As Double
-    Private gridcol As Int32
-    Private gridrow As Int32
-    Private GridTxt As Object
-
-    Private m_mode As String
 
     Public Sub frmSelectSatellite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
@@ -156,7 +146,6 @@ Public Class frmSelectSatellite
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim result As DialogResult
-        Dim Printer1 As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer()
         Try
 
             Dim pd As Drawing.Printing.PrintDocument = New Drawing.Printing.PrintDocument()
