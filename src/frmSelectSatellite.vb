@@ -21,21 +21,16 @@ Public Class frmSelectSatellite
     End Sub
 
     Private Sub cmdAddNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddNew.Click
-        Dim msg As String
-
         ' InputBox returns "" when the user cancels, so Cancel and a blank entry both end at the
         ' message below.
         vSatelliteName = InputBox("Please enter the name of the satellite")
         If vSatelliteName = "" Then
-            msg = "You must enter a satellite name to continue"
-            UserMessage(msg)
+            UserMessage("You must enter a satellite name to continue")
         Else
             'check if a satellite of this name already exists
-            Dim return_value As Boolean
-            return_value = testSatelliteName(vSatelliteName)
             'if the name does not exist call the the form with all info boxes empty
 
-            If return_value = False Then
+            If testSatelliteName(vSatelliteName) = False Then
                 Dim frm As frmSatelliteInfo1
                 frm = frmSatelliteInfo1
                 ' Number 0 with mode "New" opens the details form with empty boxes for a site that
@@ -94,9 +89,7 @@ Public Class frmSelectSatellite
             frm.Show()
             frm = Nothing
         Else
-            Dim msg As String
-            msg = "Please select a Satellite to continue"
-            UserMessage(msg)
+            UserMessage("Please select a Satellite to continue")
         End If
     End Sub
 
