@@ -5,18 +5,8 @@
 Public Class frmSelectSatellite
 
     Private rs As ADODB.Recordset
-    Private vcol As Integer
-    Private vSchoolCode As Double
-    Private VSchoolName As String
-    Private vProv As Integer
     Private vSatelliteName As String
     Private vSatelliteNumber As String
-    Private m_EMISNumber As Double
-    Private gridcol As Int32
-    Private gridrow As Int32
-    Private GridTxt As Object
-
-    Private m_mode As String
 
     Public Sub frmSelectSatellite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
@@ -31,21 +21,16 @@ Public Class frmSelectSatellite
     End Sub
 
     Private Sub cmdAddNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddNew.Click
-        Dim msg As String
-
         ' InputBox returns "" when the user cancels, so Cancel and a blank entry both end at the
         ' message below.
         vSatelliteName = InputBox("Please enter the name of the satellite")
         If vSatelliteName = "" Then
-            msg = "You must enter a satellite name to continue"
-            UserMessage(msg)
+            UserMessage("You must enter a satellite name to continue")
         Else
-            'check if a VedName already exists
-            Dim return_value As Boolean
-            return_value = testSatelliteName(vSatelliteName)
-            'if the VedName does not exist call the the form with all info boxes empty
+            'check if a satellite of this name already exists
+            'if the name does not exist call the the form with all info boxes empty
 
-            If return_value = False Then
+            If testSatelliteName(vSatelliteName) = False Then
                 Dim frm As frmSatelliteInfo1
                 frm = frmSatelliteInfo1
                 ' Number 0 with mode "New" opens the details form with empty boxes for a site that
@@ -76,16 +61,16 @@ Public Class frmSelectSatellite
 
     Private Sub cmdEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEdit.Click
         Dim SelectRow As Short
-        Dim Vallet As Object
-        Dim VallName As Object
-        Vallet = Nothing
-        VallName = Nothing
+        Dim numberCell As Object
+        Dim nameCell As Object
+        numberCell = Nothing
+        nameCell = Nothing
         SelectRow = gridSatellite.ActiveRow
 
-        gridSatellite.GetText(1, SelectRow, Vallet)
-        gridSatellite.GetText(2, SelectRow, VallName)
-        vSatelliteNumber = Vallet
-        vSatelliteName = VallName
+        gridSatellite.GetText(1, SelectRow, numberCell)
+        gridSatellite.GetText(2, SelectRow, nameCell)
+        vSatelliteNumber = numberCell
+        vSatelliteName = nameCell
 
         ' An empty number cell means no row is selected, so it is turned into 0 and handled by the
         ' else branch.
@@ -104,9 +89,7 @@ Public Class frmSelectSatellite
             frm.Show()
             frm = Nothing
         Else
-            Dim msg As String
-            msg = "Please select a Satellite to continue"
-            UserMessage(msg)
+            UserMessage("Please select a Satellite to continue")
         End If
     End Sub
 
@@ -114,16 +97,16 @@ Public Class frmSelectSatellite
         Try
 
             Dim SelectRow As Short
-            Dim Vallet As Object
-            Dim VallName As Object
-            Vallet = Nothing
-            VallName = Nothing
+            Dim numberCell As Object
+            Dim nameCell As Object
+            numberCell = Nothing
+            nameCell = Nothing
             SelectRow = gridSatellite.ActiveRow
-            gridSatellite.GetText(1, SelectRow, Vallet)
-            gridSatellite.GetText(2, SelectRow, VallName)
+            gridSatellite.GetText(1, SelectRow, numberCell)
+            gridSatellite.GetText(2, SelectRow, nameCell)
 
-            vSatelliteNumber = Vallet
-            vSatelliteName = VallName
+            vSatelliteNumber = numberCell
+            vSatelliteName = nameCell
 
             Dim msg As String
             ' Column 1 holds the site number, so an empty cell here means no site was picked.
@@ -156,7 +139,6 @@ Public Class frmSelectSatellite
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim result As DialogResult
-        Dim Printer1 As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer()
         Try
 
             Dim pd As Drawing.Printing.PrintDocument = New Drawing.Printing.PrintDocument()
@@ -212,16 +194,16 @@ Public Class frmSelectSatellite
 
             txtNumber.Text = rs.RecordCount.ToString
 
-            Dim VolunteerName As Object
-            Dim gridVolunteerCode As Object
+            Dim satelliteName As Object
+            Dim satelliteNumber As Object
 
             While Not rs.EOF
 
-                gridVolunteerCode = rs.Fields("SatelliteNumber").Value
-                VolunteerName = rs.Fields("Satellite_Name").Value
+                satelliteNumber = rs.Fields("SatelliteNumber").Value
+                satelliteName = rs.Fields("Satellite_Name").Value
 
-                gridSatellite.SetText(1, row, gridVolunteerCode)
-                gridSatellite.SetText(2, row, VolunteerName)
+                gridSatellite.SetText(1, row, satelliteNumber)
+                gridSatellite.SetText(2, row, satelliteName)
 
                 ' RowHidden acts on the grid's current row, so Row must be set first.
                 gridSatellite.Row = row
@@ -245,7 +227,7 @@ Public Class frmSelectSatellite
     ''' Returns True when a site with exactly this name is already recorded under the current
     ''' centre. The same name under another centre does not count.
     ''' </summary>
-    Private Function testSatelliteName(ByVal VedName As String) As Boolean
+    Private Function testSatelliteName(ByVal satelliteName As String) As Boolean
         Dim exists As Boolean
         Dim strsql As String
         Dim cmd As ADODB.Command
@@ -258,7 +240,7 @@ Public Class frmSelectSatellite
         cmd.CommandText = strsql
         ' The parameter size follows the name's length so the whole value is sent. The floor of 1
         ' keeps the size positive even for an empty name.
-        cmd.Parameters.Append(cmd.CreateParameter("Satellite_Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(VedName)), VedName))
+        cmd.Parameters.Append(cmd.CreateParameter("Satellite_Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(satelliteName)), satelliteName))
         rs.Open(cmd)
         If Not rs.EOF Then
             exists = True
@@ -271,23 +253,23 @@ Public Class frmSelectSatellite
     ''' Returns 0 when no site with this name exists for the current centre. The caller expects cn
     ''' to be open already.
     ''' </summary>
-    Private Function getSatelliteNumber(ByVal VedName As String) As Integer
-        Dim VedNumber As Integer
+    Private Function getSatelliteNumber(ByVal satelliteName As String) As Integer
+        Dim satelliteNumber As Integer
         Dim strsql As String
         Dim cmd As ADODB.Command
-        VedNumber = 0
+        satelliteNumber = 0
         rs = New ADODB.Recordset
         strsql = "select SatelliteNumber from tbl_Satellite_information where Satellite_Name = ? and MainCentreNumber = " & CStr(gEmisnumber)
         cmd = New ADODB.Command
         cmd.ActiveConnection = cn
         cmd.CommandText = strsql
-        cmd.Parameters.Append(cmd.CreateParameter("Satellite_Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(VedName)), VedName))
+        cmd.Parameters.Append(cmd.CreateParameter("Satellite_Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(satelliteName)), satelliteName))
         rs.Open(cmd)
         If Not rs.EOF Then
-            VedNumber = Convert.ToInt32(rs.Fields("SatelliteNumber").Value)
+            satelliteNumber = Convert.ToInt32(rs.Fields("SatelliteNumber").Value)
         End If
         rs.Close()
-        Return VedNumber
+        Return satelliteNumber
     End Function
 
 End Class
