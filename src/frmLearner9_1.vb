@@ -53,7 +53,7 @@ Public Class frmLearner9_1
             Do While rownum <= 32
                 ' Rows 27 to 32 map to FET programme codes 1 to 6, e.g. row 27 gives ProgrammeCD
                 ' 1.
-                programmeCD = CShort(rownum) - 26
+                programmeCD = rownum - 26
                 colnum = 2
                 Do While colnum <= 7
                     value = Nothing
@@ -95,32 +95,29 @@ Public Class frmLearner9_1
         End Try
     End Sub
     Private Sub GetFETProgrammes()
-        Dim programmeCD As Short
-        Dim gendercd As Short
         Dim rownum As Short
+        Dim levelOffset As Short
+        Dim colnum As Short
         Dim levelcd As Short
         Try
             rs = New ADODB.Recordset
             rs.Open("SELECT * from tbl_Learner_FETPRogrammes where  CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and DataYear =" & gYear, cn)
             Do While rs.EOF = False
-                ' programmeCD here is the grid row, the reverse of the save mapping, e.g.
-                ' ProgrammeCD 1 goes to row 27.
-                programmeCD = Val(rs.Fields("programmeCD").Value) + 26
+                ' The reverse of the save mapping, e.g. ProgrammeCD 1 goes to row 27.
+                rownum = Val(rs.Fields("programmeCD").Value) + 26
                 levelcd = rs.Fields("LevelCD").Value
-                ' gendercd here holds the column offset for the level; adding the stored GenderCD
-                ' gives the column, e.g. LevelCD 6 and GenderCD 1 give 3 + 1 = column 4.
+                ' The level's offset plus the stored GenderCD gives the column, e.g. LevelCD 6
+                ' and GenderCD 1 give 3 + 1 = column 4.
                 Select Case levelcd
                     Case 5
-                        gendercd = 1
+                        levelOffset = 1
                     Case 6
-                        gendercd = 3
+                        levelOffset = 3
                     Case 7
-                        gendercd = 5
+                        levelOffset = 5
                 End Select
-                rownum = CShort(rs.Fields("Gendercd").Value + gendercd)
-                ' SetText takes the column first, so rownum is passed as the column and
-                ' programmeCD as the row.
-                gridLearningProgramme.SetText(rownum, programmeCD, rs.Fields("quantity").Value)
+                colnum = CShort(rs.Fields("Gendercd").Value + levelOffset)
+                gridLearningProgramme.SetText(colnum, rownum, rs.Fields("quantity").Value)
                 rs.MoveNext()
             Loop
             rs.Close()
@@ -281,7 +278,7 @@ Public Class frmLearner9_1
             Do While rownum <= 21
                 ' Rows 6 to 21 map to learning programme codes 1 to 16, e.g. row 6 gives
                 ' LearningProgrammeCD 1.
-                programmeCD = CShort(rownum) - 5
+                programmeCD = rownum - 5
                 colnum = 2
                 Do While colnum <= 9
                     value = Nothing
@@ -323,9 +320,9 @@ Public Class frmLearner9_1
     End Function
 
     Private Sub GetLearningProgramme()
-        Dim programmeCD As Short
-        Dim gendercd As Short
         Dim rownum As Short
+        Dim levelOffset As Short
+        Dim colnum As Short
         Dim levelcd As Short
         Try
             rs = New ADODB.Recordset
@@ -333,20 +330,20 @@ Public Class frmLearner9_1
             Do While rs.EOF = False
                 ' The stored code plus 5 gives the grid row; level offsets 1, 3, 5 and 7 plus
                 ' GenderCD give the column, e.g. LevelCD 2 and GenderCD 2 give column 5.
-                programmeCD = Val(rs.Fields("learningProgrammeCD").Value) + 5
+                rownum = Val(rs.Fields("learningProgrammeCD").Value) + 5
                 levelcd = rs.Fields("LevelCD").Value
                 Select Case levelcd
                     Case 1
-                        gendercd = 1
+                        levelOffset = 1
                     Case 2
-                        gendercd = 3
+                        levelOffset = 3
                     Case 3
-                        gendercd = 5
+                        levelOffset = 5
                     Case 4
-                        gendercd = 7
+                        levelOffset = 7
                 End Select
-                rownum = CShort(rs.Fields("Gendercd").Value + gendercd)
-                gridLearningProgramme.SetText(rownum, programmeCD, rs.Fields("quantity").Value)
+                colnum = CShort(rs.Fields("Gendercd").Value + levelOffset)
+                gridLearningProgramme.SetText(colnum, rownum, rs.Fields("quantity").Value)
                 rs.MoveNext()
             Loop
             rs.Close()
