@@ -105,7 +105,7 @@ Public Class frmLearnerInfo7
         Dim J As Short
         Dim I As Short
         Dim J1 As Short, I1 As Short
-        Dim mEmisNo, mksql As Object
+        Dim cellValue, mksql As Object
         Try
             ' Existing rows for this centre, capture and year are removed first. Only non-empty
             ' cells are then inserted, so a cell that was cleared leaves no row.
@@ -118,11 +118,11 @@ Public Class frmLearnerInfo7
                 For I = 2 To 9
                     ' This is reset before each cell so an empty cell is skipped instead of
                     ' reusing the previous cell's value.
-                    mEmisNo = Nothing
+                    cellValue = Nothing
                     I1 = I - 1 'Table Fields
-                    gridFirstTimeEnrolment.GetText(I, J, mEmisNo)
-                    If Not mEmisNo Is Nothing Then
-                        mksql = "INSERT INTO tbl_Learner_FirstTime_Enrolment(NatEMIS,CaptureCD,ProvinceCD,levelCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & I1 & "," & J1 & "," & CDbl(mEmisNo) & "," & gYear & ")"
+                    gridFirstTimeEnrolment.GetText(I, J, cellValue)
+                    If Not cellValue Is Nothing Then
+                        mksql = "INSERT INTO tbl_Learner_FirstTime_Enrolment(NatEMIS,CaptureCD,ProvinceCD,levelCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & I1 & "," & J1 & "," & CDbl(cellValue) & "," & gYear & ")"
                         cn.Execute(mksql)
                     End If
 
@@ -142,8 +142,8 @@ Public Class frmLearnerInfo7
     End Function
     'Display First time enrollment data
     Private Sub GetFirstTimeEnrolment()
-        Dim Col As Short          'Control Total in spread.
-        Dim Row As Short          'Gender total in spread.
+        Dim Row As Short
+        Dim Col As Short
         Try
             rs = New ADODB.Recordset
             rs.Open("SELECT * from tbl_Learner_FirstTime_Enrolment Where NatEMIS = " & gEmisnumber & " and " & "CaptureCD = " & gcaptureCD & " and DataYear =" & gYear, cn)
@@ -151,9 +151,9 @@ Public Class frmLearnerInfo7
                 ' Gender and level are placed so that save reads them back unchanged. For example,
                 ' LevelCD 3 with GenderCD 2 goes to position (4, 7), which SaveFirstTimeEnrolment
                 ' reads as I = 4, J = 7.
-                Col = CShort(Val(rs.Fields("Gendercd").Value) + 5)
-                Row = rs.Fields("LevelCD").Value + 1
-                gridFirstTimeEnrolment.SetText(Row, Col, rs.Fields("Quantity").Value)
+                Row = CShort(Val(rs.Fields("Gendercd").Value) + 5)
+                Col = rs.Fields("LevelCD").Value + 1
+                gridFirstTimeEnrolment.SetText(Col, Row, rs.Fields("Quantity").Value)
                 rs.MoveNext()
 
             End While
@@ -164,14 +164,6 @@ Public Class frmLearnerInfo7
             Call ErrorMessage("frmLearnerInfo7", Err.Description, "GetFirstTimeEnrolment Routine", Err.Number)
         End Try
 
-    End Sub
-
-    Private Sub gridSNELOLT_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short) 
-        cmdSave.BackColor = Color.Yellow
-    End Sub
-
-    Private Sub gridSNELOLT_MouseDown(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single) 
-        cmdSave.BackColor = Color.Yellow
     End Sub
 
     Private Sub GetColumns()
@@ -228,7 +220,7 @@ Public Class frmLearnerInfo7
     'Save employment status
     Private Sub SaveEmploymentStatus()
         Dim J As Short, I As Short          'Counters
-        Dim mEmisNo As Object
+        Dim cellValue As Object
         Dim mksql As String
         Dim gender As Short 'To hold the gender code being saved.
         Dim level As Short
@@ -264,10 +256,10 @@ Public Class frmLearnerInfo7
                 ' enrolment block because the lock loop for rows 13 to 22 uses V + 2.
                 For I = 3 To 10
                     level = I - 2
-                    mEmisNo = Nothing
-                    gridFirstTimeEnrolment.GetText(I, J, mEmisNo)
-                    If Not mEmisNo Is Nothing Then
-                        mksql = "INSERT INTO tbl_Learner_EmploymentStatus(NatEMIS,CaptureCD,ProvinceCD,EmploymentStatusCD,GenderCD,LevelCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & employment & "," & gender & "," & level & " ," & CDbl(mEmisNo) & "," & gYear & ")"
+                    cellValue = Nothing
+                    gridFirstTimeEnrolment.GetText(I, J, cellValue)
+                    If Not cellValue Is Nothing Then
+                        mksql = "INSERT INTO tbl_Learner_EmploymentStatus(NatEMIS,CaptureCD,ProvinceCD,EmploymentStatusCD,GenderCD,LevelCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & employment & "," & gender & "," & level & " ," & CDbl(cellValue) & "," & gYear & ")"
                         cn.Execute(mksql)
 
                     End If
@@ -290,19 +282,19 @@ Public Class frmLearnerInfo7
     End Sub
     Private Sub GetEmploymentStatus()
 
-        Dim Row As Short          'Control Total in spread.
-        Dim Col As Short          'Gender total in spread.
+        Dim Col As Short
+        Dim Row As Short
         Try
             rs = New ADODB.Recordset
             rs.Open("SELECT * FROM tbl_Learner_EmploymentStatus Where  " & " NatEMIS =" & gEmisnumber & " and " & "CaptureCD = " & gcaptureCD & " and DataYear =" & gYear, cn)
 
             While Not rs.EOF
-                Row = CShort(Val(rs.Fields("LevelCD").Value) + 2)
+                Col = CShort(Val(rs.Fields("LevelCD").Value) + 2)
                 ' Employment cells sit at position (LevelCD + 2, 2 * EmploymentStatusCD + GenderCD
                 ' + 10), the inverse of SaveEmploymentStatus. For example, level 4, status 3,
                 ' gender 2 goes to (6, 18).
-                Col = CShort(2 * Val(rs.Fields("EmploymentstatusCD").Value) + Val(rs.Fields("Gendercd").Value) + 10)
-                gridFirstTimeEnrolment.SetText(Row, Col, rs.Fields("Quantity").Value)
+                Row = CShort(2 * Val(rs.Fields("EmploymentstatusCD").Value) + Val(rs.Fields("Gendercd").Value) + 10)
+                gridFirstTimeEnrolment.SetText(Col, Row, rs.Fields("Quantity").Value)
                 rs.MoveNext()
 
             End While
