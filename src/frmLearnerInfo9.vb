@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
 Imports ADODB
 
 Friend Class frmLearnerInfo9
@@ -19,7 +18,7 @@ Friend Class frmLearnerInfo9
 
         OpenCon()
 
-        Call GetLearningProgramme()
+        Call GetLearningLanguage()
 
         gridLearningProgramme.SetText(1, 1, "EMIS NUMBER: " & gEmisnumber)
         gridLearningProgramme.SetText(1, 2, "Learner Information")
@@ -46,7 +45,7 @@ Friend Class frmLearnerInfo9
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        Call SaveLearningProgramme()
+        Call SaveLearningLanguage()
     End Sub
 
     Private Sub cmdNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNext.Click
@@ -71,7 +70,6 @@ Friend Class frmLearnerInfo9
 
     Private Sub cmdPrintPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintPage.Click
         Dim Result As DialogResult
-        Dim Printer As New Printer
 
         Try
             Dim doc As New Drawing.Printing.PrintDocument
@@ -128,7 +126,7 @@ Friend Class frmLearnerInfo9
 
     End Sub
 
-    Private Sub SaveLearningProgramme()
+    Private Sub SaveLearningLanguage()
 
         Dim row, col As Short
         Dim LearningLanguageCD, LevelCD, GenderCD As Short
@@ -142,17 +140,16 @@ Friend Class frmLearnerInfo9
             cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_LearningLanguage where  CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and DataYear =" & gYear & "")
 
-            ' This mirrors GetLearningProgramme. The value named row, 2 to 9, is the level and
-            ' gender position, the same span GetColumns locks as columns. The language code is col
-            ' minus 5.
-            For col = 6 To 27
-                LearningLanguageCD = col - 5
-                For row = 2 To 9
+            ' This mirrors GetLearningLanguage. Columns 2 to 9 are the level and gender positions,
+            ' the same span GetColumns locks. The language code is the row minus 5.
+            For row = 6 To 27
+                LearningLanguageCD = row - 5
+                For col = 2 To 9
                     varQuantity = Nothing
 
                     ' Positions pair up by level: 2 and 3 are level 1, up to 8 and 9 for level 4.
                     ' The first of each pair is gender 1. Position 7 gives level 3, gender 2.
-                    Select Case row
+                    Select Case col
                         Case 2, 3
                             LevelCD = 1
                         Case 4, 5
@@ -163,14 +160,14 @@ Friend Class frmLearnerInfo9
                             LevelCD = 4
                     End Select
 
-                    Select Case row
+                    Select Case col
                         Case 2, 4, 6, 8
                             GenderCD = 1
                         Case 3, 5, 7, 9
                             GenderCD = 2
                     End Select
 
-                    gridLearningProgramme.GetText(row, col, varQuantity)
+                    gridLearningProgramme.GetText(col, row, varQuantity)
 
                     ' Blank cells are skipped. Non-numeric text makes CDbl throw, which ends the
                     ' save at that cell and undoes it.
@@ -179,8 +176,8 @@ Friend Class frmLearnerInfo9
                         "NatEMIS,CaptureCD,ProvinceCD,LearninglanguageCD,LevelCD,GenderCD,Quantity,DataYear" & _
                             ")VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & LearningLanguageCD & "," & LevelCD & "," & GenderCD & "," & CDbl(varQuantity) & "," & gYear & ")")
                     End If
-                Next row
-            Next col
+                Next col
+            Next row
             cn.CommitTrans()
 
             Call SaveLogData(g_user, g_usercode, "tbl_Learner_LearningLanguage", gEmisnumber, Now)
@@ -194,9 +191,9 @@ Friend Class frmLearnerInfo9
         End Try
     End Sub
 
-    Private Sub GetLearningProgramme()
+    Private Sub GetLearningLanguage()
 
-        Dim Row, Col, LevelCD, GenderCD As Short
+        Dim Row, Col, LevelCD, levelOffset As Short
 
 
         Try
@@ -208,7 +205,7 @@ Friend Class frmLearnerInfo9
             Do While rs.EOF = False
 
                 ' Language codes start at grid row 6: code 1 goes to row 6, code 22 to row 27.
-                Col = Val(rs.Fields("learningLanguageCD").Value) + 5
+                Row = Val(rs.Fields("learningLanguageCD").Value) + 5
                 LevelCD = rs.Fields("LevelCD").Value
 
                 ' Each level has a base offset, and base plus GenderCD (1 or 2) gives the column.
@@ -216,18 +213,18 @@ Friend Class frmLearnerInfo9
                 ' record's offset, or 0 for the first record.
                 Select Case LevelCD
                     Case 1
-                        GenderCD = 1
+                        levelOffset = 1
                     Case 2
-                        GenderCD = 3
+                        levelOffset = 3
                     Case 3
-                        GenderCD = 5
+                        levelOffset = 5
                     Case 4
-                        GenderCD = 7
+                        levelOffset = 7
                 End Select
 
-                Row = rs.Fields("Gendercd").Value + GenderCD
+                Col = rs.Fields("Gendercd").Value + levelOffset
 
-                gridLearningProgramme.SetText(Row, Col, rs.Fields("quantity"))
+                gridLearningProgramme.SetText(Col, Row, rs.Fields("quantity"))
                 rs.MoveNext()
             Loop
             rs.Close()
