@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
 Imports ADODB
 Partial Public Class frmLearnerInfo10
 	Inherits System.Windows.Forms.Form
@@ -100,36 +99,35 @@ Partial Public Class frmLearnerInfo10
 
 
 	Private Function SavePlacement() As Boolean
-		Dim y As Object
 		Dim x As Object
 		Dim b As Short
-		Dim e As Short
-		Dim gradecd As Short
-		Dim learningareacd As Object
+		Dim levelcd As Short
+		Dim learningareacd As Short
+		Dim rownum As Short
 		Try
 			' Saving replaces all rows for this centre, capture and year. Empty cells are not
 			' written, so a cleared cell drops its row.
 			cn.BeginTrans()
 			cn.Execute("Delete from tbl_Learner_Placement_Test Where NatEMIS = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear)
-			For learningareacd = 6 To 23
+			For rownum = 6 To 23
 				' Grid rows 6 to 23 map to learning area codes 1 to 18. Row 6 gives area 1.
-				gradecd = learningareacd - 5
+				learningareacd = rownum - 5
 				For b = 3 To 6
 					x = Nothing
 					' Columns 3 to 6 map to level codes 1 to 4. Column 5 gives level 3.
-					e = b - 2
-					gridPlacement.GetText(b, learningareacd, x)
+					levelcd = b - 2
+					gridPlacement.GetText(b, rownum, x)
 					If x IsNot Nothing Then
 						Dim cmd As New ADODB.Command
 						cmd.ActiveConnection = cn
-						cmd.CommandText = "INSERT INTO tbl_Learner_Placement_Test(NatEMIS,ProvinceCD,captureCD,LearningAreaCD,LevelCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gProvCD & "," & gcaptureCD & "," & gradecd & "," & e & ",?," & gYear & ")"
+						cmd.CommandText = "INSERT INTO tbl_Learner_Placement_Test(NatEMIS,ProvinceCD,captureCD,LearningAreaCD,LevelCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gProvCD & "," & gcaptureCD & "," & learningareacd & "," & levelcd & ",?," & gYear & ")"
 						' The quantity goes in as a parameter. CDbl throws on non-numeric cell
 						' text, and the Catch reports it.
 						cmd.Parameters.Append(cmd.CreateParameter("Quantity", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, , CDbl(x)))
 						cmd.Execute()
 					End If
 				Next b
-			Next learningareacd
+			Next rownum
 			cn.CommitTrans()
 			SaveLogData(g_user, g_usercode, "tbl_Learner_Placement", gEmisnumber, Now)
 			Return True
@@ -165,16 +163,15 @@ Partial Public Class frmLearnerInfo10
 	Private Sub SaveMainstream()
 		Dim x As Object
 		Dim gradecd As Short
-		Dim y As Object
 		Dim b As Short
-		Dim e As Object
-		Dim gendercd As Object
+		Dim gendercd As Short
+		Dim rownum As Short
 		Try
 			cn.BeginTrans()
 			cn.Execute("Delete from tbl_Learner_OrdinarySchools Where NatEMIS = " & gEmisnumber & " and CaptureCD =" & gcaptureCD & " and DataYear =" & gYear)
 			' Rows 28 to 32 hold grades 8 to 12, so the grade is the row minus 20.
-			For gendercd = 28 To 32
-				Select Case gendercd
+			For rownum = 28 To 32
+				Select Case rownum
 					Case 28
 						gradecd = 8
 					Case 29
@@ -189,17 +186,17 @@ Partial Public Class frmLearnerInfo10
 				For b = 4 To 5
 					x = Nothing
 					' Column 4 is gender code 1 and column 5 is gender code 2.
-					e = b - 3
-					gridPlacement.GetText(b, gendercd, x)
+					gendercd = b - 3
+					gridPlacement.GetText(b, rownum, x)
 					If x IsNot Nothing Then
 						Dim cmd As New ADODB.Command
 						cmd.ActiveConnection = cn
-						cmd.CommandText = "INSERT INTO tbl_Learner_OrdinarySchools(NatEMIS,CaptureCD,ProvinceCD,GradeCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & ",'" & gcaptureCD & "'," & gProvCD & "," & gradecd & "," & e & ",?," & gYear & ")"
+						cmd.CommandText = "INSERT INTO tbl_Learner_OrdinarySchools(NatEMIS,CaptureCD,ProvinceCD,GradeCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & ",'" & gcaptureCD & "'," & gProvCD & "," & gradecd & "," & gendercd & ",?," & gYear & ")"
 						cmd.Parameters.Append(cmd.CreateParameter("Quantity", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, , CDbl(x)))
 						cmd.Execute()
 					End If
 				Next b
-			Next gendercd
+			Next rownum
 			cn.CommitTrans()
 			' The button is reset from the yellow set on key press only after both tables are
 			' written without error.
@@ -213,7 +210,7 @@ Partial Public Class frmLearnerInfo10
 	End Sub
 
 	Private Sub GetMainstream()
-		Dim gendercd As Short
+		Dim rownum As Short
 		Dim y As Object
 		Try
 			rs = New Recordset
@@ -222,20 +219,20 @@ Partial Public Class frmLearnerInfo10
 				y = rs.Fields("GradeCD").Value
 				Select Case y
 					Case 8
-						gendercd = 28
+						rownum = 28
 					Case 9
-						gendercd = 29
+						rownum = 29
 					Case 10
-						gendercd = 30
+						rownum = 30
 					Case 11
-						gendercd = 31
+						rownum = 31
 					Case 12
-						gendercd = 32
+						rownum = 32
 				End Select
 				' Gender code 1 or 2 gives column 4 or 5.
 				Dim x As Short = rs("Gendercd").Value + 3
 				
-				gridPlacement.SetText(x, gendercd, rs("Quantity").Value)
+				gridPlacement.SetText(x, rownum, rs("Quantity").Value)
 				rs.MoveNext()
 			End While
 			rs.Close()
