@@ -1,9 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility
 Imports ADODB
-Imports System
 Imports System.Drawing.Printing
 
 Public Class frmSNELearners
@@ -33,13 +31,13 @@ Public Class frmSNELearners
     End Sub
 
     Private Sub frmSNELearners_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Dim lwDisability As Short
+        Dim level As Short
 
-        For lwDisability = 1 To 4
+        For level = 1 To 4
             ' vtotal is kept outside this form, so it is cleared here; otherwise the next opening
             ' would see these level flags and leave levels unlocked.
-            vtotal(lwDisability) = 0
-        Next lwDisability
+            vtotal(level) = 0
+        Next level
 
         CloseCon()
 
@@ -80,7 +78,6 @@ Public Class frmSNELearners
 
     Private Sub cmdPrintPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintPage.Click
         Dim Response As System.Windows.Forms.DialogResult
-        Dim prPrint As New VB6.Printer
 
         Try
             Dim printer1 As New PrintDocument
@@ -123,7 +120,7 @@ Public Class frmSNELearners
     End Sub
 
     Private Sub SaveSNE()
-        Dim i, col, row, lwDisabilityColumn, lwlevel, lwGender, pdLevel As Short
+        Dim col, row, disabilitycd, lwlevel, gendercd As Short
         Dim disno As Object
 
         Try
@@ -134,20 +131,18 @@ Public Class frmSNELearners
             cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_Disability where CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and LevelCD < 5 and DataYear =" & gYear)
 
-            For col = 6 To 21
+            For row = 6 To 21
 
-                ' Columns 6-21 map to DisabilityCD 1-16. GetSNE reverses this with DisabilityCD +
-                ' 5.
-                lwDisabilityColumn = col - 5
+                ' Rows 6-21 map to DisabilityCD 1-16. GetSNE reverses this with DisabilityCD + 5.
+                disabilitycd = row - 5
 
-                'FIRST ROW = row=2, then ROW=3
-                For row = 2 To 9
+                For col = 2 To 9
 
                     ' Reset for every cell so a value read from the previous cell cannot be
                     ' inserted again.
                     disno = Nothing
 
-                    Select Case row
+                    Select Case col
                         Case 2 To 3
                             lwlevel = 1
                         Case 4 To 5
@@ -158,14 +153,14 @@ Public Class frmSNELearners
                             lwlevel = 4
                     End Select
 
-                    Select Case row
+                    Select Case col
                         Case 2, 4, 6, 8
-                            pdLevel = 1
+                            gendercd = 1
                         Case 3, 5, 7, 9
-                            pdLevel = 2
+                            gendercd = 2
                     End Select
                     'Get data from a row with all the data in them
-                    gridSNE.GetText(row, col, disno)
+                    gridSNE.GetText(col, row, disno)
 
                     If disno Is Nothing Then
 
@@ -174,7 +169,7 @@ Public Class frmSNELearners
                         'store them in the table
                         Dim cmdInsert As New ADODB.Command
                         cmdInsert.ActiveConnection = cn
-                        cmdInsert.CommandText = "INSERT INTO tbl_Learner_Disability(NatEMIS,CaptureCD,ProvinceCD,DisabilityCD,LevelCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & lwDisabilityColumn & "," & lwlevel & "," & pdLevel & ",?," & gYear & ")"
+                        cmdInsert.CommandText = "INSERT INTO tbl_Learner_Disability(NatEMIS,CaptureCD,ProvinceCD,DisabilityCD,LevelCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & disabilitycd & "," & lwlevel & "," & gendercd & ",?," & gYear & ")"
                         ' CDbl throws on non-numeric cell text. The Catch below then undoes the
                         ' save and reports it, and the save button keeps its unsaved colour.
                         cmdInsert.Parameters.Append(cmdInsert.CreateParameter("Quantity", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, 0, CDbl(disno)))
@@ -182,8 +177,8 @@ Public Class frmSNELearners
 
                     End If
 
-                Next row
-            Next col
+                Next col
+            Next row
             SaveLogData(g_user, g_usercode, "tbl_Learner_Disability", gEmisnumber, Now)
 
             cn.CommitTrans()
@@ -199,7 +194,7 @@ Public Class frmSNELearners
     End Sub
 
     Private Sub GetSNE()
-        Dim lwlevel, lwGender, i As Short
+        Dim lwlevel, col, row As Short
 
         Dim rs As Object = New ADODB.Recordset
         Try
@@ -211,8 +206,8 @@ Public Class frmSNELearners
             While Not rs.EOF
 
                 ' A record with a DisabilityCD or LevelCD outside the ranges SaveSNE writes would
-                ' land in the wrong cell. An unmatched LevelCD keeps the previous record's row.
-                i = rs.Fields("DisabilityCD").Value + 5
+                ' land in the wrong cell. An unmatched LevelCD keeps the previous record's column.
+                row = rs.Fields("DisabilityCD").Value + 5
 
                 Select Case CShort(rs.Fields("LevelCD").Value)
                     Case 1
@@ -225,11 +220,11 @@ Public Class frmSNELearners
                         lwlevel = 7
                 End Select
 
-                ' GenderCD added to the level's base row gives the row. For example, LevelCD 3
-                ' with GenderCD 2 gives 5 + 2 = 7.
-                lwGender = rs.Fields("Gendercd").Value + lwlevel
+                ' GenderCD added to the level's base column gives the column. For example, LevelCD
+                ' 3 with GenderCD 2 gives 5 + 2 = 7.
+                col = rs.Fields("Gendercd").Value + lwlevel
 
-                gridSNE.SetText(lwGender, i, rs.Fields("quantity").Value)
+                gridSNE.SetText(col, row, rs.Fields("quantity").Value)
 
                 rs.MoveNext()
 
@@ -247,7 +242,7 @@ Public Class frmSNELearners
     End Sub
 
     Private Sub GetColumns()
-        Dim lwdisability, lwgrade As Short
+        Dim level As Short
         Dim rs As New ADODB.Recordset
 
         rs.Open("SELECT tbl_Learner_Enrolled.NatEmis,  Sum(tbl_Learner_Enrolled.Quantity) AS Total, tbl_Learner_Enrolled.LevelCD FROM tbl_Learner_Enrolled where natemis = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear & " GROUP BY tbl_Learner_Enrolled.NatEmis,  tbl_Learner_Enrolled.LevelCD", cn)
@@ -274,16 +269,16 @@ Public Class frmSNELearners
         rs.Close()
 
         'Loop throug virtual table
-        For lwdisability = 1 To 4
+        For level = 1 To 4
 
             'if there is a zero value for that column then disable that column
-            If vtotal(lwdisability) = 0 Then
+            If vtotal(level) = 0 Then
                 ' With BlockMode on, the BackColor and Lock below apply to the whole Col..Col2
                 ' block. It must be switched off again so later property sets hit single cells.
                 gridSNE.BlockMode = True
 
                 ' Go to grade and disable it.
-                Select Case lwdisability
+                Select Case level
                     Case 1
                         gridSNE.Col = 2 : gridSNE.Col2 = 3
                     Case 2
@@ -303,7 +298,7 @@ Public Class frmSNELearners
 
             End If
 
-        Next lwdisability
+        Next level
 
     End Sub
 
