@@ -28,10 +28,10 @@ Public Class frmSNELearners2
     End Sub
 	
 	Private Sub frmSNELearners2_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Dim row As Short
+        Dim level As Short
 		
-		For row = 1 To 8
-			vtotal(row) = 0
+		For level = 1 To 8
+			vtotal(level) = 0
 		Next 
 		Call CloseCon()
 		
@@ -112,7 +112,7 @@ Public Class frmSNELearners2
         Dim savevalue As Object
 
         Dim row As Short
-        Dim capacitycd As Short
+        Dim disabilitycd As Short
         Dim levelcd As Short
 
 
@@ -122,15 +122,15 @@ Public Class frmSNELearners2
             ' so a cell cleared on the grid leaves no row behind.
             cn.BeginTrans()
             cn.Execute("Delete from tbl_Learner_Disability where CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and LevelCD > 4 and DataYear =" & gYear)
-            For col = 6 To 21
-                capacitycd = col - 5
+            For row = 6 To 21
+                disabilitycd = row - 5
 
-                For row = 2 To 9
+                For col = 2 To 9
                     savevalue = Nothing
 
                     ' Each level takes two adjacent columns, gender 1 then gender 2. So columns 2
                     ' and 3 hold level 5, and columns 8 and 9 hold level 8.
-                    Select Case row - 2
+                    Select Case col - 2
                         Case 0, 1
                             levelcd = 5
                         Case 2, 3
@@ -141,24 +141,22 @@ Public Class frmSNELearners2
                             levelcd = 8
                     End Select
 
-                    Select Case row - 2
+                    Select Case col - 2
                         Case 0, 2, 4, 6
                             gendercd = 1
                         Case 1, 3, 5, 7
                             gendercd = 2
                     End Select
 
-                    ' GetText takes the column first, so "row" (2 to 9) is the grid column and
-                    ' "col" (6 to 21) is the grid row. For example, level 7, gender 2, disability
-                    ' 3 is read from column 7, row 8.
-                    gridSNE.GetText(row, col, savevalue)
+                    ' For example, level 7, gender 2, disability 3 is read from column 7, row 8.
+                    gridSNE.GetText(col, row, savevalue)
 
                     ' Empty cells are skipped, so they are stored as no row at all rather than as
                     ' zero.
                     If (savevalue Is Nothing) = False Then
                         Dim cmdInsert As New ADODB.Command
                         cmdInsert.ActiveConnection = cn
-                        cmdInsert.CommandText = "INSERT INTO tbl_Learner_Disability(NatEMIS,CaptureCD,ProvinceCD,DisabilityCD,LevelCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & capacitycd & "," & levelcd & "," & gendercd & ",?," & gYear & ")"
+                        cmdInsert.CommandText = "INSERT INTO tbl_Learner_Disability(NatEMIS,CaptureCD,ProvinceCD,DisabilityCD,LevelCD,GenderCD,Quantity,DataYear)VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & "," & disabilitycd & "," & levelcd & "," & gendercd & ",?," & gYear & ")"
                         ' Only the quantity is passed as a parameter, typed as a double; the other
                         ' values are built into the SQL text.
                         cmdInsert.Parameters.Append(cmdInsert.CreateParameter("Quantity", DataTypeEnum.adDouble, ParameterDirectionEnum.adParamInput, 0, savevalue))
@@ -180,55 +178,54 @@ Public Class frmSNELearners2
     End Sub
 
     Private Sub GetSNE()
-        Dim gendertyp As Short
-        On Error GoTo err_Renamed
+        Dim levelOffset As Short
+        On Error GoTo ErrorHandler
         Dim col As Short
-        Dim disabilitycd As Short
+        Dim row As Short
 
         Dim rs As Object = New Recordset
         Dim levelcd As Short
         rs.Open("SELECT * from tbl_Learner_disability where  CaptureCD = " & gcaptureCD & " and NatEMIS = " & gEmisnumber & " and levelcd > 4 and DataYear =" & gYear, cn)
 
         Do While Not rs.EOF
-            ' This is the grid row, not a disability code: DisabilityCD 1 maps to row 6, matching
-            ' the loop in SaveSNE.
-            disabilitycd = rs.Fields("DisabilityCD").Value + 5
+            ' DisabilityCD 1 maps to row 6, matching the loop in SaveSNE.
+            row = rs.Fields("DisabilityCD").Value + 5
 
             levelcd = rs.Fields("LevelCD").Value
 
             Select Case levelcd
-                Case 5 : gendertyp = 1
-                Case 6 : gendertyp = 3
-                Case 7 : gendertyp = 5
-                Case 8 : gendertyp = 7
+                Case 5 : levelOffset = 1
+                Case 6 : levelOffset = 3
+                Case 7 : levelOffset = 5
+                Case 8 : levelOffset = 7
             End Select
 
             ' Grid column is gender plus the level offset; level 6, gender 2 gives 2 + 3 = 5. This
             ' reverses the mapping used in SaveSNE.
-            col = rs.Fields("Gendercd").Value + gendertyp
+            col = rs.Fields("Gendercd").Value + levelOffset
             'populate grid from table
-            gridSNE.SetText(col, disabilitycd, rs("quantity"))
+            gridSNE.SetText(col, row, rs("quantity"))
 
             rs.MoveNext()
         Loop
         rs.Close()
         Exit Sub
 
-err_Renamed:
+ErrorHandler:
         ErrorMessage("frmSNELearners2", Err.Description, "Get Data Routine", Err.Number)
     End Sub
 
     'disable columns that do not apply
     Private Sub GetColumns()
 
-        Dim Col As Short
-        Dim savevalue As New Recordset
+        Dim level As Short
+        Dim rs As New Recordset
 
 
-        savevalue.Open("SELECT tbl_Learner_Enrolled.NatEmis,  Sum(tbl_Learner_Enrolled.Quantity) AS Total, tbl_Learner_Enrolled.LevelCD FROM tbl_Learner_Enrolled where natemis = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear & " GROUP BY tbl_Learner_Enrolled.NatEmis,  tbl_Learner_Enrolled.LevelCD", cn)
+        rs.Open("SELECT tbl_Learner_Enrolled.NatEmis,  Sum(tbl_Learner_Enrolled.Quantity) AS Total, tbl_Learner_Enrolled.LevelCD FROM tbl_Learner_Enrolled where natemis = " & gEmisnumber & " and CaptureCD = " & gcaptureCD & " and DataYear =" & gYear & " GROUP BY tbl_Learner_Enrolled.NatEmis,  tbl_Learner_Enrolled.LevelCD", cn)
         'only occurs if they go back and change load to zero
 
-        If savevalue.EOF Then
+        If rs.EOF Then
             Dim strMessage As String
             strMessage = "You cannot continue as you have not entered your control totals in Question 2.3"
             UserMessage(strMessage)
@@ -236,26 +233,26 @@ err_Renamed:
             cmdSave.Enabled = False
 
         End If
-        Do Until savevalue.EOF = True
+        Do Until rs.EOF = True
             ' A level counts as enrolled as soon as a grouped row exists for it, whatever its
             ' summed total is.
-            If savevalue.Fields("levelCD").Value > 4 Then
-                vtotal(savevalue.Fields("levelCD").Value) = 1
+            If rs.Fields("levelCD").Value > 4 Then
+                vtotal(rs.Fields("levelCD").Value) = 1
             End If
-            savevalue.MoveNext()
+            rs.MoveNext()
         Loop
-        savevalue.Close()
+        rs.Close()
 
         'Check of enrolled levels that are zero and disable all controls in those rows
-        For Col = 5 To 8
+        For level = 5 To 8
 
             ' Levels 5 to 8 lock the same column pairs that SaveSNE reads, so locked levels cannot
             ' be edited.
-            If vtotal(Col) = 0 Then
+            If vtotal(level) = 0 Then
                 ' With BlockMode on, the colour and lock apply to the whole Col to Col2 block, over
                 ' every row; it is switched off again so later settings hit single cells.
                 gridSNE.BlockMode = True
-                Select Case Col - 5
+                Select Case level - 5
                     Case 0
                         gridSNE.Col = 2 : gridSNE.Col2 = 3
                     Case 1
