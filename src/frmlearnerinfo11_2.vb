@@ -119,8 +119,7 @@ ErrorHandler:
         Dim K As Short
         Dim TL As Short
         Dim TM As Short
-        ' This local rs hides the class-level Recordset of the same name.
-        Dim rs As Object
+        Dim cellValue As Object
 
         ' Every repeat row for this centre, capture and year is deleted first, so the inserts
         ' below replace the whole set.
@@ -131,7 +130,7 @@ ErrorHandler:
             J = K - 6
             For I = 2 To 9
                 ' Cleared per cell, so the insert only runs when GetText has put a value here.
-                rs = Nothing
+                cellValue = Nothing
 
                 ' Column pairs map to levels, e.g. column 7 gives level 3, gender 2.
                 Select Case I
@@ -151,10 +150,10 @@ ErrorHandler:
                         TM = 2
                 End Select
 
-                gridRepeating.GetText(I, K, rs)
+                gridRepeating.GetText(I, K, cellValue)
 
-                If Not rs Is Nothing Then
-                    cn.Execute("INSERT INTO tbl_learner_Success(NatEMIS,CaptureCD,ProvinceCD,LearningAreaCD,LevelCd,GenderCD,SuccessCD,Quantity,DataYear)VALUES (" & gEmisnumber & ",'" & gcaptureCD & "'," & gProvCD & "," & J & "," & TL & "," & TM & ",2," & CDbl(rs) & "," & gYear & ")")
+                If Not cellValue Is Nothing Then
+                    cn.Execute("INSERT INTO tbl_learner_Success(NatEMIS,CaptureCD,ProvinceCD,LearningAreaCD,LevelCd,GenderCD,SuccessCD,Quantity,DataYear)VALUES (" & gEmisnumber & ",'" & gcaptureCD & "'," & gProvCD & "," & J & "," & TL & "," & TM & ",2," & CDbl(cellValue) & "," & gYear & ")")
                 End If
             Next
 
