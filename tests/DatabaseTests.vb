@@ -54,7 +54,9 @@ Public Class DatabaseTests
     <Fact>
     Public Sub AMissingDatabaseFileDoesNotOpen()
         vDBpath = path & ".missing"
-        OpenCon()
+        Messages.Clear()
+        Run(AddressOf OpenCon)
         Assert.Equal(0, cn.State)
+        Assert.Contains(".missing", Messages.Single())
     End Sub
 End Class
