@@ -507,9 +507,8 @@ Public Class frmEducatorData
             Exit Sub
         Else
 
-            ' &H8000000F is the OLE system colour for button faces, the same colour as
-            ' SystemColors.Control, so this clears the yellow unsaved marker.
-            cmdSave.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            ' This clears the yellow unsaved marker.
+            cmdSave.BackColor = System.Drawing.SystemColors.Control
 
         End If
 

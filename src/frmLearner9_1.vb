@@ -224,7 +224,7 @@ Public Class frmLearner9_1
                                 .Row2 = rownum
                                 .Col2 = 9
                         End Select
-                        .BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                        .BackColor = System.Drawing.SystemColors.Control
                         .Lock = True
                         .BlockMode = False
                     End With
@@ -254,7 +254,7 @@ Public Class frmLearner9_1
                                 .Row2 = rownum
                                 .Col2 = 7
                         End Select
-                        .BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                        .BackColor = System.Drawing.SystemColors.Control
                         .Lock = True
                         .BlockMode = False
                     End With

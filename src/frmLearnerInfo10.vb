@@ -275,7 +275,7 @@ Partial Public Class frmLearnerInfo10
 					gridPlacement.Row = y
 					gridPlacement.Col = x + 2
 					gridPlacement.Lock = True
-					gridPlacement.BackColor = ColorTranslator.FromOle(&H8000000F)
+					gridPlacement.BackColor = System.Drawing.SystemColors.Control
 
 				End If
 			Next x

@@ -29,7 +29,7 @@ Public Class frmLearnerInfo2_1
             If vtotal(l_level) = 0 Then
                 gridRace.Col = l_level + 2
                 gridRace.Lock = True
-                gridRace.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                gridRace.BackColor = System.Drawing.SystemColors.Control
             End If
         Next
 

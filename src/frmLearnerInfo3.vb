@@ -223,7 +223,7 @@ Public Class frmLearnerInfo3
             If vtotal(ecd) = 0 Then
                 gridAge.Col = ecd + 1
                 gridAge.Lock = True
-                gridAge.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                gridAge.BackColor = System.Drawing.SystemColors.Control
             End If
         Next
     End Sub

@@ -392,7 +392,7 @@ Public Class frmLearnerInfo4
 
 
                 gridAge.Lock = True
-                gridAge.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                gridAge.BackColor = System.Drawing.SystemColors.Control
 
             End If
         Next col

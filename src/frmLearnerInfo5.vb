@@ -200,7 +200,7 @@ ErrorHandler:
             If vtotal(col) = 0 Then
                 gridpromoted.Col = col + 1
                 gridpromoted.Lock = True
-                gridpromoted.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                gridpromoted.BackColor = System.Drawing.SystemColors.Control
             End If
         Next
     End Sub

@@ -184,7 +184,7 @@ Public Class frmLearnerInfo5_2
             If vtotal(levelCount) = 0 Then
                 gridpromoted.Col = levelCount + 1
                 gridpromoted.Lock = True
-                gridpromoted.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                gridpromoted.BackColor = System.Drawing.SystemColors.Control
             End If
         Next levelCount
 

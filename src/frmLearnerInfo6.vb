@@ -27,7 +27,7 @@ Public Class frmLearnerInfo6
             If vtotal(i) = 0 Then
                 gridHomeLang.Col = i + 1
                 gridHomeLang.Lock = True
-                gridHomeLang.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                gridHomeLang.BackColor = System.Drawing.SystemColors.Control
             End If
         Next i
 

@@ -199,7 +199,7 @@ Public Class frmLearnerInfo7
                     gridFirstTimeEnrolment.Row = G
                     gridFirstTimeEnrolment.Col = V + 1
                     gridFirstTimeEnrolment.Lock = True
-                    gridFirstTimeEnrolment.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                    gridFirstTimeEnrolment.BackColor = System.Drawing.SystemColors.Control
                 End If
             Next
         Next
@@ -209,7 +209,7 @@ Public Class frmLearnerInfo7
                     gridFirstTimeEnrolment.Row = G
                     gridFirstTimeEnrolment.Col = V + 2
                     gridFirstTimeEnrolment.Lock = True
-                    gridFirstTimeEnrolment.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                    gridFirstTimeEnrolment.BackColor = System.Drawing.SystemColors.Control
                 End If
             Next
         Next

@@ -285,7 +285,7 @@ Friend Class frmLearnerInfo9
                 gridLearningProgramme.Row = 1
                 gridLearningProgramme.Row2 = gridLearningProgramme.MaxRows
 
-                gridLearningProgramme.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                gridLearningProgramme.BackColor = System.Drawing.SystemColors.Control
                 gridLearningProgramme.Lock = True
                 ' BlockMode is switched off so later single-cell settings do not reach the whole
                 ' block.

@@ -291,7 +291,7 @@ Public Class frmSNELearners
                 gridSNE.Row = 1 : gridSNE.Row2 = gridSNE.MaxRows
 
                 'grey out and lock this block
-                gridSNE.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                gridSNE.BackColor = System.Drawing.SystemColors.Control
                 gridSNE.Lock = True
 
                 gridSNE.BlockMode = False

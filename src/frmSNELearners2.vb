@@ -263,7 +263,7 @@ ErrorHandler:
                         gridSNE.Col = 8 : gridSNE.Col2 = 9
                 End Select
                 gridSNE.Row = 1 : gridSNE.Row2 = gridSNE.MaxRows
-                gridSNE.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+                gridSNE.BackColor = System.Drawing.SystemColors.Control
                 gridSNE.Lock = True
                 gridSNE.BlockMode = False
             End If

@@ -255,7 +255,7 @@ ErrorHandler:
                         gridRepeating.Col = 8
                         gridRepeating.Col2 = 9
                 End Select
-                gridRepeating.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+                gridRepeating.BackColor = System.Drawing.SystemColors.Control
                 gridRepeating.Lock = True
                 gridRepeating.BlockMode = False
 
