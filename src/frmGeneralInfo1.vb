@@ -136,9 +136,9 @@ Public Class frmGeneralInfo1
 	''' </summary>
 	Private Sub SaveGeneralInfo()
 
-        Dim intYearStarted, accomodationType, CentreType As Short
+        Dim buildingOwnership, accomodationType, CentreType As Short
         Dim intHostCentreEMISNumber As Double
-        Dim centreManager, strLANMERO_EMISNumber, physical_Town, physical_Code, physical_Building, physical_Streetnumber, physical_Street As String
+        Dim centreManager, centreName, physical_Town, physical_Code, physical_Building, physical_Streetnumber, physical_Street As String
         Dim region, district, circuit, closestTown As String
         Dim cellphonenumber, eMailAddress, municipality, telephone_HomeNumer, telephone_number, fascimileNumber As String
         Dim postal_Box, postal_bag, postal_Office, postal_Town, postal_Code As String
@@ -152,7 +152,7 @@ Public Class frmGeneralInfo1
             ' An unset cell comes back as Nothing. Replacing it with "" lets CStr and Val below
             ' yield "" and 0.
             If val_Renamed Is Nothing Then val_Renamed = ""
-            strLANMERO_EMISNumber = CStr(val_Renamed)
+            centreName = CStr(val_Renamed)
 
             val_Renamed = Nothing
             gridCentre.GetText(5, 5, val_Renamed)
@@ -176,7 +176,7 @@ Public Class frmGeneralInfo1
             gridCentre.GetText(3, 12, val_Renamed)
 
             If val_Renamed Is Nothing Then val_Renamed = ""
-            intYearStarted = Val(val_Renamed)
+            buildingOwnership = Val(val_Renamed)
 
 
             val_Renamed = Nothing
@@ -335,14 +335,14 @@ Public Class frmGeneralInfo1
                 ' AddParameter writes values into the wrong columns.
                 AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gEmisnumber)))
                 AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gProvCD)))
-                AddParameter(saveCommand, DataTypeEnum.adVarWChar, strLANMERO_EMISNumber)
+                AddParameter(saveCommand, DataTypeEnum.adVarWChar, centreName)
                 AddParameter(saveCommand, DataTypeEnum.adDouble, intHostCentreEMISNumber)
                 AddParameter(saveCommand, DataTypeEnum.adSmallInt, accomodationType)
                 AddParameter(saveCommand, DataTypeEnum.adSmallInt, CentreType)
                 ' Cell (3,12) is written to BuildingOwnership, the column GetGeneralInfo loads
                 ' back into that cell, so the cell and the column stay paired across a save and
                 ' reload.
-                AddParameter(saveCommand, DataTypeEnum.adSmallInt, intYearStarted)
+                AddParameter(saveCommand, DataTypeEnum.adSmallInt, buildingOwnership)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, region)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, district)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, circuit)
@@ -380,11 +380,11 @@ Public Class frmGeneralInfo1
                 ' column list, not the UPDATE block.
                 AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gEmisnumber)))
                 AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gProvCD)))
-                AddParameter(saveCommand, DataTypeEnum.adVarWChar, strLANMERO_EMISNumber)
+                AddParameter(saveCommand, DataTypeEnum.adVarWChar, centreName)
                 AddParameter(saveCommand, DataTypeEnum.adDouble, intHostCentreEMISNumber)
                 AddParameter(saveCommand, DataTypeEnum.adSmallInt, accomodationType)
                 AddParameter(saveCommand, DataTypeEnum.adSmallInt, CentreType)
-                AddParameter(saveCommand, DataTypeEnum.adSmallInt, intYearStarted)
+                AddParameter(saveCommand, DataTypeEnum.adSmallInt, buildingOwnership)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, closestTown)
                 AddParameter(saveCommand, DataTypeEnum.adSingle, distance)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, region)
@@ -413,7 +413,7 @@ Public Class frmGeneralInfo1
             rs.Close()
 
             ' Save data to LogDataBase
-            g_CentreName = strLANMERO_EMISNumber
+            g_CentreName = centreName
             ' Logging, enabling Next and resetting the Save colour only happen after the write
             ' above has not thrown. On an error the Save button stays yellow.
             SaveLogData(g_user, g_usercode, "tbl_General_Information", gEmisnumber, Now)
@@ -550,37 +550,37 @@ Public Class frmGeneralInfo1
     ''' Returns the accommodation code, 1 to 5, marked in row 7, or 0 when nothing is marked.
     ''' </summary>
     Private Function GetAccommodation() As Short
-        Dim rowCnt As Short
+        Dim col As Short
         Dim val_Renamed As Object
-        Dim answer_Renamed As Boolean = False
+        Dim answered As Boolean = False
         Dim accom As Short
 
         ' The first argument of GetText is the column, so this walks columns 3, 5, 7, 9 and 11 of
         ' row 7, the five accommodation boxes. If more than one holds an X, the highest column
         ' wins.
-        For rowCnt = 3 To 11 Step 2
+        For col = 3 To 11 Step 2
             val_Renamed = Nothing
-            gridCentre.GetText(rowCnt, 7, val_Renamed)
+            gridCentre.GetText(col, 7, val_Renamed)
             If val_Renamed = "X" Or val_Renamed = "x" Then
                 ' Codes are not in column order: column 7 maps to 5, column 9 to 3 and column 11
                 ' to 4. SetaccommodationType holds the inverse mapping, and both must change
                 ' together.
-                Select Case rowCnt
+                Select Case col
                     Case 3
                         accom = 1
-                        answer_Renamed = True
+                        answered = True
                     Case 5
                         accom = 2
-                        answer_Renamed = True
+                        answered = True
                     Case 7
                         accom = 5
-                        answer_Renamed = True
+                        answered = True
                     Case 9
                         accom = 3
-                        answer_Renamed = True
+                        answered = True
                     Case 11
                         accom = 4
-                        answer_Renamed = True
+                        answered = True
                     Case Else
                         GetAccommodation = 0
 
@@ -589,7 +589,7 @@ Public Class frmGeneralInfo1
         Next
         ' With no box marked, the function returns 0 after this message. SaveGeneralInfo then
         ' stops without saving and without a further message.
-        If answer_Renamed = False Then
+        If answered = False Then
             Dim msg As String = "You have not answered Question 1.3 and this will be logged as an error unless completed."
             UserMessage(msg)
 
@@ -780,10 +780,10 @@ Public Class frmGeneralInfo1
                 ' left.
                 If col = 9 Then
                     gridCentre.GetText(col - 3, row, gprovince)
-                    setProcinceKey(gprovince)
+                    SetProvinceKey(gprovince)
                 Else
                     gridCentre.GetText(col - 1, row, gprovince)
-                    setProcinceKey(gprovince)
+                    SetProvinceKey(gprovince)
                 End If
                 gridCentre.SetText(col, row, 1)
             End If
@@ -795,7 +795,7 @@ Public Class frmGeneralInfo1
     ''' "KwaZulu Natal" without a hyphen. A name that matches no case leaves gProvCD at its previous
     ''' value.
     ''' </summary>
-    Private Sub setProcinceKey(ByRef province As String)
+    Private Sub SetProvinceKey(ByRef province As String)
         Select Case province
             Case "Western Cape"
                 gProvCD = 1
