@@ -22,7 +22,7 @@ Public Class frmGeneralInfo1
         ' rounded into Left, so (1280 - 961) / 2 = 159.5 becomes 160.
         Me.Left = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
         Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / 2
-        Me.Text = gYear.ToString & " LANMERO Annual Survey [GENERAL INFORMATION] - (Emis Number = " & gEmisnumber & ",  CaptureID = " & CInt(gcaptureCD) & ")"
+        Me.Text = gYear.ToString & " LANMERO Annual Survey [GENERAL INFORMATION] - (Emis Number = " & gEmisnumber & ",  CaptureID = " & gcaptureCD & ")"
 
 
         ' Opens the connection cn that CreateCommand binds every command to, so it must run before
@@ -306,9 +306,7 @@ Public Class frmGeneralInfo1
             End If
 
             Dim selectCommand As Command = CreateCommand("Select * from tbl_General_Information  where natemis = ?")
-            ' The key is the global EMIS number passed through Val, which gives 0 for text that
-            ' does not start with digits.
-            AddParameter(selectCommand, DataTypeEnum.adDouble, Val(CStr(gEmisnumber)))
+            AddParameter(selectCommand, DataTypeEnum.adDouble, gEmisnumber)
             rs = selectCommand.Execute()
 
             Dim saveCommand As Command
@@ -333,8 +331,8 @@ Public Class frmGeneralInfo1
                 ' marks in the statement above. These 30 values follow the SET list, and the last
                 ' one fills the WHERE key. Moving a column in the SQL without moving its
                 ' AddParameter writes values into the wrong columns.
-                AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gEmisnumber)))
-                AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gProvCD)))
+                AddParameter(saveCommand, DataTypeEnum.adDouble, gEmisnumber)
+                AddParameter(saveCommand, DataTypeEnum.adDouble, gProvCD)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, centreName)
                 AddParameter(saveCommand, DataTypeEnum.adDouble, intHostCentreEMISNumber)
                 AddParameter(saveCommand, DataTypeEnum.adSmallInt, accomodationType)
@@ -366,7 +364,7 @@ Public Class frmGeneralInfo1
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, eMailAddress)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, gYear.ToString)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, centreManager)
-                AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gEmisnumber)))
+                AddParameter(saveCommand, DataTypeEnum.adDouble, gEmisnumber)
                 saveCommand.Execute()
             Else
 
@@ -378,8 +376,8 @@ Public Class frmGeneralInfo1
                 ' The INSERT lists its columns in a different order from the UPDATE. Here
                 ' ClosestTown and Distance come before Region, so these 30 calls follow this
                 ' column list, not the UPDATE block.
-                AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gEmisnumber)))
-                AddParameter(saveCommand, DataTypeEnum.adDouble, Val(CStr(gProvCD)))
+                AddParameter(saveCommand, DataTypeEnum.adDouble, gEmisnumber)
+                AddParameter(saveCommand, DataTypeEnum.adDouble, gProvCD)
                 AddParameter(saveCommand, DataTypeEnum.adVarWChar, centreName)
                 AddParameter(saveCommand, DataTypeEnum.adDouble, intHostCentreEMISNumber)
                 AddParameter(saveCommand, DataTypeEnum.adSmallInt, accomodationType)
@@ -451,7 +449,7 @@ Public Class frmGeneralInfo1
             gridCentre.SetText(7, 8, gprovince)
 
             Dim selectCommand As Command = CreateCommand("SELECT * FROM tbl_General_Information Where NatEMIS = ?")
-            AddParameter(selectCommand, DataTypeEnum.adDouble, Val(CStr(gEmisnumber)))
+            AddParameter(selectCommand, DataTypeEnum.adDouble, gEmisnumber)
             rs = selectCommand.Execute()
 
             If rs.EOF() = False Then
