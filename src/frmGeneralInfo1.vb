@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports ADODB
-Imports VB = Microsoft.VisualBasic
 
 ''' <summary>
 ''' First page of general information for the centre keyed by the global EMIS number. Data lives in

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports VB = Microsoft.VisualBasic
 Imports ADODB
 Public Class frmPasswordExisting
 	Inherits System.Windows.Forms.Form

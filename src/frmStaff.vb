@@ -1,4 +1,3 @@
-Imports VB = Microsoft.VisualBasic
 ''' <summary>
 ''' Staff count screen for the institution, year and capture held in gEmisnumber, gYear and
 ''' gcaptureCD.
