@@ -117,11 +117,11 @@ Public Class frmGeneralInfo2
         'information in the grid
         'before it is saved in the database
         Dim AdminComputer As Object = Nothing
-        Dim TeacherManagement As Object = Nothing
-        Dim PhoneAccess As Object = Nothing
+        Dim OtherManagement As Object = Nothing
+        Dim TimeOperational1 As Object = Nothing
         Dim InternetAccess As Object = Nothing
-        Dim Students As Object = Nothing
-        Dim HearingTestRecords As Object = Nothing
+        Dim TimeOperational2 As Object = Nothing
+        Dim TimeOperational3 As Object = Nothing
         Dim CentreHours As Object = Nothing
         Dim CentreDays As Object = Nothing
         Try
@@ -136,12 +136,12 @@ Public Class frmGeneralInfo2
             End If
 
             'check if centre management is answered
-            gridTimes.GetText(3, 5, PhoneAccess)
-            gridTimes.GetText(6, 5, Students)
-            gridTimes.GetText(9, 5, HearingTestRecords)
+            gridTimes.GetText(3, 5, TimeOperational1)
+            gridTimes.GetText(6, 5, TimeOperational2)
+            gridTimes.GetText(9, 5, TimeOperational3)
             ' This question is checked for an absent value rather than a zero, unlike the Val
             ' checks around it.
-            If PhoneAccess Is Nothing Or Students Is Nothing Or HearingTestRecords Is Nothing Then
+            If TimeOperational1 Is Nothing Or TimeOperational2 Is Nothing Or TimeOperational3 Is Nothing Then
                 UserMessage("You must complete all questions in Question 1.22 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
@@ -167,11 +167,11 @@ Public Class frmGeneralInfo2
 
             'check if 1.26.9 has been answered if yes is ticked
             Dim CMOther As Object = Nothing
-            gridTimes.GetText(9, 25, TeacherManagement)
+            gridTimes.GetText(9, 25, OtherManagement)
             gridTimes.GetText(3, 25, CMOther)
             ' When "other" is ticked as yes, the text in column 3 of the same row must be filled
             ' before saving.
-            If TeacherManagement = 1 Then
+            If OtherManagement = 1 Then
                 If String.IsNullOrEmpty(CMOther) Then
                     UserMessage("You must specify value for other centre management in Question 1.26.9 to continue")
                     cmdSave.BackColor = System.Drawing.Color.Yellow
