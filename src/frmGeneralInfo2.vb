@@ -255,7 +255,7 @@ Public Class frmGeneralInfo2
                 ' Fee levels map to grid columns as LevelCD + 1, the mirror of z - 1 in
                 ' SaveAnnualFees. For example, LevelCD 1 goes to column 2 and LevelCD 8 to column
                 ' 9.
-                i = CShort(rs.Fields("LevelCD").Value + 1)
+                i = rs.Fields("LevelCD").Value + 1
                 gridTimes.SetText(i, 14, (rs.Fields("Fee").Value).ToString)
                 rs.MoveNext()
             End While
@@ -489,8 +489,8 @@ Public Class frmGeneralInfo2
     End Sub
     'handles validation of data entry
     Private Sub gridTimes_EditChange(ByVal sender As System.Object, ByVal e As AxFPSpread._DSpreadEvents_EditChangeEvent) Handles gridTimes.EditChange
-        Dim row As Short = CShort(gridTimes.ActiveRow)
-        Dim col As Short = CShort(gridTimes.ActiveCol)
+        Dim row As Short = gridTimes.ActiveRow
+        Dim col As Short = gridTimes.ActiveCol
         Dim value As Object = Nothing
         ' Rows 17 to 25 are yes/no cells. Any entry other than 1 or 2 is reset to "2".
         If row = 17 Then
