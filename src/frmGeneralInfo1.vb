@@ -295,8 +295,7 @@ Public Class frmGeneralInfo1
             ' Both town and code of the physical address are required, and this check runs before
             ' anything is written.
             If physical_Town = "" Or physical_Code = "" Then
-                Dim msg As String = "You must complete the physical address of the centre before you can save your data."
-                UserMessage(msg)
+                UserMessage("You must complete the physical address of the centre before you can save your data.")
                 Exit Sub
             End If
 
@@ -587,8 +586,7 @@ Public Class frmGeneralInfo1
         ' With no box marked, the function returns 0 after this message. SaveGeneralInfo then
         ' stops without saving and without a further message.
         If answered = False Then
-            Dim msg As String = "You have not answered Question 1.3 and this will be logged as an error unless completed."
-            UserMessage(msg)
+            UserMessage("You have not answered Question 1.3 and this will be logged as an error unless completed.")
 
         Else
             ' answer OK

@@ -354,9 +354,7 @@ Public Class frmGeneralInfo2
             End If
         Next
         If flag = False Then
-            Dim MyMessage As String
-            MyMessage = "You have not answered Question 1.25 and this will be logged as an error unless corrected and saved."
-            UserMessage(MyMessage)
+            UserMessage("You have not answered Question 1.25 and this will be logged as an error unless corrected and saved.")
         End If
         ' The save button is turned yellow by key presses and by failed checks. It is reset here
         ' once the fees are written.
@@ -462,18 +460,14 @@ Public Class frmGeneralInfo2
                         cn.Execute("INSERT INTO tbl_CentreManagement(NatEMIS,CaptureCD,ProvinceCD,CentreManagementCD,Answer,DataYear)" & "VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & ",9," & _
                        "'" & SafeSQL(value1) & "'," & gYear & ")")
                     Else
-                        Dim MyMessage As String
-                        MyMessage = "You have not specified the centre management in 1.26.9 and this will be logged as an error unless corrected and saved."
-                        UserMessage(MyMessage)
+                        UserMessage("You have not specified the centre management in 1.26.9 and this will be logged as an error unless corrected and saved.")
                     End If
                     
                 End If
                 Flag = True
             End If
             If Flag = False Then
-                Dim MyMessage As String
-                MyMessage = "You have not answered yes to any of the options in Question 1.26 and this will be logged as an error unless corrected and saved."
-                UserMessage(MyMessage)
+                UserMessage("You have not answered yes to any of the options in Question 1.26 and this will be logged as an error unless corrected and saved.")
             End If
 
             SaveLogData(g_user, g_usercode, "tbl_CentreManagement", gEmisnumber, Now)

@@ -21,19 +21,16 @@ Public Class frmSelectSchool
 
     Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
         Dim OptSearch As String
-        Dim Errout As String
 
         If txtSearch.Text = "" Then
-            Errout = "Please enter the search text"
-            UserMessage(Errout)
+            UserMessage("Please enter the search text")
             Exit Sub
         End If
 
         If optEMIS.Checked Then
             txtSchoolName.Text = ""
             If Not IsNumeric(txtSearch.Text) Then
-                Errout = "Please enter a valid EMIS number"
-                UserMessage(Errout)
+                UserMessage("Please enter a valid EMIS number")
                 txtSearch.Text = ""
                 txtSchoolName.Text = ""
                 Exit Sub
@@ -42,15 +39,12 @@ Public Class frmSelectSchool
             End If
         ElseIf optName.Checked Then         'SEARCH FOR CENTRE NAMES
             OptSearch = "optName"
-            Dim isnum As Boolean
             txtSchoolName.Text = ""
 
             ' A name search that is wholly numeric is refused, so numbers must go through the EMIS
             ' option.
-            isnum = IsNumeric(txtSearch.Text)
-            If isnum = True Then
-                Errout = "Please enter a centre name"
-                UserMessage(Errout)
+            If IsNumeric(txtSearch.Text) Then
+                UserMessage("Please enter a centre name")
                 txtSearch.Text = ""
                 Exit Sub
             End If
@@ -59,10 +53,8 @@ Public Class frmSelectSchool
             ' chosen.
             Exit Sub
         End If
-        Dim prv As Short
-        prv = 0
         ' Both EMIS and name queries ignore the province, so searches cover all provinces.
-        GetSchools(OptSearch, prv)
+        GetSchools(OptSearch, 0)
 
     End Sub
 
@@ -73,9 +65,7 @@ Public Class frmSelectSchool
         ' Val drops leading zeros and stops at the first non-digit, so 012345678 becomes 12345678
         ' (8 digits) and is rejected; cancel or blank gives 0.
         If (Len(CStr(gEmisnumber)) <> 9) Or gEmisnumber = 0 Then
-            Dim msgStr As String
-            msgStr = "The EMIS number that you you entered is incorrect." & vbCrLf & "You are required to enter a valid National EMIS number of 9 digits that starts with the provincial code."
-            UserMessage(msgStr)
+            UserMessage("The EMIS number that you you entered is incorrect." & vbCrLf & "You are required to enter a valid National EMIS number of 9 digits that starts with the provincial code.")
             gEmisnumber = 0
             Exit Sub
         End If
@@ -86,7 +76,6 @@ Public Class frmSelectSchool
     Private Sub cmdMenu1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMenu1.Click
         Dim row As Integer = 0
         Dim soid As Object
-        Dim strMsg As String
         row = gridSchools.ActiveRow
         gridSchools.GetText(2, row, soid)
         gEmisnumber = CDbl(soid)
@@ -95,8 +84,7 @@ Public Class frmSelectSchool
                 gEmisnumber = Val(InputBox("Please enter the EMIS number of a centre"))
                 ' Unlike cmdNew, a zero result (cancel or blank) passes this check.
                 If Len(CStr(gEmisnumber)) <> 9 And gEmisnumber <> 0 Then
-                    strMsg = "The EMIS number that you you entered is incorrect." & vbCrLf & "You are required to enter a valid National EMIS number of 9 digits that starts with the provincial code."
-                    UserMessage(strMsg)
+                    UserMessage("The EMIS number that you you entered is incorrect." & vbCrLf & "You are required to enter a valid National EMIS number of 9 digits that starts with the provincial code.")
                     gEmisnumber = 0
                     Exit Sub
                 End If
@@ -108,8 +96,7 @@ Public Class frmSelectSchool
             If gEmisnumber = 0 Then
                 gEmisnumber = Val(InputBox("Please enter the EMIS number of a centre"))
                 If Len(CStr(gEmisnumber)) <> 9 And gEmisnumber <> 0 Then
-                    strMsg = "The EMIS number that you you entered is incorrect." & vbCrLf & "You are required to enter a valid National EMIS number of 9 digits that starts with the provincial code."
-                    UserMessage(strMsg)
+                    UserMessage("The EMIS number that you you entered is incorrect." & vbCrLf & "You are required to enter a valid National EMIS number of 9 digits that starts with the provincial code.")
                     gEmisnumber = 0
                     Exit Sub
                 End If
@@ -259,9 +246,7 @@ Public Class frmSelectSchool
                 End If
 
                 If gEmisnumber = 0 Then
-                    Dim msgStr As String
-                    msgStr = "Please select or add a new LANMERO centre to continue."
-                    UserMessage(msgStr)
+                    UserMessage("Please select or add a new LANMERO centre to continue.")
                     Exit Sub
                 End If
 
