@@ -75,11 +75,11 @@ Public Class frmSelectSchool
     'General information
     Private Sub cmdMenu1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMenu1.Click
         Dim row As Integer = 0
-        Dim soid As Object
+        Dim emis As Object
         row = gridSchools.ActiveRow
-        gridSchools.GetText(2, row, soid)
-        gEmisnumber = CDbl(soid)
-        If soid <> "" Then
+        gridSchools.GetText(2, row, emis)
+        gEmisnumber = CDbl(emis)
+        If emis <> "" Then
             If gEmisnumber = 0 Then
                 gEmisnumber = Val(InputBox("Please enter the EMIS number of a centre"))
                 ' Unlike cmdNew, a zero result (cancel or blank) passes this check.
@@ -119,11 +119,11 @@ Public Class frmSelectSchool
     Private Sub cmdMenu5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMenu5.Click
         Dim row As Short
         row = gridSchools.ActiveRow
-        Dim soid As Object
-        gridSchools.GetText(3, row, soid)
+        Dim centreName As Object
+        gridSchools.GetText(3, row, centreName)
         ' The satellite screen takes the centre name from g_CentreName; a null cell keeps the
         ' previous name.
-        If Not (soid Is Nothing) Then g_CentreName = soid
+        If Not (centreName Is Nothing) Then g_CentreName = centreName
         MoveToForm(frmSelectSatellite)
     End Sub
     Private Sub cmdAdministration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdministration.Click
@@ -232,17 +232,17 @@ Public Class frmSelectSchool
     ''' </summary>
     Private Sub MoveToForm(ByRef formName As Form)
         Dim row As Integer = 0
-        Dim soid As Object
+        Dim emis As Object
         row = gridSchools.ActiveRow
         Try
             ' A zero ActiveRow means no row is active, and nothing opens, with no message.
             If row Then
-                gridSchools.GetText(2, row, soid)
+                gridSchools.GetText(2, row, emis)
                 ' A blank EMIS cell becomes 0, which stops the form from opening.
-                If soid = "" Then
+                If emis = "" Then
                     gEmisnumber = 0
                 Else
-                    gEmisnumber = CDbl(soid)
+                    gEmisnumber = CDbl(emis)
                 End If
 
                 If gEmisnumber = 0 Then
@@ -265,19 +265,19 @@ Public Class frmSelectSchool
 
     Private Sub gridSchools_ClickEvent(sender As System.Object, e As AxFPSpread._DSpreadEvents_ClickEvent) Handles gridSchools.ClickEvent
         Dim row As Short
-        Dim soid As Object
-        Dim soid1 As Object
+        Dim centreName As Object
+        Dim emis As Object
 
         row = gridSchools.ActiveRow
-        gridSchools.GetText(3, row, soid)  'centre name
-        If Not (soid Is Nothing) Then
-            txtSchoolName.Text = soid.ToString()
-            g_CentreName = CStr(soid)
+        gridSchools.GetText(3, row, centreName)
+        If Not (centreName Is Nothing) Then
+            txtSchoolName.Text = centreName.ToString()
+            g_CentreName = centreName
 
-            gridSchools.GetText(2, row, soid1) 'emisnumber
+            gridSchools.GetText(2, row, emis)
             ' The EMIS goes to gNumber here; gEmisnumber is set only when a capture screen is
             ' opened.
-            gNumber = Val(soid1)
+            gNumber = Val(emis)
         End If
 
     End Sub
