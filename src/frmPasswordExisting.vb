@@ -6,7 +6,7 @@ Public Class frmPasswordExisting
 	Inherits System.Windows.Forms.Form
 	
     Dim rs As Recordset
-    Dim vcount As Short
+    Dim failedLogins As Short
 	
     Private Sub frmPasswordExisting_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.Left = (System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
@@ -28,7 +28,7 @@ Public Class frmPasswordExisting
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         Try
             If validation() = True Then
-                If vcount = 3 Then
+                If failedLogins = 3 Then
                     UserMessage("You do not have the correct passwords")
                     Close()
                     Exit Sub
@@ -36,7 +36,7 @@ Public Class frmPasswordExisting
 
                 frmSelectDatabase.GetRegistry()
                 OpenCon()
-                If CheckUserPassword() = False Then vcount += 1 : Exit Sub
+                If CheckUserPassword() = False Then failedLogins += 1 : Exit Sub
                 g_user = txtUser.Text
                 CloseCon()
                 Me.Close()
