@@ -20,7 +20,7 @@ Public Class frmHelp
         Select Case m_source
 
             Case "SelectDatabase"
-                Call PrintSelectdatabasehelp()
+                Call SelectDatabasehelp()
                 lblTitle.Text = "Startup Help"
 
             Case "DataCaptured"
@@ -67,7 +67,7 @@ Public Class frmHelp
     ''' The install path in this text ends with gYear, so gYear must already hold the survey year
     ''' when the form loads.
     ''' </summary>
-    Private Sub PrintSelectdatabasehelp()
+    Private Sub SelectDatabasehelp()
         txtHelp.Text = " 1. General Details: " & vbNewLine & " After installing the programme the default path to the database is" & vbNewLine & vbNewLine & " C:\Program Files\LANMERO Annual Survey " & gYear & vbNewLine & vbNewLine & " 2. How to start the programme:" & vbNewLine & vbNewLine & " * Select the Province, Data Year and the Database path." & vbNewLine & vbNewLine & " * Click on <continue> to proceed to login screen. " & vbNewLine & vbNewLine & " Login Screen:" & vbNewLine & vbNewLine & " Please supply your Username and Password as required by the system. Below find the default login credentials." & vbNewLine & vbNewLine & " Username:     administrator " & vbNewLine & vbNewLine & " Password:     admin " & vbNewLine & vbNewLine & " * Click on <OK> to proceed to capturing tool main menu. " & vbNewLine & vbNewLine & " * Please select an LANMERO centre  from the list and click on the General Information, Learner Information or Educator Information section to view,edit or capture the information." & vbNewLine & vbNewLine & " 3. How to exit the programme:" & vbNewLine & vbNewLine & " * Click on the <Exit Programme> Button." & vbNewLine & vbNewLine & " 4. Navigation:" & vbNewLine & vbNewLine & " * Use the following Buttons to move between forms." & vbNewLine & vbNewLine & " * Click <Next Page> button to move to the next form. " & vbNewLine & vbNewLine & " * Click <Previous Page> button to move to the previous form. " & vbNewLine & vbNewLine & " * Click on <Menu or Main Menu> to return to the main menu. "
 
     End Sub
