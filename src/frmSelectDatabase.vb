@@ -70,7 +70,7 @@ Public Class frmSelectDatabase
             End If
 
         Catch ex As Exception
-            UserMessage(ex.Message.ToString)
+            UserMessage(ex.Message)
         End Try
 
     End Sub
