@@ -187,13 +187,13 @@ Public Class frmSelectDatabase
 
     Private Sub DeleteLanguageFolders()
         ' Each name starts with a backslash because it is appended straight to StartupPath.
-        Dim List As New List(Of String) From {
+        Dim languageFolders As New List(Of String) From {
             "\da", "\de", "\es", "\fr", "\it-IT", "\nl", "\pl", "\ru", "\sv"
         }
 
         Dim fName As String = String.Empty
 
-        For Each lang As String In List
+        For Each lang As String In languageFolders
             fName = Application.StartupPath + lang
             If IO.Directory.Exists(fName) Then
                 'Delete the subfolder, pass true for the recursive parameter which will delete all sub folders and files within the target folder as well
