@@ -117,11 +117,11 @@ Public Class frmGeneralInfo2
         'information in the grid
         'before it is saved in the database
         Dim AdminComputer As Object = Nothing
-        Dim TeacherManagement As Object = Nothing
-        Dim PhoneAccess As Object = Nothing
+        Dim OtherManagement As Object = Nothing
+        Dim TimeOperational1 As Object = Nothing
         Dim InternetAccess As Object = Nothing
-        Dim Students As Object = Nothing
-        Dim HearingTestRecords As Object = Nothing
+        Dim TimeOperational2 As Object = Nothing
+        Dim TimeOperational3 As Object = Nothing
         Dim CentreHours As Object = Nothing
         Dim CentreDays As Object = Nothing
         Try
@@ -136,12 +136,12 @@ Public Class frmGeneralInfo2
             End If
 
             'check if centre management is answered
-            gridTimes.GetText(3, 5, PhoneAccess)
-            gridTimes.GetText(6, 5, Students)
-            gridTimes.GetText(9, 5, HearingTestRecords)
+            gridTimes.GetText(3, 5, TimeOperational1)
+            gridTimes.GetText(6, 5, TimeOperational2)
+            gridTimes.GetText(9, 5, TimeOperational3)
             ' This question is checked for an absent value rather than a zero, unlike the Val
             ' checks around it.
-            If PhoneAccess Is Nothing Or Students Is Nothing Or HearingTestRecords Is Nothing Then
+            If TimeOperational1 Is Nothing Or TimeOperational2 Is Nothing Or TimeOperational3 Is Nothing Then
                 UserMessage("You must complete all questions in Question 1.22 to continue")
                 cmdSave.BackColor = System.Drawing.Color.Yellow
                 Exit Sub
@@ -167,11 +167,11 @@ Public Class frmGeneralInfo2
 
             'check if 1.26.9 has been answered if yes is ticked
             Dim CMOther As Object = Nothing
-            gridTimes.GetText(9, 25, TeacherManagement)
+            gridTimes.GetText(9, 25, OtherManagement)
             gridTimes.GetText(3, 25, CMOther)
             ' When "other" is ticked as yes, the text in column 3 of the same row must be filled
             ' before saving.
-            If TeacherManagement = 1 Then
+            If OtherManagement = 1 Then
                 If String.IsNullOrEmpty(CMOther) Then
                     UserMessage("You must specify value for other centre management in Question 1.26.9 to continue")
                     cmdSave.BackColor = System.Drawing.Color.Yellow
@@ -255,7 +255,7 @@ Public Class frmGeneralInfo2
                 ' Fee levels map to grid columns as LevelCD + 1, the mirror of z - 1 in
                 ' SaveAnnualFees. For example, LevelCD 1 goes to column 2 and LevelCD 8 to column
                 ' 9.
-                i = CShort(rs.Fields("LevelCD").Value + 1)
+                i = rs.Fields("LevelCD").Value + 1
                 gridTimes.SetText(i, 14, (rs.Fields("Fee").Value).ToString)
                 rs.MoveNext()
             End While
@@ -354,9 +354,7 @@ Public Class frmGeneralInfo2
             End If
         Next
         If flag = False Then
-            Dim MyMessage As String
-            MyMessage = "You have not answered Question 1.25 and this will be logged as an error unless corrected and saved."
-            UserMessage(MyMessage)
+            UserMessage("You have not answered Question 1.25 and this will be logged as an error unless corrected and saved.")
         End If
         ' The save button is turned yellow by key presses and by failed checks. It is reset here
         ' once the fees are written.
@@ -462,18 +460,14 @@ Public Class frmGeneralInfo2
                         cn.Execute("INSERT INTO tbl_CentreManagement(NatEMIS,CaptureCD,ProvinceCD,CentreManagementCD,Answer,DataYear)" & "VALUES (" & gEmisnumber & "," & gcaptureCD & "," & gProvCD & ",9," & _
                        "'" & SafeSQL(value1) & "'," & gYear & ")")
                     Else
-                        Dim MyMessage As String
-                        MyMessage = "You have not specified the centre management in 1.26.9 and this will be logged as an error unless corrected and saved."
-                        UserMessage(MyMessage)
+                        UserMessage("You have not specified the centre management in 1.26.9 and this will be logged as an error unless corrected and saved.")
                     End If
                     
                 End If
                 Flag = True
             End If
             If Flag = False Then
-                Dim MyMessage As String
-                MyMessage = "You have not answered yes to any of the options in Question 1.26 and this will be logged as an error unless corrected and saved."
-                UserMessage(MyMessage)
+                UserMessage("You have not answered yes to any of the options in Question 1.26 and this will be logged as an error unless corrected and saved.")
             End If
 
             SaveLogData(g_user, g_usercode, "tbl_CentreManagement", gEmisnumber, Now)
@@ -489,8 +483,8 @@ Public Class frmGeneralInfo2
     End Sub
     'handles validation of data entry
     Private Sub gridTimes_EditChange(ByVal sender As System.Object, ByVal e As AxFPSpread._DSpreadEvents_EditChangeEvent) Handles gridTimes.EditChange
-        Dim row As Short = CShort(gridTimes.ActiveRow)
-        Dim col As Short = CShort(gridTimes.ActiveCol)
+        Dim row As Short = gridTimes.ActiveRow
+        Dim col As Short = gridTimes.ActiveCol
         Dim value As Object = Nothing
         ' Rows 17 to 25 are yes/no cells. Any entry other than 1 or 2 is reset to "2".
         If row = 17 Then
