@@ -96,7 +96,7 @@ Public Class frmSelectDatabase
             Else
                 UserMessage("You have either selected the incorrect database or this database no longer exists in that path. " & vbNewLine & vbNewLine & "The correct database is called LANMEROAnnualPRIRIFEN" & gYear.ToString & ".mdb" + vbNewLine & vbNewLine + "If you are unable to locate the correct database, please request assistance from the Information Systems Directorate at PRIRIFEN.")
                 cmdBrowse.BackColor = System.Drawing.Color.Yellow
-                cmdStart.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+                cmdStart.BackColor = System.Drawing.SystemColors.Control
                 Exit Sub
 
             End If
@@ -180,7 +180,7 @@ Public Class frmSelectDatabase
         Catch ex As Exception
             Testdatabase = False
             CloseCon()
-            cmdStart.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+            cmdStart.BackColor = System.Drawing.SystemColors.Control
 
         End Try
     End Function
