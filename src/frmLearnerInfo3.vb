@@ -99,7 +99,6 @@ Public Class frmLearnerInfo3
     End Sub
     Private Sub cmdPrintPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintPage.Click
         Dim r As DialogResult
-        Dim VB6PrinterObj As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         Try
 
             Dim docToPrint As New System.Drawing.Printing.PrintDocument

@@ -184,7 +184,6 @@ Public Class frmLearnerInfo4
     Private Sub cmdPrintPage_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrintPage.Click
 
         Dim response As DialogResult
-        Dim cd1Print As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
 
         Try
 

@@ -69,7 +69,6 @@ Friend Class frmLearnerInfo5
    
     Private Sub cmdPrintPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintPage.Click
         Dim response As DialogResult
-        Dim VBPrinter As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         Try
 
             Dim PrintDocument As New System.Drawing.Printing.PrintDocument

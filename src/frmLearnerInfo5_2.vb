@@ -61,7 +61,6 @@ Public Class frmLearnerInfo5_2
 
     Private Sub cmdPrintPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintPage.Click
         Dim reply As System.Windows.Forms.DialogResult
-        Dim vb6Printer As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         Try
             Dim pd As New Drawing.Printing.PrintDocument
             Dim pdDialog As New PrintDialog

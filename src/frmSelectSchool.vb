@@ -135,8 +135,6 @@ Public Class frmSelectSchool
     End Sub
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim DialogResult As DialogResult
-        Dim Printer As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
-        Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         Try
             Dim pD As New System.Drawing.Printing.PrintDocument
             Dim PDiag As New PrintDialog
