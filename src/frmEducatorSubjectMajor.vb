@@ -66,7 +66,6 @@ Public Class frmEducatorSubjectMajor
     Private Sub GetEducatorqualifications()
 
         Dim lRow As Short
-        Dim cnt As Short
         Dim gridRow As Short
         Dim rsname As ADODB.Recordset
         Dim v As Object
@@ -147,7 +146,6 @@ Public Class frmEducatorSubjectMajor
 
         Dim RowCounter As Short
         Dim temp As Object
-        Dim lRecd As Object
         Dim lQDCD As Short
         Try
             temp = Nothing
@@ -264,10 +262,6 @@ Public Class frmEducatorSubjectMajor
 
     Private Sub gridQual_MouseDownEvent(ByVal sender As System.Object, ByVal e As AxFPSpread._DSpreadEvents_MouseDownEvent) Handles gridQual.MouseDownEvent
         cmdSave.BackColor = System.Drawing.Color.Yellow
-    End Sub
-    Private Sub gridQual_EditChange(ByVal sender As System.Object, ByVal e As AxFPSpread._DSpreadEvents_EditChangeEvent) Handles gridQual.EditChange
-
-
     End Sub
    
 End Class

@@ -270,10 +270,8 @@ Module modCentralRoutines
     End Sub
     Sub InsertSubject(ByRef gridSource As AxFPSpread.AxvaSpread, ByRef gridTarget As AxFPSpread.AxvaSpread, ByRef SmaxRow As Short, ByRef SmaxCol As Short, ByRef TmaxRow As Short, ByRef TSkipConstant As Short)
         Dim Trow As Short
-        Dim Tcol As Short
         Dim SRow As Short
         Dim Scol As Short
-        Dim Tskip As Short
         Dim value As Object = ""
 
         'This function is an invisible sub which functions to insert a subject from the invisible preview sheet into the deisplay sheet.
@@ -344,8 +342,6 @@ Module modCentralRoutines
         Next Trow
     End Sub
     Sub DisplayToSubject(ByRef gridSource As AxFPSpread.AxvaSpread, ByRef gridTarget As AxFPSpread.AxvaSpread, ByRef TActiveRow As Integer, ByRef TActiveCol As Integer, ByRef SLastRow As Short, ByRef SLastCol As Short)
-        Dim Trow As Short
-        Dim Tcol As Short
         Dim Srow As Short
         Dim Scol As Short
         Dim value As Object = ""
@@ -534,7 +530,6 @@ MaintainSecurityErr:
     Public Sub Build23Totals()
 
         Dim rs As Recordset
-        Dim message As String
 
         rs = New Recordset
 
